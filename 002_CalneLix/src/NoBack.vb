@@ -1,0 +1,40 @@
+<Serializable()> _
+Public Class NoBack
+
+    Public Name As String = "No Back"
+    Public lblName As String = ""
+    ''' <summary>
+    ''' The section name is written out as "NoBack" instead of coming from Name, so changing Name
+    ''' does not move the saved setting.
+    ''' </summary>
+    Public Function SavesUB(Cabtype) As Boolean
+
+        XMLWriteSettings(Cabtype & "NoBack", "Cut", _Cut.ToString, xmlCabSettingsFile)
+
+        Return True
+    End Function
+    Public Function getSettings(ByVal CabType)
+
+        _Cut = XMLReadSetting(CabType & "NoBack", "Cut", False.ToString, xmlCabSettingsFile)
+        Return True
+    End Function
+
+    Public HasButton As Boolean = False
+
+    Private _Cut As Boolean = False
+    Public Property Cut() As Boolean
+        Get
+            lblName = "Cut"
+
+            Return _Cut
+
+        End Get
+
+        Set(ByVal value As Boolean)
+            _Cut = value
+
+        End Set
+    End Property
+
+    Public Images As String = ""
+End Class
