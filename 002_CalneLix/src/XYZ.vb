@@ -12,5 +12,9 @@ Public Class XYZ
     Public VZ As Double
     Public Thirty9 As Double
     Public radius As Double
+    Public ArcDir As Double
+    Public X2 As Double
+    Public Y2 As Double
+    Public isArc As Boolean
 
 End Class

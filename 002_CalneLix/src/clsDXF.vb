@@ -127,11 +127,16 @@ Public Class clsDXF
     ''' Reads xyz(0) before the loop, so an empty list throws. No closing vertex is added; callers
     ''' wanting a closed outline must repeat the first point.
     ''' </summary>
-    Public Sub WritePolyLine(ByVal xyz As List(Of XYZ), ByVal LayerName As String)
+    Public Sub WritePolyLine(ByVal xyz As List(Of XYZ), ByVal LayerName As String, Optional ByVal code70 As String = "")
         Dim RectangleData = ""
         RectangleData = "POLYLINE" & vbCrLf
         RectangleData = RectangleData & "8" & vbCrLf
         RectangleData = RectangleData & LayerName & vbCrLf
+        ' Group 70 is the polyline flag (1 = closed); left out when none is given.
+        If code70 > "" Then
+            RectangleData = RectangleData & "  70" & vbCrLf
+            RectangleData = RectangleData & code70 & vbCrLf
+        End If
         RectangleData = RectangleData & "  67" & vbCrLf
         RectangleData = RectangleData & "0" & vbCrLf
         RectangleData = RectangleData & "  66" & vbCrLf
@@ -164,6 +169,11 @@ Public Class clsDXF
             RectangleData = RectangleData & xyz(ii).Y & vbCrLf
             RectangleData = RectangleData & "  30" & vbCrLf
             RectangleData = RectangleData & xyz(ii).Z & vbCrLf
+            ' A vertex's bulge (group 42) is carried in ArcDir.
+            If xyz(ii).ArcDir <> 0 Then
+                RectangleData = RectangleData & "  42" & vbCrLf
+                RectangleData = RectangleData & xyz(ii).ArcDir & vbCrLf
+            End If
         Next
         RectangleData = RectangleData & "  0" & vbCrLf
         RectangleData = RectangleData & "SEQEND" & vbCrLf
