@@ -1,0 +1,2 @@
+Module modExcel
+End Module

@@ -1,0 +1,2 @@
+Module modGlobals
+End Module
