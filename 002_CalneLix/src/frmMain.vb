@@ -45,7 +45,7 @@ Public Class frmMain
         AddEntry(entry, "Cabinet type", cboCabinetType)
         AddEntry(entry, "Drawer style", cboStyles)
         AddEntry(entry, "Drawers", cboDrawerCount)
-        AddEntry(entry, "Part (Extra_part)", cboParts)
+        AddEntry(entry, "Part", cboParts)
         For i = 0 To 3
             txtEntry(i) = New MyTextBox
             txtEntry(i).Width = 60

@@ -1,0 +1,131 @@
+Imports CalneLix
+
+Public Class CalneLixJobs
+
+    <Fact>
+    Public Shared Sub Start_ShowsEntryControlsAndMakesSettingsFolders()
+        If Outside(AddressOf Start_ShowsEntryControlsAndMakesSettingsFolders) Then Exit Sub
+        Dim frm = StartMain()
+        Assert.Equal(11, frm.cboCabinetType.Items.Count)
+        Assert.Equal("Base", frm.cboStyles.Text)
+        Assert.Equal(17, frm.cboParts.Items.Count)
+        For Each d In {"DXF", "Drawers\Styles", "Drawers\Brands", "Doors", "Scripts"}
+            Assert.True(Directory.Exists(SettingsFolder & "\" & d), d)
+        Next
+    End Sub
+
+    <Fact>
+    Public Shared Sub Add_BuildsCabinetAndSkipsNonNumericSize()
+        If Outside(AddressOf Add_BuildsCabinetAndSkipsNonNumericSize) Then Exit Sub
+        Dim frm = StartMain()
+        Entry(frm, "Drawer_Base", 3, "30", "34.5", "24", "2")
+        frm.Cabinet_Add()
+        Entry(frm, "Base", 1, "", "34.5", "x", "1")
+        frm.Cabinet_Add()
+        Assert.Equal(1, frm.Cabinets.Count)
+        Dim cb = frm.Cabinets(0)
+        Assert.Equal("Drawer_Base", cb.lstCabinetTypes(cb.CabinetType))
+        Assert.Equal(3, cb.DrawerStyle.DrawerCount)
+        Assert.Equal(4, cb.DrawerBrand.lstGlide.Count)
+        Assert.Equal(1, frm.lvCabinets.Items.Count)
+    End Sub
+
+    <Fact>
+    Public Shared Sub Import_AsksForNewCodeOnceAndAddsEachRow()
+        If Outside(AddressOf Import_AsksForNewCodeOnceAndAddsEachRow) Then Exit Sub
+        Dim frm = StartMain()
+        Dim csv = SettingsFolder & "\job.csv"
+        File.WriteAllLines(csv, {"Code,W,H,D,Qty", "B30,30,34.5,24,1", "B30,36,34.5,24,2"})
+        Dim asked = Answer(Of frmImport)(Sub(dlg)
+                                             Assert.Equal("B30", dlg.lookingfor)
+                                             dlg.cboCabType.SelectedItem = "Base"
+                                             dlg.btnOK.PerformClick()
+                                         End Sub)
+        Dim imp As New clsImport
+        imp.readFile(csv)
+        Assert.True(asked())
+        Assert.Equal(2, frm.Cabinets.Count)
+        Assert.Equal(36.0, frm.Cabinets(1).Width)
+        Assert.Equal(2, frm.Cabinets(1).Qty)
+        Assert.True(File.Exists(SettingsFolder & "\ImportTable.bin"))
+    End Sub
+
+    <Fact>
+    Public Shared Sub MakeDXF_WritesPartFilesAndCutList()
+        If Outside(AddressOf MakeDXF_WritesPartFilesAndCutList) Then Exit Sub
+        Dim frm = StartMain()
+        Entry(frm, "Base", 1, "30", "34.5", "24", "2")
+        frm.Cabinet_Add()
+        frm.btnMakeDXF_Click(Nothing, Nothing)
+        Dim rows = File.ReadAllLines(SettingsFolder & "\DXF\CutList.csv")
+        Assert.Contains(rows, Function(r) r.StartsWith("Back_1.dxf,Back,"))
+        For Each r In rows
+            Dim cols = r.Split(","c)
+            Assert.True(cols.Length >= 9, r)
+            Assert.True(File.Exists(SettingsFolder & "\DXF\" & cols(0)), cols(0))
+        Next
+    End Sub
+
+    <Fact>
+    Public Shared Sub Settings_SavedPerTypeAreUsedByNewCabinets()
+        If Outside(AddressOf Settings_SavedPerTypeAreUsedByNewCabinets) Then Exit Sub
+        Dim frm = StartMain()
+        Dim dlg As New frmSettings
+        dlg.cboType.SelectedItem = "Wall"
+        dlg.cboConstruction.SelectedIndex = 2
+        dlg.cb.FetureList("ShelfHoles").Spacing = 2.5
+        dlg.cb.Parts("Back").MaterialThickness = 0.25
+        dlg.btnSave_Click(Nothing, Nothing)
+        Entry(frm, "Wall", 1, "30", "30", "12", "1")
+        frm.Cabinet_Add()
+        Dim cb = frm.Cabinets(0)
+        Assert.Equal(2, cb.constructionType)
+        Assert.Equal(2.5, cb.FetureList("ShelfHoles").Spacing)
+        Assert.Equal(0.25, cb.Parts("Back").MaterialThickness)
+    End Sub
+
+    <Fact>
+    Public Shared Sub NewUserDrawerStyle_GivesDrawerFrontsAndDrawerBoxes()
+        If Outside(AddressOf NewUserDrawerStyle_GivesDrawerFrontsAndDrawerBoxes) Then Exit Sub
+        Dim frm = StartMain()
+        Entry(frm, "Drawer_Base", 3, "30", "34.5", "24", "1")
+        frm.Cabinet_Add()
+        frm.btnMakeDXF_Click(Nothing, Nothing)
+        For i = 0 To 2
+            Assert.True(File.Exists(SettingsFolder & "\DXF\Drawer Front_1_" & i & ".dxf"))
+        Next
+        Assert.Equal(3, frm.DrawerBoxes.Count)
+        Assert.True(File.Exists(SettingsFolder & "\DXF\Bottom_4.dxf"))
+    End Sub
+
+    <Fact>
+    Public Shared Sub About_Opens()
+        If Outside(AddressOf About_Opens) Then Exit Sub
+        Dim frm = StartMain()
+        Dim caption As String = ""
+        Dim shown = Answer(Of AboutBox1)(Sub(box)
+                                             caption = box.LabelProductName.Text
+                                             box.Close()
+                                         End Sub)
+        frm.btnAbout_Click(Nothing, Nothing)
+        Assert.True(shown())
+        Assert.Equal("CalneLix", caption)
+    End Sub
+
+    <Fact>
+    Public Shared Sub Script_RunsThroughStandInInsteadOfShelfHoles()
+        If Outside(AddressOf Script_RunsThroughStandInInsteadOfShelfHoles) Then Exit Sub
+        Dim frm = StartMain()
+        Dim sh As New ShelfHoles
+        sh.UseScript = True
+        sh.ScriptName = "holes"
+        sh.LayerName = "PinsLayer"
+        sh.SavesUB("Base")
+        File.WriteAllText(SettingsFolder & "\Scripts\holes.vbs", "Sub Main(PartName)" & vbCrLf & "End Sub")
+        Entry(frm, "Base", 1, "30", "34.5", "24", "1")
+        frm.Cabinet_Add()
+        frm.btnMakeDXF_Click(Nothing, Nothing)
+        Dim side = File.ReadAllText(SettingsFolder & "\DXF\Left Side_1.dxf")
+        Assert.DoesNotContain("PinsLayer", side)
+    End Sub
+End Class
