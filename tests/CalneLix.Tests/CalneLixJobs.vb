@@ -51,6 +51,19 @@ Public Class CalneLixJobs
     End Sub
 
     <Fact>
+    Public Shared Sub Import_CancelStopsWithoutSavingTheTable()
+        If Outside(AddressOf Import_CancelStopsWithoutSavingTheTable) Then Exit Sub
+        Dim frm = StartMain()
+        Dim csv = SettingsFolder & "\job.csv"
+        File.WriteAllLines(csv, {"Code,W,H,D,Qty", "X1,30,34.5,24,1"})
+        Answer(Of frmImport)(Sub(dlg) dlg.btnCancel.PerformClick())
+        Dim imp As New clsImport
+        imp.readFile(csv)
+        Assert.Empty(frm.Cabinets)
+        Assert.False(File.Exists(SettingsFolder & "\ImportTable.bin"))
+    End Sub
+
+    <Fact>
     Public Shared Sub MakeDXF_WritesPartFilesAndCutList()
         If Outside(AddressOf MakeDXF_WritesPartFilesAndCutList) Then Exit Sub
         Dim frm = StartMain()
