@@ -196,7 +196,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub DockingPaneManager_AttachPaneEvent(ByVal sender As Object, ByVal e As AxXtremeDockingPane._DDockingPaneEvents_AttachPaneEvent)
+    Private Sub DockingPaneManager_AttachPaneEvent(ByVal sender As Object, ByVal e As AxXtremeDockingPane._DDockingPaneEvents_AttachPaneEvent) Handles DockingPaneManager.AttachPaneEvent
 
         ' These IDs match the pane IDs 0, 1 and 2 created in DockSetup, so changing one means
         ' changing both.
@@ -235,7 +235,7 @@ Partial Public Class frmMain
         End Select
     End Sub
 
-    Private Sub DockingPaneManager_Action(ByVal sender As Object, ByVal e As AxXtremeDockingPane._DDockingPaneEvents_ActionEvent)
+    Private Sub DockingPaneManager_Action(ByVal sender As Object, ByVal e As AxXtremeDockingPane._DDockingPaneEvents_ActionEvent) Handles DockingPaneManager.Action
         If e.action = XtremeDockingPane.DockingPaneAction.xtpPaneActionClosed Then
 
 

@@ -350,7 +350,7 @@ Partial Public Class frmMain
 
 
     End Sub
-    Private Sub Optimization2DX1_OnFinish()
+    Private Sub Optimization2DX1_OnFinish() Handles Optimization2DX1.OnFinish
         Dim i As Integer
         Dim m As Integer
         Dim matsheet As Integer

@@ -183,7 +183,7 @@ Partial Public Class frmMain
     ''' Repeats the command whose name was stored in cmdLastCommand.Text by CommandBars1_Execute.
     ''' Only the names listed here repeat, and any other text does nothing.
     ''' </summary>
-    Private Sub cmdLastCommand_Click(sender As Object, e As EventArgs)
+    Private Sub cmdLastCommand_Click(sender As Object, e As EventArgs) Handles cmdLastCommand.Click
 
         ' Modify commands call CheckIfPart before starting the CAD tool, in the same order as the
         ' toolbar path.
@@ -239,7 +239,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Each case id must match an id registered in CommandActions, or the button does nothing.
     ''' </summary>
-    Private Sub CommandBars1_Execute(ByVal sender As System.Object, ByVal e As AxXtremeCommandBars._DCommandBarsEvents_ExecuteEvent)
+    Private Sub CommandBars1_Execute(ByVal sender As System.Object, ByVal e As AxXtremeCommandBars._DCommandBarsEvents_ExecuteEvent) Handles CommandBars1.Execute
 
         ' This check runs before the Select, so in JustDoors mode none of the four draw cases can
         ' run.
@@ -439,7 +439,7 @@ Partial Public Class frmMain
             Case 1402
                 frmActivate.ShowDialog(Me)
             Case 1401
-                AboutBox1.ShowDialog()
+                Call New AboutBox1().ShowDialog()
 
         End Select
     End Sub
