@@ -4,12 +4,10 @@ Public Class clsRestore
     Sub Restore(ByVal zipFilePath As String, ByVal extractFolder As String)
         ExtractZipFile(zipFilePath, extractFolder)
         Console.WriteLine("Extraction complete.")
-        Console.ReadLine()
     End Sub
     Sub BackUp(ByVal zipFilePath As String, ByVal extractFolder As String)
         CreateZipFile(zipFilePath, extractFolder)
         Console.WriteLine("Extraction complete.")
-        Console.ReadLine()
     End Sub
     Sub ExtractZipFile(zipFilePath As String, extractFolder As String)
         If Not System.IO.Directory.Exists(extractFolder) Then

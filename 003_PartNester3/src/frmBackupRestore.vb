@@ -17,7 +17,7 @@ Public Class frmBackupRestore
             Console.WriteLine("User clicked Yes.")
             ' Must stay the same path Button1_Click backs up, so a restore refills the folder a
             ' backup came from.
-            Dim folderToSave As String = "C:\ProgramData\PartNester3\PartNester3\1.0.0.0"
+            Dim folderToSave As String = SettingsFolder
 
             Dim fileToOpen As String = openFileDialog.FileName
 
@@ -46,7 +46,7 @@ Public Class frmBackupRestore
             Dim selectedFilePath As String = saveFileDialog.FileName
             Dim selectedFolder As String = folderBrowserDialog.SelectedPath
 
-            Dim FolderToSave As String = "C:\ProgramData\PartNester3\PartNester3\1.0.0.0"
+            Dim FolderToSave As String = SettingsFolder
 
             Dim FileToSave As String = selectedFilePath
             Dim sZipfileName As String = "PNBackup.zip"

@@ -156,7 +156,7 @@ Partial Public Class frmToolPath
         Return check
     End Function
 
-    Private Sub btnSaveTemplate_Click(sender As Object, e As EventArgs)
+    Private Sub btnSaveTemplate_Click(sender As Object, e As EventArgs) Handles btnSaveTemplate.Click
         SaveTemplate()
     End Sub
     ''' <summary>
@@ -303,7 +303,7 @@ Partial Public Class frmToolPath
             Next
         Next j
     End Sub
-    Private Sub cmdSaveToolPaths_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdSaveToolPaths_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSaveToolPaths.Click
         ErrorSub = "cmdSaveToolPaths_Click"
         ' Counters are reset and CalulateSave set before each user-started save. Direct calls to
         ' cmdSaveToolPaths2 keep the current values.

@@ -68,7 +68,7 @@ Partial Public Class frmToolPath
 
         '************************************************************************************************************
         'Running beginNesting Command
-        runScript(Post.Script, "All_File", "test")
+        If _oneSheet < 0 Then runScript(Post.Script, "All_File", "test")
 
         '************************************************************************************************************
 
@@ -128,7 +128,7 @@ Partial Public Class frmToolPath
 
         ' VB evaluates the For bound once, so reusing entNo for entity ids inside the loop does
         ' not change the sheet count.
-        For sheet = 0 To entNo 'Loops for all sheet in the cad file
+        For sheet = If(_oneSheet < 0, 0, _oneSheet) To If(_oneSheet < 0, entNo, _oneSheet) 'Loops for all sheet in the cad file
 
             Me._LineCount = 0
 
@@ -460,7 +460,7 @@ GOD078:
         ' Restores the sheet that was on screen.
         frmMain.Cad2(0).OpenEwd(SettingsFolder & "\Sheets\" & frmMain.trkSheet.Value)
 
-        If SaveParts = False Then 'Doing the stuf
+        If SaveParts = False And _oneSheet < 0 Then 'Doing the stuf
 
             Dim rec As String() = Directory.GetFiles(cncPath)
 

@@ -806,7 +806,7 @@ Module modDrillBank
     ''' Writes a sample setup with five drills per axis at 1.25 spacing, all of diameter 0.197.
     ''' Drills_X offsets run 0, 1.25, 2.5, 3.75 and 5.0 along X, and drills_Y the same along Y.
     ''' </summary>
-    Private Sub MakeDrillFile()
+    Friend Sub MakeDrillFile()
         Dim objdrill As New clsDrillBank
         Dim drillset As New Drill_Bank
 
