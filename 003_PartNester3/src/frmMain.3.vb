@@ -30,7 +30,7 @@ Partial Public Class frmMain
         'If no file is passed show dialog and get file
         If WhatFile = "" Then
             With ofd
-                .Filter = "comma separated values (*.csv & *.txt)|.csv; *.txt"
+                .Filter = "comma separated values (*.csv & *.txt)|*.csv; *.txt"
                 .Multiselect = True
                 .ShowDialog()
                 ' Only FileName is read, so with several files selected only the first is loaded.

@@ -94,10 +94,11 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' A new sheet's CAD view, filling the sheet area. Only the first one is shown: every command
-    ''' works on Cad2(0).
+    ''' The sheet's CAD view, filling the sheet area (the first call, at Load): every command
+    ''' works on Cad2(0). Later calls (Tools > Add Sheet) add an empty sheet of the job.
     ''' </summary>
     Public Sub AddSheet()
+        If Cad2.Count > 0 Then AddJobSheet() : Exit Sub
         Dim Cad As New AxEWdraw
         Cad.Name = "Cad" & Cad2.Count
         Cad.Dock = DockStyle.Fill
