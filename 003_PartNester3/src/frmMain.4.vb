@@ -106,6 +106,7 @@ Partial Public Class frmMain
         Me.Controls.Add(Cad)
         Cad.BringToFront()
         Cad2.Add(Cad)
+        JoinCadEvents(Cad)
         trkSheet.Maximum = Cad2.Count - 1
     End Sub
 
