@@ -263,7 +263,7 @@ Public Class clsLabels
         encoder.BackColor = Color.White
         encoder.QuietZone = Int(4)
         If barcodeType = -1 Then
-            barcodeType = frmPrintLabels.cboBarcodeType.SelectedIndex
+            barcodeType = frmPrintLabels.cboBarcodeType.SelectedIndex - 1
         End If
         Select Case barcodeType
             Case Is = 0
@@ -550,8 +550,10 @@ Public Class clsLabels
         If Not System.IO.Directory.Exists(FileName) Then
             System.IO.Directory.CreateDirectory(FileName)
         End If
-        ' UI updates go through frmMain.Invoke because this runs off the UI thread. c is the
-        ' material index, reported after each material.
+        ' UI updates go through frmMain.Invoke because this runs off the UI thread; the form is
+        ' taken here, as a default instance is per thread. c is the material index, reported after
+        ' each material.
+        Dim MainForm As frmMain = frmMain
         thread = New System.Threading.Thread(Sub()
                                                  For c = 0 To valMaterial.Count - 1
                                                      Dim key As String = valMaterial.Keys(c)
@@ -561,22 +563,22 @@ Public Class clsLabels
                                                              ' CreateLabel indexes Parts with it. Parts with the
                                                              ' same LabelName write to the same file, and the
                                                              ' later one replaces the earlier.
-                                                             CreateLabel(FileName & "\" & valMaterial(key).Parts(i).LabelName, i, valMaterial, newLableFile, key, PostedFileName)
+                                                             CreateLabel(IO.Path.Combine(FileName, valMaterial(key).Parts(i).LabelName), i, valMaterial, newLableFile, key, PostedFileName)
                                                              part = part + 1
                                                          Next
                                                      End If
                                                      If valMaterial(valMaterial.Keys(c)).Waste.Count > 0 Then
                                                          For w = 0 To valMaterial(valMaterial.Keys(c)).Waste.Count - 1
-                                                             CreateWasteLabel(FileName & "\" & valMaterial(key).Waste(w).Name, w, valMaterial, newLableFile, key)
+                                                             CreateWasteLabel(IO.Path.Combine(FileName, valMaterial(key).Waste(w).Name), w, valMaterial, newLableFile, key)
                                                          Next
                                                      End If
-                                                     frmMain.Invoke(New frmMain.UpdateUIDelegate1(AddressOf frmMain.ThreadProgress), c)
+                                                     MainForm.Invoke(New frmMain.UpdateUIDelegate1(AddressOf MainForm.ThreadProgress), c)
                                                  Next
                                                  ' Runs only after every material is done; the copy
                                                  ' overwrites any earlier _PartsInfo.xml in the
                                                  ' output folder.
                                                  System.IO.File.Copy(SettingsFolder & "\Temp\_PartsInfo.xml", FileName & "\_PartsInfo.xml", True)
-                                                 frmMain.Invoke(New frmMain.UpdateUIDelegate(AddressOf frmMain.ThreadCompleted), FileName & "\_PartsInfo.xml")
+                                                 MainForm.Invoke(New frmMain.UpdateUIDelegate(AddressOf MainForm.ThreadCompleted), IO.Path.Combine(FileName, "_PartsInfo.xml"))
                                              End Sub)
         ' The apartment state must be set before Start; it cannot be changed once the thread runs.
         thread.SetApartmentState(Threading.ApartmentState.STA)
@@ -596,7 +598,7 @@ Public Class clsLabels
         bitmap = New Bitmap(labelX, labelY)
         Dim sheetNum As Integer = Val(Material(key).Waste(PartID).sheetNumber) + 1
         Dim path As String = SettingsFolder & "\Temp\Sheet_" & sheetNum & ".bmp"
-        Dim bmpFile As New Bitmap(path)
+        Dim bmpFile As New Bitmap(New IO.MemoryStream(IO.File.ReadAllBytes(path)))
         Dim graphic As Graphics
         graphic = Graphics.FromImage(bitmap)
         ' The sheet size always comes from the first sheet of the material, whichever sheet this
@@ -644,7 +646,7 @@ Public Class clsLabels
                 Case Is = "WAddSheet"
                     ' Reopened here because the bitmap is disposed at the end of every template
                     ' item. Drawing on it changes only the in-memory copy, not the file.
-                    bmpFile = New Bitmap(path)
+                    bmpFile = New Bitmap(New IO.MemoryStream(IO.File.ReadAllBytes(path)))
                     Dim grp As Graphics = Graphics.FromImage(bmpFile)
                     Dim thisX As Single, thisY As Single, thisW As Single, thisH As Single
                     thisX = newLabelF.lstLabelPos(i)._X_pos
@@ -737,7 +739,7 @@ Public Class clsLabels
         bitmap = New Bitmap(labelX, labelY)
         Dim sheetNum As Integer = Val(Material(key).Parts(PartID).SheetNumber) + 1
         Dim path As String = SettingsFolder & "\Temp\Sheet_" & sheetNum & ".bmp"
-        Dim bmpFile As New Bitmap(path)
+        Dim bmpFile As New Bitmap(New IO.MemoryStream(IO.File.ReadAllBytes(path)))
         Dim graphic As Graphics
         graphic = Graphics.FromImage(bitmap)
         Dim scaleSheet As Double = bmpFile.Size.Width / (Material(key).Sheets(0)._SizeX)
@@ -1030,7 +1032,7 @@ Public Class clsLabels
                 ' Uses the same fitting as WAddSheet, with the part's rectangle marked on the
                 ' sheet. Its top edge is the sheet height minus Start_Y and the part length.
                 Case Is = "AddSheet"
-                    bmpFile = New Bitmap(path)
+                    bmpFile = New Bitmap(New IO.MemoryStream(IO.File.ReadAllBytes(path)))
                     Dim grp As Graphics = Graphics.FromImage(bmpFile)
                     Dim thisX As Single, thisY As Single, thisW As Single, thisH As Single
                     thisX = newLabelF.lstLabelPos(i)._X_pos
@@ -1094,7 +1096,7 @@ Public Class clsLabels
                     ' leaves the spot blank, and the image is stretched to _XL by _YL.
                     Dim path1 As String = SettingsFolder & "\LabelTemplates\" & newLabelF.lstLabelPos(i)._Discription
                     If IO.File.Exists(path1) Then
-                        Dim logoBitmap As New Bitmap(path1)
+                        Dim logoBitmap As New Bitmap(New IO.MemoryStream(IO.File.ReadAllBytes(path1)))
                         graphic.DrawImage(logoBitmap, newLabelF.lstLabelPos(i)._X_pos, newLabelF.lstLabelPos(i)._Y_pos, newLabelF.lstLabelPos(i)._XL, newLabelF.lstLabelPos(i)._YL)
                     End If
             End Select

@@ -1,10 +1,12 @@
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-    ' Labels: their work belongs to issue 8.
-
+    ''' <summary>
+    ''' File > Print Labels: the label-stock dialog for the job in Material. It is the default
+    ''' instance, as clsLabels reads its barcode choice from there.
+    ''' </summary>
     Public Sub PrintLabels()
-        Throw New NotImplementedException("issue #8")
+        frmPrintLabels.ShowDialog(Me)
     End Sub
 
 End Class

@@ -132,8 +132,8 @@ Partial Public Class frmMain
                 ' parts file.
                 Dim LabelFilePath As String = folder & "\" & SavePartList.lstParts(a).PartInfo.LabelName & ".bmp"
                 Dim bmp As Bitmap
-                ' A Bitmap made from a file keeps that file locked while the bitmap is alive.
-                bmp = New Bitmap(LabelFilePath)
+                ' Read as bytes through the file system, which takes the "\" in the path.
+                bmp = New Bitmap(New IO.MemoryStream(IO.File.ReadAllBytes(LabelFilePath)))
                 SavePartList.lstParts(a).PartInfo.lblImage = bmp
             Catch ex As Exception
             End Try

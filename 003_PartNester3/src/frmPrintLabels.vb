@@ -114,9 +114,9 @@ Public Class frmPrintLabels
 
                     Dim p As New clsParts
                     p = frmMain.Material(MyMaterial).Parts.Item(Part)
-                    ' A part is labelled for sheet s of material x only when its SheetNumber
-                    ' equals s + x. For example, material 1, sheet 0 matches SheetNumber 1.
-                    If p.SheetNumber = s + x Then
+                    ' Sheet numbers run on across the materials, so sheet s of material x is
+                    ' s plus the sheets of the materials before it.
+                    If p.SheetNumber = s + frmMain.Material.Values.Take(x).Sum(Function(m) m.Sheets.Count) Then
                         ' The font sizes come from the text boxes, but the face is always Arial.
                         ' The font name and style combos are not read here.
                         MyFont = New Font("Arial", LabelFontSize, FontStyle.Bold)
