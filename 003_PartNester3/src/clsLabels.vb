@@ -563,13 +563,13 @@ Public Class clsLabels
                                                              ' CreateLabel indexes Parts with it. Parts with the
                                                              ' same LabelName write to the same file, and the
                                                              ' later one replaces the earlier.
-                                                             CreateLabel(IO.Path.Combine(FileName, valMaterial(key).Parts(i).LabelName), i, valMaterial, newLableFile, key, PostedFileName)
+                                                             CreateLabel(FileName & IO.Path.DirectorySeparatorChar & valMaterial(key).Parts(i).LabelName, i, valMaterial, newLableFile, key, PostedFileName)
                                                              part = part + 1
                                                          Next
                                                      End If
                                                      If valMaterial(valMaterial.Keys(c)).Waste.Count > 0 Then
                                                          For w = 0 To valMaterial(valMaterial.Keys(c)).Waste.Count - 1
-                                                             CreateWasteLabel(IO.Path.Combine(FileName, valMaterial(key).Waste(w).Name), w, valMaterial, newLableFile, key)
+                                                             CreateWasteLabel(FileName & IO.Path.DirectorySeparatorChar & valMaterial(key).Waste(w).Name, w, valMaterial, newLableFile, key)
                                                          Next
                                                      End If
                                                      MainForm.Invoke(New frmMain.UpdateUIDelegate1(AddressOf MainForm.ThreadProgress), c)
@@ -578,7 +578,7 @@ Public Class clsLabels
                                                  ' overwrites any earlier _PartsInfo.xml in the
                                                  ' output folder.
                                                  System.IO.File.Copy(SettingsFolder & "\Temp\_PartsInfo.xml", FileName & "\_PartsInfo.xml", True)
-                                                 MainForm.Invoke(New frmMain.UpdateUIDelegate(AddressOf MainForm.ThreadCompleted), IO.Path.Combine(FileName, "_PartsInfo.xml"))
+                                                 MainForm.Invoke(New frmMain.UpdateUIDelegate(AddressOf MainForm.ThreadCompleted), FileName & IO.Path.DirectorySeparatorChar & "_PartsInfo.xml")
                                              End Sub)
         ' The apartment state must be set before Start; it cannot be changed once the thread runs.
         thread.SetApartmentState(Threading.ApartmentState.STA)
