@@ -577,7 +577,7 @@ Public Class clsLabels
                                                  ' Runs only after every material is done; the copy
                                                  ' overwrites any earlier _PartsInfo.xml in the
                                                  ' output folder.
-                                                 System.IO.File.Copy(SettingsFolder & "\Temp\_PartsInfo.xml", FileName & "\_PartsInfo.xml", True)
+                                                 System.IO.File.Copy(SettingsFolder & "\temp\_PartsInfo.xml", FileName & "\_PartsInfo.xml", True)
                                                  MainForm.Invoke(New frmMain.UpdateUIDelegate(AddressOf MainForm.ThreadCompleted), FileName & IO.Path.DirectorySeparatorChar & "_PartsInfo.xml")
                                              End Sub)
         ' The apartment state must be set before Start; it cannot be changed once the thread runs.
@@ -587,7 +587,7 @@ Public Class clsLabels
     End Function
     ''' <summary>
     ''' Renders one offcut label from the template items and saves it as FileName plus the extension
-    ''' for LabelType. PartID is the index into Material(key).Waste. Temp\Sheet_N.bmp must exist,
+    ''' for LabelType. PartID is the index into Material(key).Waste. temp\Sheet_N.bmp must exist,
     ''' where N is the sheet number plus 1, so sheet 0 reads Sheet_1.bmp; New Bitmap throws if it is
     ''' missing.
     ''' </summary>
@@ -597,7 +597,7 @@ Public Class clsLabels
         Dim bitmap As Image
         bitmap = New Bitmap(labelX, labelY)
         Dim sheetNum As Integer = Val(Material(key).Waste(PartID).sheetNumber) + 1
-        Dim path As String = SettingsFolder & "\Temp\Sheet_" & sheetNum & ".bmp"
+        Dim path As String = SettingsFolder & "\temp\Sheet_" & sheetNum & ".bmp"
         Dim bmpFile As New Bitmap(New IO.MemoryStream(IO.File.ReadAllBytes(path)))
         Dim graphic As Graphics
         graphic = Graphics.FromImage(bitmap)
@@ -738,7 +738,7 @@ Public Class clsLabels
         Dim bitmap As Image
         bitmap = New Bitmap(labelX, labelY)
         Dim sheetNum As Integer = Val(Material(key).Parts(PartID).SheetNumber) + 1
-        Dim path As String = SettingsFolder & "\Temp\Sheet_" & sheetNum & ".bmp"
+        Dim path As String = SettingsFolder & "\temp\Sheet_" & sheetNum & ".bmp"
         Dim bmpFile As New Bitmap(New IO.MemoryStream(IO.File.ReadAllBytes(path)))
         Dim graphic As Graphics
         graphic = Graphics.FromImage(bitmap)
