@@ -20,8 +20,9 @@ namespace EWDRAWLib
     {
         Drawing dwg = new Drawing();
         readonly List<int> selection = new List<int>();
-        readonly Stack<Drawing> undo = new Stack<Drawing>();
-        readonly Stack<Drawing> redo = new Stack<Drawing>();
+        readonly List<Drawing> undo = new List<Drawing>();   // the last UndoDepth drawings, newest last
+        readonly List<Drawing> redo = new List<Drawing>();
+        const int UndoDepth = 20;
         readonly List<_DAdrawEvents> sinks = new List<_DAdrawEvents>();
         readonly List<P3> buffer3D = new List<P3>();
         int selectionColor = 255;
@@ -40,8 +41,16 @@ namespace EWDRAWLib
 
         void Remember()
         {
-            undo.Push(dwg.Clone());
+            undo.Add(dwg.Clone());
+            if (undo.Count > UndoDepth) undo.RemoveAt(0);
             redo.Clear();
+        }
+
+        static Drawing Pop(List<Drawing> list)
+        {
+            var d = list[list.Count - 1];
+            list.RemoveAt(list.Count - 1);
+            return d;
         }
 
         Ent Find(int ent) { return dwg.Find(ent); }
@@ -154,8 +163,8 @@ namespace EWDRAWLib
         public void Undo()
         {
             if (undo.Count == 0) return;
-            redo.Push(dwg);
-            dwg = undo.Pop();
+            redo.Add(dwg);
+            dwg = Pop(undo);
             selection.RemoveAll(id => dwg.Find(id) == null);
             Invalidate();
         }
@@ -163,8 +172,8 @@ namespace EWDRAWLib
         public void Redo()
         {
             if (redo.Count == 0) return;
-            undo.Push(dwg);
-            dwg = redo.Pop();
+            undo.Add(dwg);
+            dwg = Pop(redo);
             selection.RemoveAll(id => dwg.Find(id) == null);
             Invalidate();
         }
