@@ -556,7 +556,9 @@ Public Class frmdrwDrawing
             EntID = test3.GetSelectEnt(n)
             Dim check As Object
 
-            stretched = test3.Stretch(EntID, New Object() {0, 0, 0}, New Object() {3, 3, 0}, New Object() {3, 3, 0}, New Object() {4, 4, 0})
+            ' The typed X and Y are the new size: the right half, then the top half moves out to it.
+            stretched = test3.Stretch(EntID, New Object() {test2.MidX, test2.miny, 0}, New Object() {test2.maxx, test2.maxy, 0}, New Object() {test2.maxx, 0, 0}, New Object() {test2.minx + x, 0, 0})
+            stretched = test3.Stretch(EntID, New Object() {test2.minx - x, test2.MidY, 0}, New Object() {test2.maxx + x, test2.maxy, 0}, New Object() {0, test2.maxy, 0}, New Object() {0, test2.miny + y, 0})
             test3.RedisplayEntity(EntID)
             test3.AddOrRemoveSelect(EntID)
 
