@@ -207,6 +207,13 @@ namespace AxEWDRAWLib
             return standIn ? PlainControl.PreProcessMessage(this, ref msg) : base.PreProcessMessage(ref msg);
         }
 
+        // AxHost's own (Mono) hands every message to DefWndProc, so a moved or resized window never
+        // updates the control's bounds: docking in a form would leave it at its default size.
+        protected override void WndProc(ref Message m)
+        {
+            if (standIn) PlainControl.WndProc(this, ref m); else base.WndProc(ref m);
+        }
+
         /// <summary>
         /// Calls of System.Windows.Forms.Control's own members, made past every override (a
         /// DynamicMethod that calls the member non-virtually).
@@ -222,6 +229,8 @@ namespace AxEWDRAWLib
             internal static readonly Func<Control, char, bool> IsInputChar = Make<Func<Control, char, bool>>("IsInputChar", typeof(char));
             internal static readonly Func<Control, char, bool> ProcessMnemonic = Make<Func<Control, char, bool>>("ProcessMnemonic", typeof(char));
             internal static readonly PreProcessCall PreProcessMessage = Make<PreProcessCall>("PreProcessMessage", typeof(Message).MakeByRefType());
+            internal delegate void WndProcCall(Control control, ref Message m);
+            internal static readonly WndProcCall WndProc = Make<WndProcCall>("WndProc", typeof(Message).MakeByRefType());
 
             private static T Make<T>(string name, params Type[] args) where T : class
             {
