@@ -82,9 +82,11 @@ Partial Public Class frmMain
     Private Sub SeedSettings()
         Dim SeedFolder As String = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(frmMain).Assembly.Location), "Seed")
         If IO.Directory.Exists(SeedFolder) Then
-            For Each SeedFile As String In IO.Directory.GetFiles(SeedFolder)
-                If Not IO.File.Exists(SettingsFolder & "\" & IO.Path.GetFileName(SeedFile)) Then
-                    IO.File.Copy(SeedFile, SettingsFolder & "\" & IO.Path.GetFileName(SeedFile))
+            For Each SeedFile As String In IO.Directory.GetFiles(SeedFolder, "*", IO.SearchOption.AllDirectories)
+                Dim Target As String = SettingsFolder & "\" & SeedFile.Substring(SeedFolder.Length + 1)
+                If Not IO.File.Exists(Target) Then
+                    IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(Target))
+                    IO.File.Copy(SeedFile, Target)
                 End If
             Next
         End If

@@ -40,7 +40,7 @@ Partial Public Class frmToolPath
             ' On first use, Default.dat is made from layertools.dfl and the file list is read
             ' again so the copy is included. The new Default is then selected instead of the saved
             ' machine.
-            If Not folders.Contains(PostFolder & "\MachineSettings\Default.dat") Then
+            If Not IO.File.Exists(PostFolder & "\MachineSettings\Default.dat") Then
                 Console.WriteLine("Default")
                 System.IO.File.Copy(SettingsFolder & "\layertools.dfl", PostFolder & "\MachineSettings\Default.dat")
                 defaultset = True
