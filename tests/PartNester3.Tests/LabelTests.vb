@@ -1,0 +1,199 @@
+Imports PartNester3
+Imports ZXing
+
+''' <summary>
+''' Labels (issue 8): printing them on label stock, the label files a post asks for, and the label
+''' designer, each through the form or call the program joins them by. clsLabels keeps the stock
+''' list, the label templates and the temp pictures in Application.CommonAppDataPath (its own
+''' field, not SettingsFolder), so those tests put their files there and take them away again.
+''' </summary>
+Public Class LabelTests
+
+    <Fact>
+    Public Shared Sub PrintLabels_PreviewsEveryNestedPartWithAReadableBarcode_SaveAddsAStock()
+        If Outside(AddressOf PrintLabels_PreviewsEveryNestedPartWithAReadableBarcode_SaveAddsAStock) Then Exit Sub
+        NewSettings()
+        Dim stockFile As String = Path.Combine(Application.CommonAppDataPath, "Labellist.txt")
+        Dim kept As Byte() = If(File.Exists(stockFile), File.ReadAllBytes(stockFile), Nothing)
+        Try
+            ' The stock list the program ships (4 x 2 labels, QR barcode).
+            File.Copy(Path.Combine(Path.GetDirectoryName(GetType(frmMain).Assembly.Location), "Seed", "Labellist.txt"), stockFile, True)
+            Dim frm = StartMain()
+            ' Maple nested on sheets 0 and 1, Birch on sheet 2: sheet numbers run on across materials.
+            Dim maple As New clsMaterial With {._Name = "Maple"}
+            maple.Sheets.Add(New clsSheets With {._SizeX = 96, ._SizeY = 48})
+            maple.Sheets.Add(New clsSheets With {._SizeX = 96, ._SizeY = 48})
+            maple.Parts.Add(New clsParts With {.CadNumber = 7, .File_Name = "/parts/side_1.dxf", .Part_Name = "Side", .Width = 12, .Length = 30, .SheetNumber = 0, .DidFit = True})
+            maple.Parts.Add(New clsParts With {.CadNumber = 8, .File_Name = "/parts/top_1.dxf", .Part_Name = "Top", .Width = 12, .Length = 30, .SheetNumber = 1, .DidFit = True})
+            Dim birch As New clsMaterial With {._Name = "Birch"}
+            birch.Sheets.Add(New clsSheets With {._SizeX = 96, ._SizeY = 48})
+            birch.Parts.Add(New clsParts With {.CadNumber = 9, .File_Name = "/parts/door_2.dxf", .Part_Name = "Door", .Width = 15, .Length = 28, .SheetNumber = 2, .DidFit = True})
+            frm.Material.Add("Maple", maple)
+            frm.Material.Add("Birch", birch)
+
+            Dim read As New List(Of Result)
+            Answer(Function(f) f.GetType.Name = "DialogForm" And f.Text = "Print", Sub(f) AllControls(f).OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick())
+            Answer(Function(f) TypeOf f Is PrintPreviewDialog,
+                   Sub(f)
+                       ' The previewed document drawn again into page pictures, and read.
+                       Dim doc = CType(f, PrintPreviewDialog).Document
+                       Dim pages As New Printing.PreviewPrintController
+                       doc.PrintController = pages
+                       doc.Print()
+                       For Each page In pages.GetPreviewPageInfo()
+                           read.AddRange(New BarcodeReader With {.Options = New Common.DecodingOptions With {.TryHarder = True}}.DecodeMultiple(CType(page.Image, Bitmap)))
+                       Next
+                       f.Close()
+                   End Sub)
+            Answer(Function(f) TypeOf f Is frmPrintLabels,
+                   Sub(f)
+                       Dim dlg = CType(f, frmPrintLabels)
+                       dlg.cbolblName.SelectedIndex = 0
+                       dlg.Button1.PerformClick()
+                       dlg.cbolblName.Text = "4 x 2 copy"
+                       dlg.btnSavelbl.PerformClick()
+                       dlg.Close()
+                   End Sub)
+            MenuItem(frm, "&File", "Print Labels").PerformClick()
+
+            ' One label per part, its barcode the CAD number and file name (upper case), as QR.
+            Assert.Equal({"7|SIDE_1", "8|TOP_1", "9|DOOR_2"}, read.Select(Function(r) r.Text).OrderBy(Function(t) t).ToArray)
+            Assert.All(read, Sub(r) Assert.Equal(BarcodeFormat.QR_CODE, r.BarcodeFormat))
+            Dim stocks = File.ReadAllLines(stockFile)
+            Assert.Equal(2, stocks.Length)
+            Assert.StartsWith("4 x 2 copy|0.5|0.18|4.14|2|4|2|2|5|", stocks(1))
+        Finally
+            If kept Is Nothing Then File.Delete(stockFile) Else File.WriteAllBytes(stockFile, kept)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Shared Sub LabelFiles_PerPartAndWastePiece_GatheredIntoThePartsInfoLabelFile()
+        If Outside(AddressOf LabelFiles_PerPartAndWastePiece_GatheredIntoThePartsInfoLabelFile) Then Exit Sub
+        NewSettings()
+        Dim data As String = Application.CommonAppDataPath
+        Dim made = {data & "/temp/Sheet_1.bmp", data & "/temp/_PartsInfo.XML", data & "/LabelTemplates/LabelTest.xml"}
+        Try
+            Dim frm = StartMain()
+            Dim maple As New clsMaterial With {._Name = "Maple", ._Thicknes = 0.75}
+            maple.Sheets.Add(New clsSheets With {._SizeX = 96, ._SizeY = 48})
+            maple.Parts.Add(New clsParts With {.CadNumber = 7, .File_Name = "/parts/side_1.dxf", .Part_Name = "Side", .Width = 12, .Length = 30, .SheetNumber = 0, .DidFit = True, .LabelName = "lbl_7"})
+            maple.Waste.Add(New clsWaste With {.sheetNumber = 0, .WasteStart = New CalneLix.XYZ With {.X = 20, .Y = 0.25}, .WasteEnd = New CalneLix.XYZ With {.X = 95.75, .Y = 47.75}})
+            frm.Material.Add("Maple", maple)
+            ' What the posting leaves for the labels: the sheet picture and the parts list in temp,
+            ' and the post's label template.
+            Directory.CreateDirectory(data & "/temp")
+            Directory.CreateDirectory(data & "/LabelTemplates")
+            Using sheet As New Bitmap(1920, 960), fs As New FileStream(made(0), FileMode.Create)
+                sheet.Save(fs, Imaging.ImageFormat.Bmp)
+            End Using
+            Dim parts As New clsPartsXML
+            frm.saveXMLNew("Maple", parts, 0)
+            Using fs As New FileStream(made(1), FileMode.Create)
+                Call New Xml.Serialization.XmlSerializer(GetType(clsPartsXML)).Serialize(fs, parts)
+            End Using
+            Dim template As New clsLabelSet With {.labeSize = New Point(400, 200), .LabelType = "Bmp", .BandingFH = "10"}
+            template.lstLabelPos.Add(New clsLabelPos With {._info = "Part_Name", ._fontName = "Arial", ._fontSize = 14, ._X_pos = 10, ._Y_pos = 10})
+            template.lstLabelPos.Add(New clsLabelPos With {._info = "AddBarCode", ._Discription = "Part_Name/SheetNumber", ._X_pos = 220, ._Y_pos = 20, ._XL = 160, ._YL = 160})
+            template.lstLabelPos.Add(New clsLabelPos With {._info = "WasteLength", ._fontName = "Arial", ._fontSize = 14, ._X_pos = 10, ._Y_pos = 10})
+            Using fs As New FileStream(made(2), FileMode.Create)
+                Call New Xml.Serialization.XmlSerializer(GetType(clsLabelSet)).Serialize(fs, template)
+            End Using
+            frm.frmToolPathPane.LabelFile = "LabelTest"
+
+            ' A post script asks for Bmp labels in a folder.
+            Dim folder As String = Path.Combine(Path.GetTempPath(), "pn3lbl_" & Guid.NewGuid.ToString("N"))
+            Call New clsScriptCNC().PrintLabels(folder, "", 2, "", "Bmp")
+            Dim labelFile As String = folder & "/_PartsInfo_PartsInfo.pnlbl"
+            Dim sw = Stopwatch.StartNew
+            While Not File.Exists(labelFile) And sw.ElapsedMilliseconds < 20000
+                Pump()
+            End While
+
+            ' The part's label (its barcode, read where the template puts it) and the waste
+            ' piece's (unnamed: ".bmp").
+            Using label As New Bitmap(folder & "/lbl_7.bmp"), box = label.Clone(New Rectangle(210, 10, 180, 180), label.PixelFormat)
+                Assert.Equal(New Size(400, 200), label.Size)
+                Dim code = New BarcodeReader With {.Options = New Common.DecodingOptions With {.TryHarder = True}}.Decode(box)
+                Assert.Equal("Side/0", code.Text)
+                Assert.Equal(BarcodeFormat.DATA_MATRIX, code.BarcodeFormat)
+            End Using
+            Assert.True(File.Exists(folder & "/.bmp"))
+            ' The label file: the parts list with each part's label picture.
+            Dim gathered As clsPartsXML
+            Using fs As New FileStream(labelFile, FileMode.Open)
+                gathered = New Xml.Serialization.XmlSerializer(GetType(clsPartsXML)).Deserialize(fs)
+            End Using
+            Assert.Equal("Side", gathered.lstParts.Single.PartInfo.Part_Name)
+            Assert.Equal(New Size(400, 200), gathered.lstParts.Single.PartInfo.lblImage.Size)
+        Finally
+            For Each f In made
+                File.Delete(f)
+            Next
+        End Try
+    End Sub
+
+    <Fact>
+    Public Shared Sub Designer_PlacesAndMovesFields_SavesAndOpensTheTemplate()
+        If Outside(AddressOf Designer_PlacesAndMovesFields_SavesAndOpensTheTemplate) Then Exit Sub
+        Dim dir = NewSettings()
+        Dim reopened As New List(Of clsLabelInfoButton)
+        Dim labelSize As Size
+        Dim cleared As Boolean
+        Dim designed = Answer(Function(f) TypeOf f Is frmlblDesiner,
+                              Sub(f)
+                                  Dim dlg = CType(f, frmlblDesiner)
+                                  dlg.cboTemplate.Text = "Shelf"
+                                  dlg.txtLabelX.Text = "300"
+                                  dlg.txtLabelY.Text = "150"
+                                  dlg.cboLabelType.SelectedItem = "Png"
+                                  dlg.cboInfo.SelectedItem = "Part_Name"
+                                  dlg.txtFontSize.Text = "16"
+                                  dlg.btnAdd.PerformClick()
+                                  dlg.cboInfo.SelectedItem = "AddBarCode"
+                                  dlg.txtDiscription.Text = "Part_Name|PartID"
+                                  dlg.txtX.Text = "10" : dlg.txtY.Text = "40" : dlg.txtXL.Text = "100" : dlg.txtYL.Text = "100"
+                                  dlg.btnAdd.PerformClick()
+                                  ' The barcode dragged 50 right and 20 down.
+                                  Dim code = dlg.pnlLabel.Controls.OfType(Of clsLabelInfoButton).Last
+                                  Mouse(code, "OnMouseDown", 5, 5, MouseButtons.Left)
+                                  Mouse(code, "OnMouseMove", 55, 25, MouseButtons.Left)
+                                  Mouse(code, "OnMouseUp", 55, 25, MouseButtons.Left)
+                                  dlg.btnSave.PerformClick()
+                                  dlg.btnNew.PerformClick()
+                                  cleared = dlg.pnlLabel.Controls.Count = 0
+                                  dlg.cboTemplate.SelectedItem = "Shelf"
+                                  reopened.AddRange(dlg.pnlLabel.Controls.OfType(Of clsLabelInfoButton))
+                                  labelSize = dlg.pnlLabel.Size
+                                  dlg.Close()
+                              End Sub)
+        ' frmPost's Label Designer button.
+        Dim post As New frmPost
+        post.Show()
+        post.btnlblDesigner.PerformClick()
+        Assert.True(designed())
+        Assert.True(cleared)
+        Assert.Equal(New Size(300, 150), labelSize)
+        Assert.Equal({"Part_Name", "AddBarCode"}, reopened.Select(Function(b) b.lbl_Info).ToArray)
+        Assert.Equal(New Point(60, 60), New Point(reopened(1).lbl_X_Pos, reopened(1).lbl_Y_Pos))
+        Assert.Equal(New Point(60, 60), reopened(1).Location)
+        ' The template as the label run reads it.
+        Dim template As clsLabelSet
+        Using fs As New FileStream(dir & "/LabelTemplates/Shelf.xml", FileMode.Open)
+            template = New Xml.Serialization.XmlSerializer(GetType(clsLabelSet)).Deserialize(fs)
+        End Using
+        Assert.Equal(New Point(300, 150), template.labeSize)
+        Assert.Equal("Png", template.LabelType)
+        Assert.Equal(16, template.lstLabelPos(0)._fontSize)
+        Assert.Equal("Part_Name|PartID", template.lstLabelPos(1)._Discription)
+        Assert.Equal({60.0F, 60.0F, 100.0F, 100.0F}, {template.lstLabelPos(1)._X_pos, template.lstLabelPos(1)._Y_pos, template.lstLabelPos(1)._XL, template.lstLabelPos(1)._YL})
+    End Sub
+
+    ''' <summary>
+    ''' A mouse event raised on a control, as the mouse would.
+    ''' </summary>
+    Private Shared Sub Mouse(ByVal c As Control, ByVal raise As String, ByVal x As Integer, ByVal y As Integer, ByVal button As MouseButtons)
+        GetType(Control).GetMethod(raise, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {New MouseEventArgs(button, 1, x, y, 0)})
+    End Sub
+
+End Class
