@@ -31,6 +31,17 @@ Module MainHelper
         Catch ex As Exception
             ' xunit's assertion exceptions can't cross the domain; their text can.
             Throw New Exception(ex.ToString)
+        Finally
+            ' Forms left open would be finalized when the domain unloads, and Mono's Form finalizer
+            ' lays out a form that owns others, with its fonts already gone: the runner stops. The
+            ' main form goes last, as the others' Disposed handlers reach its panes; what they
+            ' throw here is no part of the test.
+            For Each f As Form In Application.OpenForms.Cast(Of Form).OrderBy(Function(o) TypeOf o Is frmMain).ToList
+                Try
+                    f.Dispose()
+                Catch
+                End Try
+            Next
         End Try
     End Sub
 
