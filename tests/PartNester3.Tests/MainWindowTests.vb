@@ -30,6 +30,31 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Shared Sub FirstStart_GettingStartedSetsTheShippedMachinesPostAndTools()
+        If Outside(AddressOf FirstStart_GettingStartedSetsTheShippedMachinesPostAndTools) Then Exit Sub
+        Dim dir = NewSettings()
+        ' Nothing shipped has been copied yet: a first start.
+        File.Delete(dir & "\layertools.dfl")
+        Dim answered = Answer(Function(f) TypeOf f Is frmFirstRun,
+                              Sub(f)
+                                  Dim dlg = CType(f, frmFirstRun)
+                                  dlg.lstPost.SelectedItem = "Generic"
+                                  dlg.txt25.Value = 4
+                                  dlg.btnApply.PerformClick()
+                              End Sub)
+        StartMain()
+        For i As Integer = 1 To 50
+            If answered() Then Exit For
+            Pump()
+        Next
+        Assert.True(answered())
+        Dim cut As New clsLayerTemp
+        cut.FromCSV(File.ReadAllLines(PostFolder & "\MachineSettings\Default.dat")(0))
+        Assert.Equal("Generic", cut.PostProcessor)
+        Assert.Equal(4.0, cut.ToolNumber)
+    End Sub
+
+    <Fact>
     Public Shared Sub MenuAndToolbar_ReachExecuteWithTheirId_HelpReportsAMissingPdf()
         If Outside(AddressOf MenuAndToolbar_ReachExecuteWithTheirId_HelpReportsAMissingPdf) Then Exit Sub
         NewSettings()
