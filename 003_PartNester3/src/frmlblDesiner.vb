@@ -153,7 +153,6 @@ Public Class frmlblDesiner
         fld.lbl_Discription = discription
         fld.lbl_XL = xl
         fld.LBL_YL = yl
-        fld.BorderStyle = BorderStyle.FixedSingle
         AddHandler fld.MouseDown, AddressOf Field_MouseDown
         AddHandler fld.MouseMove, AddressOf Field_MouseMove
         AddHandler fld.MouseUp, AddressOf Field_MouseUp
@@ -172,6 +171,8 @@ Public Class frmlblDesiner
         If fld.lbl_FontSize > 0 Then fld.Font = New Font(fld.lbl_FontName, fld.lbl_FontSize)
         fld.Location = New Point(fld.lbl_X_Pos, fld.lbl_Y_Pos)
         fld.AutoSize = Not (fld.lbl_XL > 0 And fld.LBL_YL > 0)
+        ' A text field is as big as its text; a border would leave its text no room here.
+        fld.BorderStyle = If(fld.AutoSize, BorderStyle.None, BorderStyle.FixedSingle)
         If Not fld.AutoSize Then fld.Size = New Size(fld.lbl_XL, fld.LBL_YL)
     End Sub
 
