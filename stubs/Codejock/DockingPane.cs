@@ -2,7 +2,8 @@
 // AxImp wrapper around it (AxXtremeDockingPane), which can't be had here (no ActiveX, no COM).
 // A plain WinForms stand-in with the members the main form calls: CreatePane makes a pane in a group
 // docked at the left of the holding form (one tab per pane below, the shown pane's caption with a
-// close button above). A shown pane raises AttachPaneEvent once (on the next message loop turn after
+// close button above). A hidden pane keeps its tab: clicking it shows the pane again and raises Action.
+// A shown pane raises AttachPaneEvent once (on the next message loop turn after
 // it is created or shown, or at RecalcLayout); setting the pane item's Handle to a form's handle puts
 // that form inside the pane. Closing a pane hides it and raises Action. Pane options and command
 // bars are accepted.
@@ -18,7 +19,7 @@ namespace XtremeDockingPane
     [Flags]
     public enum PaneOptions { xtpPaneNoFloatable = 1, xtpPaneNoHideable = 2 }
 
-    public enum DockingPaneAction { xtpPaneActionClosed = 1 }
+    public enum DockingPaneAction { xtpPaneActionClosed = 1, xtpPaneActionShown = 2 }
 
     public class Pane
     {
@@ -173,17 +174,18 @@ namespace AxXtremeDockingPane
         internal void Select(Pane pane)
         {
             selected = pane;
-            ShowPanes();
+            if (!pane.Hidden) { ShowPanes(); return; }
+            pane.Hidden = false;
+            Action?.Invoke(this, new _DDockingPaneEvents_ActionEvent(DockingPaneAction.xtpPaneActionShown));
         }
 
-        // One tab per shown pane; the selected one (else the first shown) fills the group, which hides
+        // One tab per pane; the selected one (else the first shown) fills the group, which hides
         // when no pane is shown.
         internal void ShowPanes()
         {
             if (selected == null || selected.Hidden) selected = panes.Find(p => !p.Hidden);
             foreach (var pane in panes)
             {
-                pane.Tab.Visible = !pane.Hidden;
                 pane.Tab.Checked = pane == selected;
                 pane.Page.Visible = pane == selected;
             }
