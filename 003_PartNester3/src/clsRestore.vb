@@ -42,7 +42,7 @@ Public Class clsRestore
                 End If
 
                 ' Extract the entry to its destination
-                If subFolder.Length > 0 Then
+                If entry.Name.Length > 0 Then
 
                     entry.ExtractToFile(entryFullPath, True)
 

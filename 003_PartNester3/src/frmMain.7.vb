@@ -69,7 +69,8 @@ Partial Public Class frmMain
             html.AppendLine("<h2>" & Net.WebUtility.HtmlEncode(caption) & "</h2>")
             Dim bmpFile As String = filePrefix & (i + 1) & ".bmp"
             If File.Exists(bmpFile) Then
-                Using bmp As New Bitmap(bmpFile), ms As New MemoryStream
+                ' Read as bytes: Mono's GDI+ takes no '\' paths.
+                Using bytes As New MemoryStream(File.ReadAllBytes(bmpFile)), bmp As New Bitmap(bytes), ms As New MemoryStream
                     bmp.Save(ms, Imaging.ImageFormat.Png)
                     html.AppendLine("<p><img style=""max-width:100%;border:1px solid #888"" src=""data:image/png;base64," & Convert.ToBase64String(ms.ToArray) & """></p>")
                 End Using

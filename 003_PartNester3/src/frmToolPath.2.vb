@@ -508,10 +508,8 @@ Partial Public Class frmToolPath
         writer.WriteAttributeString("ProductionName", "notNeeded")
         writer.WriteAttributeString("OrderDescription", "notNeeded")
         writer.WriteAttributeString("ContractNo", "notNeeded")
-        writer.WriteAttributeString("Dealer", "notNeeded")
 
         ' Now is written as text in the current culture's date format.
-        writer.WriteAttributeString("Dealer", Now)
         writer.WriteAttributeString("DeliveryDate", Now)
         writer.WriteAttributeString("Customer", "NotNeeded")
         writer.WriteAttributeString("Contact", "NotNeeded")

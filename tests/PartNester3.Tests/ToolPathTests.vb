@@ -1,0 +1,334 @@
+Imports PartNester3
+
+''' <summary>
+''' Tool paths, G-code posting, the post editor, drill banks, post scripts, the surface file and
+''' the settings backup (issue 7), each through the pane, button or form the program joins it to.
+''' </summary>
+Public Class ToolPathTests
+
+    ''' <summary>Layer Cut: 1/4 tool, 0.75 a pass, 0.01 added to depth, outside, Generic post, tool 1.</summary>
+    Private Const CutTemplate As String = "Cut|0.25|0.75|0.5|0|1|Generic|0|1|18000|200|50|0.01|1/4 End Mill|0|0|0|-1|0|0|0"
+
+    Private Shared ReadOnly Property SeedPost As String
+        Get
+            Return Path.Combine(Path.GetDirectoryName(GetType(frmMain).Assembly.Location), "Seed", "post", "Generic.pos")
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The program started on settings that hold the shipped post and the machine Default with
+    ''' these templates, and one nested 96 x 48 sheet of material key (MDF, 0.75 thick) holding part
+    ''' 1, a 10 x 20 outline at (1, 1) on layer Cut, listed and ticked in the tool path pane.
+    ''' </summary>
+    Private Shared Function StartWithSheet(ByVal key As String, ByVal ParamArray templates() As String) As frmMain
+        Dim dir As String = NewSettings()
+        Directory.CreateDirectory(dir & "\post")
+        Directory.CreateDirectory(dir & "\MachineSettings")
+        File.Copy(SeedPost, dir & "\post\Generic.pos")
+        File.WriteAllLines(dir & "\MachineSettings\Default.dat", templates)
+        XMLWriteSettings("Machine", "LayerTools", "Default", dir & "\MachineSettings.xml")
+        Dim frm = StartMain()
+        Dim mat As New clsMaterial With {._Name = "MDF", ._Thicknes = 0.75}
+        Dim sheet As New clsSheets With {._SizeX = 96, ._SizeY = 48, ._Key = key}
+        mat.Sheets.Add(sheet)
+        mat.Parts.Add(New clsParts With {.Part_Name = "Side", .CadNumber = 1, .SheetNumber = 0, .DidFit = True, .Width = 10, .Length = 20, .Start_X = 1, .Start_Y = 1})
+        frm.Material.Add(key, mat)
+        frm.CadKey.Add(sheet)
+        Dim cad = frm.Cad2(0)
+        cad.SetCurLayer("Cut")
+        For Each p In {New PointF(1, 1), New PointF(11, 1), New PointF(11, 21), New PointF(1, 21)}
+            cad.AddOne3DVertex(p.X, p.Y, 0)
+        Next
+        cad.SetEntityUserData(cad.PolyLine3D(True), "1")
+        cad.Clear3DPtBuf()
+        frm.frmToolPathPane.cboLayers.Items.Add("Cut", True)
+        Return frm
+    End Function
+
+    ''' <summary>Posts through the pane's save entry with a file name, as the command line does.</summary>
+    Private Shared Function Post(ByVal frm As frmMain, ByVal name As String) As String
+        Dim dir As String = Path.Combine(SettingsFolder, "out")
+        Directory.CreateDirectory(dir)
+        frm.frmToolPathPane.CalulateSave = True
+        frm.frmToolPathPane.cmdSaveToolPaths2(dir & "/" & name & ".nc")
+        Return dir
+    End Function
+
+    ''' <summary>The X, Y of every G1 move of a G-code text.</summary>
+    Private Shared Function CutPoints(ByVal gcode As String) As List(Of PointF)
+        Return Text.RegularExpressions.Regex.Matches(gcode, "G1 X(-?[\d.]+) Y(-?[\d.]+)").Cast(Of Text.RegularExpressions.Match).
+            Select(Function(m) New PointF(CSng(Val(m.Groups(1).Value)), CSng(Val(m.Groups(2).Value)))).ToList
+    End Function
+
+    ''' <summary>Answers the next file dialog with this path (Mono's dialog form, from a timer).</summary>
+    Private Shared Function AnswerFile(ByVal fileName As String) As Func(Of Boolean)
+        Return Answer(Function(f) f.GetType.Name = "DialogForm",
+                      Sub(f)
+                          AllControls(f).OfType(Of ComboBox).First(Function(c) c.GetType Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = fileName
+                          f.AcceptButton.PerformClick()
+                      End Sub)
+    End Function
+
+    <Fact>
+    Public Shared Sub Templates_SaveChecksValuesAndToolNumbers_UseForAll_NewMachine()
+        If Outside(AddressOf Templates_SaveChecksValuesAndToolNumbers_UseForAll_NewMachine) Then Exit Sub
+        Dim frm = StartWithSheet("MDF", CutTemplate)
+        Dim pane = frm.frmToolPathPane
+        Dim dat As String = PostFolder & "\MachineSettings\Default.dat"
+        ' Picking a layer shows its template.
+        pane.cboLayers.SelectedIndex = 0
+        Assert.Equal("0.25", pane.txtToolDiameter.Text)
+        Assert.Equal("Generic", pane.cboPost.Text)
+        pane.cboLayers.Items.Add("Groove", True)
+        pane.cboLayers.SelectedIndex = 1
+        pane.txtDepthPerPass.Text = "0"
+        Dim message = AnswerMessage()
+        pane.btnSaveTemplate.PerformClick()
+        Assert.Equal("Depth Per pass can not be 0 or less", message())
+        ' Tool 1 is the 1/4 tool of Cut: a 1/2 tool 1 is saved and shown as a clash.
+        pane.txtDepthPerPass.Text = "0.25"
+        pane.txtToolDiameter.Text = "0.5"
+        pane.txtStepOver.Text = "0.2"
+        message = AnswerMessage()
+        pane.btnSaveTemplate.PerformClick()
+        Assert.Contains("Tool number is already used", message())
+        Assert.StartsWith("Groove|0.5|0.25|0.2|", File.ReadAllLines(dat)(1))
+
+        File.Copy(SeedPost, PostFolder & "\post\Other.pos")
+        pane.loadPost()
+        pane.cboPost.SelectedItem = "Other"
+        pane.btnPostAll.PerformClick()
+        Assert.All(File.ReadAllLines(dat), Sub(l) Assert.Equal("Other", l.Split("|"c)(6)))
+
+        ' New machine: a copy of the machine in use, then chosen.
+        Dim asked = Answer(Function(f) f.Controls.OfType(Of TextBox).Any AndAlso f.AcceptButton IsNot Nothing,
+                           Sub(f)
+                               f.Controls.OfType(Of TextBox).First.Text = "Router2"
+                               f.AcceptButton.PerformClick()
+                           End Sub)
+        pane.btnNewMachine.PerformClick()
+        Assert.True(asked())
+        Assert.Equal(File.ReadAllText(dat), File.ReadAllText(PostFolder & "\MachineSettings\Router2.dat"))
+        Assert.Equal("Router2", XMLReadSetting("Machine", "LayerTools", "", SettingsFolder & "\MachineSettings.xml"))
+        File.WriteAllText(PostFolder & "\MachineSettings\Router2.dat", CutTemplate.Replace("Cut|0.25", "Cut|0.125"))
+        pane.cboLayerTools.SelectedItem = "Default"
+        pane.cboLayerTools.SelectedItem = "Router2"
+        Assert.Equal(0.125, pane.LayerTemps("Cut").ToolDiameter)
+    End Sub
+
+    <Fact>
+    Public Shared Sub FirstRun_SetsThePostOnEveryLayerAndToolNumbersByDiameter()
+        If Outside(AddressOf FirstRun_SetsThePostOnEveryLayerAndToolNumbersByDiameter) Then Exit Sub
+        StartWithSheet("MDF", "Cut|0.25|0.75|0.5|0|1||0|1|18000|200|50|0.01|1/4 End Mill|0|0|0|-1|0|0|0", "Small|0.125|0.5|0.1|1|1||0|1|18000|200|50|0|1/8|0|0|0|-1|0|0|0")
+        Dim run As New frmFirstRun
+        run.Show()
+        Dim message = AnswerMessage()
+        run.btnApply.PerformClick()
+        Assert.Equal("Please select a post", message())
+        run.lstPost.SelectedItem = "Generic"
+        run.txt25.Value = 4
+        run.txt125.Value = 7
+        run.btnApply.PerformClick()
+        Dim lines = File.ReadAllLines(PostFolder & "\MachineSettings\Default.dat")
+        Assert.Equal({"Generic", "Generic"}, lines.Select(Function(l) l.Split("|"c)(6)))
+        Assert.Equal({"4", "7"}, lines.Select(Function(l) l.Split("|"c)(8)))
+    End Sub
+
+    <Fact>
+    Public Shared Sub Calculate_PassesFollowTheOutlineOffsetByTheRadius_ClearRemovesThem()
+        If Outside(AddressOf Calculate_PassesFollowTheOutlineOffsetByTheRadius_ClearRemovesThem) Then Exit Sub
+        Dim frm = StartWithSheet("MDF", CutTemplate)
+        Dim pane = frm.frmToolPathPane
+        Dim cad = frm.Cad2(0)
+        pane.btnCalulateTP.PerformClick()
+        Dim paths = Enumerable.Range(1, cad.GetEntSize).Select(Function(i) cad.GetEntID(i)).Where(Function(id) cad.GetEntLayer(id) = "ToolPath_Cut").ToList
+        ' Two passes (0.75 a pass down to 0.75 + 0.01) around the outline, 0.125 outside it.
+        Assert.Equal(2, paths.Count)
+        Dim depths As New List(Of Double)
+        For Each id In paths
+            Dim x0, y0, z0, x1, y1, z1 As Double
+            cad.GetEntBoundingBox(id, x0, y0, z0, x1, y1, z1)
+            Assert.Equal({0.875, 0.875, 11.125, 21.125}, {x0, y0, x1, y1}.Select(Function(v) Math.Round(v, 4)))
+            Assert.Equal("1", cad.GetEntityUserData(id))
+            depths.Add(Math.Round(z0, 4))
+        Next
+        Assert.Equal({-0.75, -0.76}, depths)
+        Assert.True(File.Exists(SettingsFolder & "\temp\Sheet_1.bmp"))
+        Assert.True(File.Exists(SettingsFolder & "\temp\Sheet_.html"))
+
+        pane.btnLayerOrder.PerformClick()
+        Assert.False(Enumerable.Range(1, cad.GetEntSize).Any(Function(i) cad.GetEntLayer(cad.GetEntID(i)).StartsWith("ToolPath_")))
+        Assert.True(pane.ToolPathCleared)
+
+        pane.cboLayers.Items.Add("NoTemplate")
+        Dim message = AnswerMessage()
+        pane.btnCalulateTP.PerformClick()
+        Assert.Equal("One or more layeres does not have a template setup", message())
+    End Sub
+
+    <Fact>
+    Public Shared Sub SaveToolPaths_WritesTheChosenFileThroughThePost()
+        If Outside(AddressOf SaveToolPaths_WritesTheChosenFileThroughThePost) Then Exit Sub
+        Dim frm = StartWithSheet("MDF", CutTemplate)
+        File.WriteAllText(PostFolder & "\post\Generic.pos", File.ReadAllText(SeedPost).Replace("G90 G17 G20", "([TP_FILENAME] [Material_Z] [ToolsUsed] N[LineCount] N[LineCount])" & vbCrLf & "G90 G17 G20"))
+        XMLWriteSettings("ToolPath", "SheetImages", "True", "")
+        XMLWriteSettings("ToolPath", "DrillFile", "True", "")
+        Dim dir As String = Path.Combine(SettingsFolder, "out")
+        Directory.CreateDirectory(dir)
+        Dim chosen = AnswerFile(dir & "/job.nc")
+        frm.frmToolPathPane.cmdSaveToolPaths.PerformClick()
+        Assert.True(chosen())
+        ' FileName pattern Sheet_[sheetNo]_[FileName]_[Material], the post's extension.
+        Dim gcode As String = File.ReadAllText(dir & "\Sheet_1_job_MDF.nc")
+        Dim lines = gcode.Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
+        ' Placeholders: material and sizes, file name, tool list, line numbers, home, tool, speed,
+        ' feeds, safe Z (0.26 above the 0.75 top, the table being Z 0).
+        Assert.Equal("(MDF 96.0000 x 48.0000)", lines(0))
+        Assert.Equal("(job 0.7500 T1 1/4 End Mill N1 N2)", lines(1))
+        Assert.Contains("G0 Z1.5000", lines)
+        Assert.Contains("T1 M6", lines)
+        Assert.Contains("S18000 M3", lines)
+        Assert.Contains("(Cut - 1/4 End Mill)", lines)
+        Assert.Contains("G0 Z1.0100", lines)
+        Assert.Contains(lines, Function(l) l.StartsWith("G1 ") And l.EndsWith(" Z0.0000 F50"))
+        Assert.Contains(lines, Function(l) l.StartsWith("G1 ") And l.EndsWith(" Z-0.0100 F200"))
+        Assert.Equal("M30", lines.Last)
+        ' Every cut lies on the outline offset by the tool radius, all four corners reached.
+        Dim pts = CutPoints(gcode)
+        Assert.All(pts, Sub(p) Assert.True((p.X = 0.875F Or p.X = 11.125F) And p.Y >= 0.875F And p.Y <= 21.125F Or (p.Y = 0.875F Or p.Y = 21.125F) And p.X >= 0.875F And p.X <= 11.125F, p.ToString))
+        For Each corner In {New PointF(0.875, 0.875), New PointF(11.125, 0.875), New PointF(11.125, 21.125), New PointF(0.875, 21.125)}
+            Assert.Contains(corner, pts)
+        Next
+        Assert.Contains("data:image/png;base64,", File.ReadAllText(dir & "\job_Images.html"))
+        Assert.Contains("Name=""Side""", File.ReadAllText(dir & "\job_Drill.xml"))
+    End Sub
+
+    <Fact>
+    Public Shared Sub Posting_MetricPostScales_FileNamePatternAndSpecialCharacters()
+        If Outside(AddressOf Posting_MetricPostScales_FileNamePatternAndSpecialCharacters) Then Exit Sub
+        Dim frm = StartWithSheet("3/4"" MDF", CutTemplate.Replace("|Generic|", "|Metric|"))
+        File.WriteAllText(PostFolder & "\post\Metric.pos", File.ReadAllText(SeedPost).Replace("[IsMetric]" & vbCrLf & "False", "[IsMetric]" & vbCrLf & "True").Replace("[roundto]" & vbCrLf & "4", "[roundto]" & vbCrLf & "3"))
+        XMLWriteSettings("ToolPath", "FileName", "[Material]-[FileName]", "")
+        File.WriteAllLines(SettingsFolder & "\SpecialCharacters.txt", {" "})
+        XMLWriteSettings("ToolPath", "Offset_X", "1", "")
+        Dim dir = Post(frm, "job")
+        ' No [sheetNo] in the pattern: the sheet number leads; 3/4" becomes 3_4in, spaces go.
+        Dim gcode As String = File.ReadAllText(dir & "\13_4inMDF-job.nc")
+        ' Inches to a metric post: (x + Offset_X) * 25.4, rounded to the post's 3 places.
+        Dim pts = CutPoints(gcode)
+        Assert.Contains(New PointF(47.625, 22.225), pts)
+        Assert.Contains(New PointF(307.975, 536.575), pts)
+        Assert.Contains("G0 Z25.654", gcode)
+        Assert.Contains("(MDF 2438.400 x 1219.200)", gcode)
+    End Sub
+
+    <Fact>
+    Public Shared Sub Posting_OneFilePerTool_HeaderAndFooterOnce_ScriptPostRuns()
+        If Outside(AddressOf Posting_OneFilePerTool_HeaderAndFooterOnce_ScriptPostRuns) Then Exit Sub
+        Dim frm = StartWithSheet("MDF", CutTemplate)
+        XMLWriteSettings("ToolPath", "Single_File", "False", "")
+        ' A post naming a script: runScript is called at each event through the script stand-in.
+        File.WriteAllText(PostFolder & "\post\Generic.pos", File.ReadAllText(SeedPost).Replace("[Script]" & vbCrLf, "[Script]" & vbCrLf & "Events"))
+        File.WriteAllText(PostFolder & "\post\Events.vbs", "Sub ToolChange(t)" & vbCrLf & "ScriptCNC.AddToFile ""(tool "" & t & "")""" & vbCrLf & "End Sub")
+        Dim dir = Post(frm, "job")
+        Dim gcode As String = File.ReadAllText(dir & "\job[Sheet]1[Tool]1.nc")
+        Assert.StartsWith("(MDF 96.0000 x 48.0000)", gcode)
+        Assert.Equal(1, Text.RegularExpressions.Regex.Matches(gcode, "M30").Count)
+        Assert.Equal(1, Text.RegularExpressions.Regex.Matches(gcode, "T1 M6").Count)
+        ' Two passes of five moves: the plunge, three corners and the closing one.
+        Assert.Equal(10, CutPoints(gcode).Count)
+    End Sub
+
+    <Fact>
+    Public Shared Sub PostEditor_PlaceholderMenuEditSaveAndABadRoundto()
+        If Outside(AddressOf PostEditor_PlaceholderMenuEditSaveAndABadRoundto) Then Exit Sub
+        StartWithSheet("MDF", CutTemplate)
+        Dim editor = PartNester3.My.MyProject.Forms.frmPost
+        editor.Show()
+        editor.cboPostName.SelectedItem = "Generic"
+        Assert.Equal("nc", editor.txtFileExtension.Text)
+        editor.txtToolChange.Text = "M6 T"
+        editor.txtToolChange.SelectionStart = 4
+        editor.TB = editor.txtToolChange
+        editor.ContextMenuStrip1.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "[newT]").PerformClick()
+        editor.cboPostName.Text = "Edited"
+        editor.btnSave.PerformClick()
+        Dim saved As New clsPost
+        saved.LoadPostData("Edited")
+        Assert.Equal("M6 T[newT]", saved.ToolChange)
+        Assert.Equal("G0 Z[safeZ]", saved.BeginMoveBlock)
+        ' roundto must be a whole number; loading such a post throws as the code does.
+        File.WriteAllText(PostFolder & "\post\Bad.pos", File.ReadAllText(SeedPost).Replace("[roundto]" & vbCrLf & "4", "[roundto]" & vbCrLf & "four"))
+        Assert.Throws(Of InvalidCastException)(Sub() saved.LoadPostData("Bad"))
+    End Sub
+
+    <Fact>
+    Public Shared Sub DrillBankSetup_SavesABankThatDrillbankUses()
+        If Outside(AddressOf DrillBankSetup_SavesABankThatDrillbankUses) Then Exit Sub
+        Dim frm = StartWithSheet("MDF", CutTemplate, "Holes|0.197|0.5|0.1|4|1|Generic|0|2|18000|200|50|0|5mm|0|0|0|-1|0|0|0")
+        Dim editor = PartNester3.My.MyProject.Forms.frmPost
+        editor.Show()
+        Dim made = Answer(Function(f) TypeOf f Is frmDrillBankSetup,
+                          Sub(f)
+                              Dim bank = CType(f, frmDrillBankSetup)
+                              bank.btnSample.PerformClick()
+                              For Each row As DataGridViewRow In bank.dgvDrillsX.Rows
+                                  If Not row.IsNewRow Then row.Cells(4).Value = "X" & row.Index
+                              Next
+                              bank.cboBank.Text = "Bank5"
+                              bank.btnSave.PerformClick()
+                              bank.btnClose.PerformClick()
+                          End Sub)
+        editor.btnDrillBank.PerformClick()
+        Assert.True(made())
+        ' The post names the bank; three 5 mm holes in a row at the bank's 1.25 spacing.
+        File.WriteAllText(PostFolder & "\post\Generic.pos", File.ReadAllText(SeedPost).Replace("[DrillBank]" & vbCrLf, "[DrillBank]" & vbCrLf & "Bank5"))
+        Dim holes As New List(Of Holes_XYZ)
+        For i As Integer = 0 To 2
+            holes.Add(New Holes_XYZ With {.X = 2 + i * 1.25, .Y = 3, .HoleDia = 0.197, .LayerName = "Holes"})
+        Next
+        drillbank(holes)
+        Assert.Equal("X0", holes(0).DrillName)
+        Assert.Equal(2, holes(0).X)
+        Assert.Equal({"X1", "X2"}, holes(0).Holes.Select(Function(h) h.DrillName))
+    End Sub
+
+    <Fact>
+    Public Shared Sub Surface_WritesOneGCodeFileThroughThePost()
+        If Outside(AddressOf Surface_WritesOneGCodeFileThroughThePost) Then Exit Sub
+        Dim frm = StartWithSheet("MDF", CutTemplate)
+        frm.importFile = SettingsFolder & "/table.csv"
+        Dim surface = PartNester3.My.MyProject.Forms.frm_Surface
+        surface.Show()
+        surface.cboPostName.SelectedItem = "Generic"
+        surface.txtTableX.Text = "10"
+        surface.txtTableY.Text = "5"
+        surface.txtToolDiameter.Text = "1"
+        Dim chosen = AnswerFile(SettingsFolder & "/table.nc")
+        surface.btnMakeFile.PerformClick()
+        Assert.True(chosen())
+        Dim gcode As String = File.ReadAllText(SettingsFolder & "/table.nc")
+        Assert.Contains("T1 M6", gcode)
+        Assert.Contains("F600", gcode)
+        Assert.True(CutPoints(gcode).Count > 5)
+        Assert.DoesNotContain("[", gcode)
+    End Sub
+
+    <Fact>
+    Public Shared Sub BackupAndRestore_TheSettingsFolderThroughAPalFile()
+        If Outside(AddressOf BackupAndRestore_TheSettingsFolderThroughAPalFile) Then Exit Sub
+        StartWithSheet("MDF", CutTemplate)
+        Dim pal As String = Path.GetTempPath() & Guid.NewGuid.ToString("N") & ".pal"
+        Dim form = PartNester3.My.MyProject.Forms.frmBackupRestore
+        form.Show()
+        Dim saved = AnswerFile(pal)
+        form.Button1.PerformClick()
+        Assert.True(saved())
+        File.Delete(PostFolder & "\post\Generic.pos")
+        Dim opened = AnswerFile(pal)
+        form.btnRestorFromZip.PerformClick()
+        Assert.True(opened())
+        Assert.Equal(File.ReadAllText(SeedPost), File.ReadAllText(PostFolder & "\post\Generic.pos"))
+        File.Delete(pal)
+    End Sub
+End Class
