@@ -30,7 +30,7 @@ Partial Class frmCadSettings
         Me.chkOsnap.Location = New System.Drawing.Point(20, 20)
         Me.chkOsnap.Name = "chkOsnap"
         Me.chkOsnap.TabIndex = 0
-        Me.chkOsnap.Text = "Osnap (snap to end, mid and center points)"
+        Me.chkOsnap.Text = "Osnap"
         '
         'chkOrtho
         '

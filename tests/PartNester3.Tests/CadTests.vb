@@ -106,9 +106,11 @@ Public Class CadTests
         Dim cad = frm.Cad2(0)
         Dim part As Integer = LastEnt(frm)
         cad.SetEntityUserData(part, "7")
-        ' Two lines meeting at 5,0 (the line tool makes one entity per segment).
+        ' Two lines meeting at 5,-10, the second drawn towards it.
         MenuItem(frm, "&Draw", "Line").PerformClick()
-        Enter(frm, "0,-10", "5,-10", "5,-5", "")
+        Enter(frm, "0,-10", "5,-10", "")
+        MenuItem(frm, "&Draw", "Line").PerformClick()
+        Enter(frm, "5,-5", "5,-10", "")
         Dim a As Integer = cad.GetEntID(2), b As Integer = cad.GetEntID(3)
         cad.AddOrRemoveSelect(part)
         cad.AddOrRemoveSelect(a)
@@ -136,6 +138,21 @@ Public Class CadTests
             Assert.Equal(tool, frm.cmdLastCommand.Text)
         Next
         Assert.Equal("Stretch", frm.frmdrawingPane.TabControl1.TabPages(0).Name)
+
+        ' The view's context menu: Rotate turns the selection a quarter about its middle, Cut and
+        ' Paste move it to where the view was clicked; the part stays as it is.
+        cad.AddOrRemoveSelect(part)
+        cad.AddOrRemoveSelect(joined)
+        frm.RotateToolStripMenuItem.PerformClick()
+        joined = LastEnt(frm)
+        Dim s(8) As Double, arc As Boolean
+        cad.GetPolyLineSegment(joined, 0, s(0), s(1), s(2), s(3), s(4), s(5), s(6), s(7), s(8), arc)
+        Assert.Equal({5.0, -10, 5, -5}, {Math.Round(s(0), 6), Math.Round(s(1), 6), Math.Round(s(3), 6), Math.Round(s(4), 6)})
+        frm.CutToolStripMenuItem.PerformClick()
+        ViewEvents(frm).ViewMouseDown(2, 0, 100, 50)
+        frm.PasteToolStripMenuItem.PerformClick()
+        Assert.Equal({100.0, 50, 105, 55}, Box(frm, joined))
+        Assert.Equal({0.0, 0, 10, 5}, Box(frm, part))
     End Sub
 
     <Fact>
