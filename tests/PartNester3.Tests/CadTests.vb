@@ -37,13 +37,13 @@ Public Class CadTests
     End Function
 
     ''' <summary>
-    ''' The program started with its Drawing pane open (DockSetup starts it hidden; a user opens
-    ''' it) and a layer in the tool-path pane.
+    ''' The program started with its Drawing pane opened by its tab (DockSetup starts it hidden)
+    ''' and a layer in the tool-path pane.
     ''' </summary>
     Private Shared Function StartWithDrawingPane() As frmMain
         NewSettings()
         Dim frm = StartMain()
-        frm.DockingPaneManager.Panes(3).Hidden = False
+        ToolButton(frm, "Drawing").PerformClick()
         Pump()
         If frm.frmToolPathPane.cboLayers.Items.Count = 0 Then frm.frmToolPathPane.cboLayers.Items.Add("Outline")
         Return frm
