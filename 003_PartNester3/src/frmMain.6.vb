@@ -323,8 +323,8 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Notes where the view was clicked (drawing coordinates, for Paste). The left button on a
-    ''' nested part picks the part up: every entity with its user data moves with the mouse until
-    ''' the button goes up.
+    ''' nested part picks the part up: every entity with its user data is moved where the button
+    ''' goes up.
     ''' </summary>
     Private Sub Cad_ViewMouseDown(ByVal sender As Object, ByVal e As _DAdrawEvents_ViewMouseDownEvent)
         CadstartX = e.x
@@ -353,21 +353,22 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Shows the drawing coordinates under the mouse and carries a picked-up part along.
+    ''' Shows the drawing coordinates under the mouse.
     ''' </summary>
     Private Sub Cad_ViewMouseMove(ByVal sender As Object, ByVal e As _DAdrawEvents_ViewMouseMoveEvent)
         StatusX.Text = "X: " & Math.Round(e.x, 3)
         statusY.Text = "Y: " & Math.Round(e.y, 3)
+    End Sub
+
+    ''' <summary>
+    ''' Puts a picked-up part down: moved by how far the mouse went while the button was down.
+    ''' </summary>
+    Private Sub Cad_ViewMouseUp(ByVal sender As Object, ByVal e As _DAdrawEvents_ViewMouseUpEvent)
         If Not isMoving Then Exit Sub
+        isMoving = False
         For Each ent As Integer In MovingENT
             Cad2(0).MoveTo(ent, New Object() {movingXY(0), movingXY(1), 0}, New Object() {e.x, e.y, 0})
         Next
-        movingXY(0) = e.x
-        movingXY(1) = e.y
-    End Sub
-
-    Private Sub Cad_ViewMouseUp(ByVal sender As Object, ByVal e As _DAdrawEvents_ViewMouseUpEvent)
-        isMoving = False
     End Sub
 
     ''' <summary>
