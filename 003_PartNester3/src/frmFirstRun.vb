@@ -77,7 +77,11 @@ Public Class frmFirstRun
             End If
         Next
         SaveTemplate()
-        Me.Dispose()
+        ' The tool path pane works from the templates it loaded; it takes the ones saved here.
+        If frmMain.frmToolPathPane IsNot Nothing Then frmMain.frmToolPathPane.LoadLayers()
+        ' Closed, not disposed: on Mono a modal dialog disposed from its own click leaves its owner
+        ' disabled.
+        Me.Close()
 
 
     End Sub

@@ -107,14 +107,14 @@ Partial Public Class frmToolPath
     End Sub
 
     ''' <summary>
-    ''' Another machine: its name is kept in MachineSettings.xml and its templates are loaded.
-    ''' Nothing is done while loadMachines or LoadParts fill or set the list.
+    ''' Another machine: its name is kept in MachineSettings.xml and its templates are loaded. While
+    ''' loadMachines or LoadParts fill or set the list, the pane's boxes are left as they are.
     ''' </summary>
     Private Sub cboLayerTools_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboLayerTools.SelectedIndexChanged
-        If frmMain.ismachinecboloaded = False Then Exit Sub
         If cboLayerTools.SelectedIndex < 0 Then Exit Sub
         XMLWriteSettings("Machine", "LayerTools", cboLayerTools.SelectedItem, SettingsFolder & "\MachineSettings.xml")
         LoadLayers()
+        If frmMain.ismachinecboloaded = False Then Exit Sub
         set_controls()
         ToolsUsed()
     End Sub
@@ -166,12 +166,45 @@ Partial Public Class frmToolPath
     End Sub
 
     ''' <summary>
-    ''' Shows a tool number clash in red while the cutter boxes are edited.
+    ''' Keeps the pane in step with the job: the layers of the nested parts and of the sheet in
+    ''' view join the cutting list, and a tool number clash shows in red while the cutter boxes are
+    ''' edited. Nothing is listed while the splash shows (nesting, a calculation or a save runs).
     ''' </summary>
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
+        If Application.OpenForms.OfType(Of frmSplash).Any Then Exit Sub
+        ListJobLayers()
         If IsNumeric(txtToolDiameter.Text) And IsNumeric(txtToolNumber.Text) Then
             CheckToolNumbers(False)
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Adds the layers not yet listed (not the CAD default layer 0 nor the ToolPath_ layers), ticked
+    ''' as their template's CutLayer says, or ticked when they have no template yet.
+    ''' </summary>
+    Private Sub ListJobLayers()
+        Dim names As New List(Of String)
+        For Each mat As clsMaterial In frmMain.Material.Values
+            For Each part As clsParts In mat.Parts
+                If part.DidFit AndAlso part.DXFGoe IsNot Nothing Then
+                    For Each pl As clsPolyLines In part.DXFGoe.lstPolyLines
+                        names.Add("" & pl._LayerName)
+                    Next
+                    For Each c As clsCircles In part.DXFGoe.lstCircles
+                        names.Add("" & c._LayerName)
+                    Next
+                End If
+            Next
+        Next
+        If frmMain.Cad2.Count > 0 Then
+            For i As Integer = 0 To frmMain.Cad2(0).GetLayerSize - 1
+                names.Add(frmMain.Cad2(0).GetLayerName(i))
+            Next
+        End If
+        For Each layerName As String In names
+            If layerName = "" Or layerName = "0" Or layerName.StartsWith("ToolPath_") Or cboLayers.Items.Contains(layerName) Then Continue For
+            cboLayers.Items.Add(layerName, Not LayerTemps.ContainsKey(layerName) OrElse LayerTemps(layerName).CutLayer <> 0)
+        Next
     End Sub
 #End Region
 

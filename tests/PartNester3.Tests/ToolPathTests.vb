@@ -116,6 +116,54 @@ Public Class ToolPathTests
         Assert.Equal(0.125, pane.LayerTemps("Cut").ToolDiameter)
     End Sub
 
+    ''' <summary>
+    ''' The issue's whole run: a first start on the shipped seed (Getting started sets the shipped
+    ''' post), File > Open CSV nests two parts, and Save Tool Paths posts the sheet.
+    ''' </summary>
+    <Fact>
+    Public Shared Sub FirstStartOpenCsvAndSave_GCodeCutsEveryPartAlongItsOutlinePlusTheRadius()
+        If Outside(AddressOf FirstStartOpenCsvAndSave_GCodeCutsEveryPartAlongItsOutlinePlusTheRadius) Then Exit Sub
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "pn3_" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(dir)
+        modMyini.SettingsFolder = dir
+        modMyini.PostFolder = dir
+        modMyini.xmlFile = dir & "\Nester.xml"
+        For Each part In {"Side", "Shelf"}
+            Dim w As Double = If(part = "Side", 20, 10)
+            Dim dxf As New CalneLix.clsDXF
+            dxf.WritePolyLine({New Double() {0, 0}, New Double() {w, 0}, New Double() {w, 30}, New Double() {0, 30}, New Double() {0, 0}}.Select(Function(c) New CalneLix.XYZ With {.X = c(0), .Y = c(1)}).ToList, "Cut")
+            dxf.WriteDXF(dir & "\" & part & ".dxf")
+        Next
+        File.WriteAllLines(dir & "\job.csv", {"Side.dxf,Side,30,20,0.75,Ply,1,1,0", "Shelf.dxf,Shelf,30,10,0.75,Ply,1,1,0"})
+        Dim gettingStarted = Answer(Function(f) TypeOf f Is frmFirstRun,
+                                    Sub(f)
+                                        CType(f, frmFirstRun).lstPost.SelectedItem = "Generic"
+                                        CType(f, frmFirstRun).btnApply.PerformClick()
+                                    End Sub)
+        Dim frm = StartMain()
+        Assert.True(gettingStarted())
+        Dim opened = AnswerFile(dir & "/job.csv")
+        MenuItem(frm, "&File", "Open CSV").PerformClick()
+        Assert.True(opened())
+        ' The pane's timer lists the nested parts' layers.
+        Dim until = Now.AddSeconds(3)
+        Do While frm.frmToolPathPane.cboLayers.Items.Count = 0 And Now < until
+            Pump()
+        Loop
+        Assert.Equal({"Cut"}, frm.frmToolPathPane.cboLayers.Items.Cast(Of String))
+        Dim saved = AnswerFile(dir & "/job.nc")
+        frm.frmToolPathPane.cmdSaveToolPaths.PerformClick()
+        Assert.True(saved())
+        Dim pts = CutPoints(File.ReadAllText(dir & "\Sheet_1_job_Ply.nc"))
+        For Each part In frm.Material("Ply").Parts
+            Dim x0 = CSng(part.Start_X - 0.125), y0 = CSng(part.Start_Y - 0.125), x1 = CSng(part.Start_X + part.Width + 0.125), y1 = CSng(part.Start_Y + part.Length + 0.125)
+            For Each corner In {New PointF(x0, y0), New PointF(x1, y0), New PointF(x1, y1), New PointF(x0, y1)}
+                Assert.Contains(corner, pts)
+            Next
+        Next
+        Assert.Equal(20, pts.Count)
+    End Sub
+
     <Fact>
     Public Shared Sub FirstRun_SetsThePostOnEveryLayerAndToolNumbersByDiameter()
         If Outside(AddressOf FirstRun_SetsThePostOnEveryLayerAndToolNumbersByDiameter) Then Exit Sub
