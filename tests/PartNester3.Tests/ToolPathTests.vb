@@ -215,6 +215,57 @@ Public Class ToolPathTests
     End Sub
 
     <Fact>
+    Public Shared Sub Calculate_OnionInsidePocketOnLineDrillAndVBit()
+        If Outside(AddressOf Calculate_OnionInsidePocketOnLineDrillAndVBit) Then Exit Sub
+        ' Fields: layer|dia|per pass|step over|offset|direction|post|pocket|tool|rpm|feed|plunge|add|name|onion|ramp|vbit|cut|...
+        Dim frm = StartWithSheet("MDF", CutTemplate.Replace("|0.75|0.5|", "|0.5|0.5|").Replace("End Mill|0|", "End Mill|-1|"),
+                                 "Hole|0.25|0.5|0.2|1|1|Generic|1|1|18000|200|50|0|1/4 End Mill|0|0|0|-1|0|0|0",
+                                 "Groove|0.25|0.5|0.2|2|1|Generic|0|1|18000|200|50|0|1/4 End Mill|0|0|0|-1|0|0|0",
+                                 "Drill|0.25|0.5|0.2|3|1|Generic|0|1|18000|200|50|0|1/4 End Mill|0|0|0|-1|0|0|0",
+                                 "V|0.5|0.5|0.2|1|1|Generic|0|2|18000|200|50|0|V 90|0|0|90|-1|0|0|0")
+        Dim cad = frm.Cad2(0)
+        Dim draw = Sub(layer As String, closed As Boolean, z As Double, pts As Double())
+                       cad.SetCurLayer(layer)
+                       For i As Integer = 0 To pts.Length - 1 Step 2
+                           cad.AddOne3DVertex(pts(i), pts(i + 1), z)
+                       Next
+                       cad.SetEntityUserData(cad.PolyLine3D(closed), "1")
+                       cad.Clear3DPtBuf()
+                   End Sub
+        draw("Hole", True, -0.25, {3, 3, 7, 3, 7, 7, 3, 7})
+        draw("V", True, -0.25, {3, 10, 7, 10, 7, 14, 3, 14})
+        draw("Groove", False, -0.1, {2, 18, 9, 18})
+        cad.SetCurLayer("Drill")
+        cad.ToDrawCircle()
+        cad.SendCommandStr("5,16,-0.5")
+        cad.SendCommandStr("0.125")
+        cad.SetEntityUserData(cad.GetEntID(cad.GetEntSize), "1")
+        For Each layer In {"Hole", "Groove", "Drill", "V"}
+            frm.frmToolPathPane.cboLayers.Items.Add(layer, True)
+        Next
+        frm.frmToolPathPane.btnCalulateTP.PerformClick()
+        Dim made As New Dictionary(Of String, List(Of String))
+        For i = 1 To cad.GetEntSize
+            Dim id = cad.GetEntID(i), layer = cad.GetEntLayer(id)
+            Dim x0, y0, z0, x1, y1, z1 As Double
+            cad.GetEntBoundingBox(id, x0, y0, z0, x1, y1, z1)
+            If Not made.ContainsKey(layer) Then made(layer) = New List(Of String)
+            made(layer).Add(String.Join(" ", {x0, y0, x1, y1, z0}.Select(Function(v) Math.Round(v, 4))))
+        Next
+        ' Onion skin: passes stop 0.03 above the depth; the main layer keeps the last pass only.
+        Assert.Equal({"0.875 0.875 11.125 21.125 -0.5", "0.875 0.875 11.125 21.125 -0.73"}, made("ToolPath_Cut_Onion"))
+        Assert.Equal({"0.875 0.875 11.125 21.125 -0.76"}, made("ToolPath_Cut"))
+        ' Inside and pocketed: rings 0.2 apart from the centre out, then the outline less the radius.
+        Assert.Equal(10, made("ToolPath_Hole").Count)
+        Assert.Equal("4.925 4.925 5.075 5.075 -0.25", made("ToolPath_Hole").First)
+        Assert.Equal("3.125 3.125 6.875 6.875 -0.25", made("ToolPath_Hole").Last)
+        Assert.Equal({"2 18 9 18 -0.1"}, made("ToolPath_Groove"))
+        Assert.Equal({"5 16 5 16 -0.5"}, made("ToolPath_Drill"))
+        ' V-bit 90: inside by tan(45) x the 0.25 depth.
+        Assert.Equal({"3.25 10.25 6.75 13.75 -0.25"}, made("ToolPath_V"))
+    End Sub
+
+    <Fact>
     Public Shared Sub SaveToolPaths_WritesTheChosenFileThroughThePost()
         If Outside(AddressOf SaveToolPaths_WritesTheChosenFileThroughThePost) Then Exit Sub
         Dim frm = StartWithSheet("MDF", CutTemplate)
@@ -268,6 +319,23 @@ Public Class ToolPathTests
         Assert.Contains(New PointF(307.975, 536.575), pts)
         Assert.Contains("G0 Z25.654", gcode)
         Assert.Contains("(MDF 2438.400 x 1219.200)", gcode)
+    End Sub
+
+    <Fact>
+    Public Shared Sub Posting_TheDemoEditionWritesTheFirstTwoSheetsAndSaysSo()
+        If Outside(AddressOf Posting_TheDemoEditionWritesTheFirstTwoSheetsAndSaysSo) Then Exit Sub
+        Dim frm = StartWithSheet("MDF", CutTemplate)
+        For i As Integer = 1 To 2
+            frm.CadKey.Add(New clsSheets With {._SizeX = 96, ._SizeY = 48, ._Key = "MDF"})
+            frm.Cad2(0).SaveEwd(SettingsFolder & "\Sheets\" & i)
+        Next
+        frm.trkSheet.Maximum = 2
+        Dim message = AnswerMessage()
+        Dim dir = Post(frm, "job")
+        Assert.Equal("The Demo version just saves the first nested sheet", message())
+        Assert.True(File.Exists(dir & "\Sheet_1_job_MDF.nc"))
+        Assert.True(File.Exists(dir & "\Sheet_2_job_MDF.nc"))
+        Assert.False(File.Exists(dir & "\Sheet_3_job_MDF.nc"))
     End Sub
 
     <Fact>
