@@ -61,7 +61,9 @@ Partial Public Class frmMain
             FirstRun.ShowDialog(Me)
         End If
         ' The program's own launch: its arguments go the way a second launch's do
-        ' (MyApplication_StartupNextInstance), slot 0 being the program itself.
+        ' (MyApplication_StartupNextInstance), slot 0 being the program itself; the panes they use
+        ' are attached first.
+        DockingPaneManager.RecalcLayout()
         If My.Application.ApplicationContext.MainForm Is Me Then CommandLine(Environment.GetCommandLineArgs())
     End Sub
 
