@@ -313,8 +313,9 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Tools > Add Sheet after the first view: an empty sheet of the shown sheet's material (or
-    ''' the settings' MaterialName) at the settings' sheet size, added after the last and shown.
+    ''' Tools > Add Sheet after the first view: a sheet of the shown sheet's material (or the
+    ''' settings' MaterialName) at the settings' sheet size, added after the last and shown; empty,
+    ''' but the first sheet of a job without sheets keeps what the view shows.
     ''' </summary>
     Private Sub AddJobSheet()
         Dim key As String
@@ -333,9 +334,11 @@ Partial Public Class frmMain
         sheet.SheetMaterialNo = Material(key).Sheets.Count
         Material(key).Sheets.Add(sheet)
         Directory.CreateDirectory(SettingsFolder & "\Sheets")
-        If CadKey.Count > 0 Then Cad2(0).SaveEwd(SettingsFolder & "\Sheets\" & preSheet)
+        If CadKey.Count > 0 Then
+            Cad2(0).SaveEwd(SettingsFolder & "\Sheets\" & preSheet)
+            Cad2(0).DeleteAll()
+        End If
         CadKey.Add(sheet)
-        Cad2(0).DeleteAll()
         Cad2(0).SaveEwd(SettingsFolder & "\Sheets\" & CadKey.Count - 1)
         ShowSheet(CadKey.Count - 1)
     End Sub
