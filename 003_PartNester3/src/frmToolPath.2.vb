@@ -422,7 +422,7 @@ Partial Public Class frmToolPath
                     ' The bitmaps are numbered from 1 (Sheet_1.bmp) while the sheet files are
                     ' numbered from 0. A failed render is reported and the loop goes on to the
                     ' next sheet.
-                    frmMain.Cad2(0).SaveViewToBMP(SettingsFolder & "\Temp\Sheet_" & i + 1 & ".bmp", width, height, frmMain.Cad2(0).RGBToIndex(255, 255, 255))
+                    frmMain.Cad2(0).SaveViewToBMP(SettingsFolder & "\temp\Sheet_" & i + 1 & ".bmp", width, height, frmMain.Cad2(0).RGBToIndex(255, 255, 255))
                     frmMain.Cad2(0).SaveViewToBMP(SettingsFolder & "\Sheets\Sheet_" & i + 1 & ".bmp", width, height, frmMain.Cad2(0).RGBToIndex(255, 255, 255))
                 Catch ex As Exception
                     MessageBox.Show("We can not offset.  May be a metric file and the unit button is not checked")

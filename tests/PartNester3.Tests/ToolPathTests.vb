@@ -339,6 +339,19 @@ Public Class ToolPathTests
     End Sub
 
     <Fact>
+    Public Shared Sub BeamSaw_RendersEverySheetForTheSawScript()
+        If Outside(AddressOf BeamSaw_RendersEverySheetForTheSawScript) Then Exit Sub
+        Dim frm = StartWithSheet("MDF", CutTemplate)
+        XMLWriteSettings("ToolPath", "BeamSaw", "True", "")
+        Dim message = AnswerMessage()
+        Post(frm, "saw")
+        ' The saw program itself is the post script's (All_File, through scrSaw).
+        Assert.Null(message())
+        Assert.True(File.Exists(SettingsFolder & "\temp\Sheet_1.bmp"))
+        Assert.True(File.Exists(SettingsFolder & "\Sheets\Sheet_1.bmp"))
+    End Sub
+
+    <Fact>
     Public Shared Sub Posting_OneFilePerTool_HeaderAndFooterOnce_ScriptPostRuns()
         If Outside(AddressOf Posting_OneFilePerTool_HeaderAndFooterOnce_ScriptPostRuns) Then Exit Sub
         Dim frm = StartWithSheet("MDF", CutTemplate)
