@@ -182,7 +182,7 @@ Partial Public Class frmToolPath
     ''' Adds the layers not yet listed (not the CAD default layer 0 nor the ToolPath_ layers), ticked
     ''' as their template's CutLayer says, or ticked when they have no template yet.
     ''' </summary>
-    Private Sub ListJobLayers()
+    Public Sub ListJobLayers()
         Dim names As New List(Of String)
         For Each mat As clsMaterial In frmMain.Material.Values
             For Each part As clsParts In mat.Parts
