@@ -322,6 +322,23 @@ Public Class ToolPathTests
     End Sub
 
     <Fact>
+    Public Shared Sub Posting_MirrorYAndPositivePlunge()
+        If Outside(AddressOf Posting_MirrorYAndPositivePlunge) Then Exit Sub
+        Dim frm = StartWithSheet("MDF", CutTemplate)
+        XMLWriteSettings("ToolPath", "MirrorY", "True", "")
+        XMLWriteSettings("ToolPath", "PositivePlunge", "True", "")
+        Dim gcode As String = File.ReadAllText(Post(frm, "job") & "\Sheet_1_job_MDF.nc")
+        ' Y mirrored about the 48 sheet. Z counts downward from the table (the top is -0.75): the
+        ' passes 0.75 and 0.76 deep give Z0 and Z0.01, and safe Z, 0.26 above the top, -1.01.
+        Dim pts = CutPoints(gcode)
+        Assert.Contains(New PointF(0.875, 47.125), pts)
+        Assert.Contains(New PointF(11.125, 26.875), pts)
+        Assert.Contains(" Z0.0000 F50", gcode)
+        Assert.Contains(" Z0.0100 F200", gcode)
+        Assert.Contains("G0 Z-1.0100", gcode)
+    End Sub
+
+    <Fact>
     Public Shared Sub Posting_TheDemoEditionWritesTheFirstTwoSheetsAndSaysSo()
         If Outside(AddressOf Posting_TheDemoEditionWritesTheFirstTwoSheetsAndSaysSo) Then Exit Sub
         Dim frm = StartWithSheet("MDF", CutTemplate)
