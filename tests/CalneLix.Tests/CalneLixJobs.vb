@@ -48,6 +48,14 @@ Public Class CalneLixJobs
         Assert.Equal(36.0, frm.Cabinets(1).Width)
         Assert.Equal(2, frm.Cabinets(1).Qty)
         Assert.True(File.Exists(SettingsFolder & "\ImportTable.bin"))
+        ' Numbers 1 and 2 are the imported rows (their qty and width); the drawer boxes they queue follow.
+        Dim rows = MakeCutList(frm)
+        Assert.Equal(Enumerable.Range(1, 2 + frm.DrawerBoxes.Count), rows.Select(Function(c) CInt(c(6))).Distinct.OrderBy(Function(n) n))
+        Dim sides = rows.Where(Function(c) c(1) = "Left Side" AndAlso CInt(c(6)) <= 2).ToArray
+        Assert.Equal({"1", "2"}, sides.Select(Function(c) c(6)))
+        Assert.Equal({1.0, 2.0}, sides.Select(Function(c) CDbl(c(7))))
+        Dim bottoms = rows.Where(Function(c) c(1) = "Bottom" AndAlso CInt(c(6)) <= 2).ToArray
+        Assert.Equal(6.0, CDbl(bottoms(1)(3)) - CDbl(bottoms(0)(3)))
     End Sub
 
     <Fact>
@@ -69,14 +77,13 @@ Public Class CalneLixJobs
         Dim frm = StartMain()
         Entry(frm, "Base", 1, "30", "34.5", "24", "2")
         frm.Cabinet_Add()
-        frm.btnMakeDXF_Click(Nothing, Nothing)
-        Dim rows = File.ReadAllLines(SettingsFolder & "\DXF\CutList.csv")
-        Assert.Contains(rows, Function(r) r.StartsWith("Back_1.dxf,Back,"))
-        For Each r In rows
-            Dim cols = r.Split(","c)
-            Assert.True(cols.Length >= 9, r)
-            Assert.True(File.Exists(SettingsFolder & "\DXF\" & cols(0)), cols(0))
-        Next
+        Dim rows = MakeCutList(frm)
+        Assert.Contains(rows, Function(c) c(0) = "Back_1.dxf" AndAlso c(1) = "Back")
+        ' A side is the cabinet's depth (Y) by its height (X), one per cabinet times the 2 entered;
+        ' the default construction's bottom is the full depth.
+        Dim side = rows.Single(Function(c) c(0) = "Left Side_1.dxf")
+        Assert.Equal({24.0, 34.5, 1.0, 2.0}, {CDbl(side(2)), CDbl(side(3)), CDbl(side(6)), CDbl(side(7))})
+        Assert.Equal(24.0, CDbl(rows.Single(Function(c) c(0) = "Bottom_1.dxf")(2)))
     End Sub
 
     <Fact>

@@ -61,6 +61,22 @@ Module Helper
     End Sub
 
     ''' <summary>
+    ''' Makes the part files as the Make DXF button does and returns the cut list's rows split
+    ''' into columns (0 file, 1 part, 2 Y, 3 X, 4 thickness, 6 cabinet number, 7 quantity), each
+    ''' checked to name a DXF that exists.
+    ''' </summary>
+    Function MakeCutList(ByVal frm As frmMain) As String()()
+        frm.btnMakeDXF_Click(Nothing, Nothing)
+        Dim rows = File.ReadAllLines(SettingsFolder & "\DXF\CutList.csv").Select(Function(r) r.Split(","c)).ToArray
+        Assert.NotEmpty(rows)
+        For Each cols In rows
+            Assert.True(cols.Length >= 9, String.Join(",", cols))
+            Assert.True(File.Exists(SettingsFolder & "\DXF\" & cols(0)), cols(0))
+        Next
+        Return rows
+    End Function
+
+    ''' <summary>
     ''' Runs act on the first open form of type T once it shows (from a timer on this thread, so
     ''' it works inside ShowDialog) and returns whether it did.
     ''' </summary>
