@@ -74,24 +74,8 @@ Public Class LabelTests
         Dim data As String = Application.CommonAppDataPath
         Dim made = {data & "/temp/Sheet_1.bmp", data & "/temp/_PartsInfo.XML", data & "/LabelTemplates/LabelTest.xml"}
         Try
-            Dim frm = StartMain()
-            Dim maple As New clsMaterial With {._Name = "Maple", ._Thicknes = 0.75}
-            maple.Sheets.Add(New clsSheets With {._SizeX = 96, ._SizeY = 48})
-            maple.Parts.Add(New clsParts With {.CadNumber = 7, .File_Name = "/parts/side_1.dxf", .Part_Name = "Side", .Width = 12, .Length = 30, .SheetNumber = 0, .DidFit = True, .LabelName = "lbl_7"})
-            maple.Waste.Add(New clsWaste With {.sheetNumber = 0, .WasteStart = New CalneLix.XYZ With {.X = 20, .Y = 0.25}, .WasteEnd = New CalneLix.XYZ With {.X = 95.75, .Y = 47.75}})
-            frm.Material.Add("Maple", maple)
-            ' What the posting leaves for the labels: the sheet picture and the parts list in temp,
-            ' and the post's label template.
-            Directory.CreateDirectory(data & "/temp")
+            ' The post's label template.
             Directory.CreateDirectory(data & "/LabelTemplates")
-            Using sheet As New Bitmap(1920, 960), fs As New FileStream(made(0), FileMode.Create)
-                sheet.Save(fs, Imaging.ImageFormat.Bmp)
-            End Using
-            Dim parts As New clsPartsXML
-            frm.saveXMLNew("Maple", parts, 0)
-            Using fs As New FileStream(made(1), FileMode.Create)
-                Call New Xml.Serialization.XmlSerializer(GetType(clsPartsXML)).Serialize(fs, parts)
-            End Using
             Dim template As New clsLabelSet With {.labeSize = New Point(400, 200), .LabelType = "Bmp", .BandingFH = "10"}
             template.lstLabelPos.Add(New clsLabelPos With {._info = "Part_Name", ._fontName = "Arial", ._fontSize = 14, ._X_pos = 10, ._Y_pos = 10})
             template.lstLabelPos.Add(New clsLabelPos With {._info = "AddBarCode", ._Discription = "Part_Name/SheetNumber", ._X_pos = 220, ._Y_pos = 20, ._XL = 160, ._YL = 160})
@@ -99,16 +83,8 @@ Public Class LabelTests
             Using fs As New FileStream(made(2), FileMode.Create)
                 Call New Xml.Serialization.XmlSerializer(GetType(clsLabelSet)).Serialize(fs, template)
             End Using
-            frm.frmToolPathPane.LabelFile = "LabelTest"
-
-            ' A post script asks for Bmp labels in a folder.
-            Dim folder As String = Path.Combine(Path.GetTempPath(), "pn3lbl_" & Guid.NewGuid.ToString("N"))
-            Call New clsScriptCNC().PrintLabels(folder, "", 2, "", "Bmp")
+            Dim folder As String = LabelRun("LabelTest")
             Dim labelFile As String = folder & "/_PartsInfo_PartsInfo.pnlbl"
-            Dim sw = Stopwatch.StartNew
-            While Not File.Exists(labelFile) And sw.ElapsedMilliseconds < 20000
-                Pump()
-            End While
 
             ' The part's label (its barcode, read where the template puts it) and the waste
             ' piece's (unnamed: ".bmp").
@@ -134,60 +110,110 @@ Public Class LabelTests
     End Sub
 
     <Fact>
-    Public Shared Sub Designer_PlacesAndMovesFields_SavesAndOpensTheTemplate()
-        If Outside(AddressOf Designer_PlacesAndMovesFields_SavesAndOpensTheTemplate) Then Exit Sub
+    Public Shared Sub Designer_PlacesAndMovesFields_SavesAndOpensTheTemplate_TheNextLabelRunUsesIt()
+        If Outside(AddressOf Designer_PlacesAndMovesFields_SavesAndOpensTheTemplate_TheNextLabelRunUsesIt) Then Exit Sub
         Dim dir = NewSettings()
-        Dim reopened As New List(Of clsLabelInfoButton)
-        Dim labelSize As Size
-        Dim cleared As Boolean
-        Dim designed = Answer(Function(f) TypeOf f Is frmlblDesiner,
-                              Sub(f)
-                                  Dim dlg = CType(f, frmlblDesiner)
-                                  dlg.cboTemplate.Text = "Shelf"
-                                  dlg.txtLabelX.Text = "300"
-                                  dlg.txtLabelY.Text = "150"
-                                  dlg.cboLabelType.SelectedItem = "Png"
-                                  dlg.cboInfo.SelectedItem = "Part_Name"
-                                  dlg.txtFontSize.Text = "16"
-                                  dlg.btnAdd.PerformClick()
-                                  dlg.cboInfo.SelectedItem = "AddBarCode"
-                                  dlg.txtDiscription.Text = "Part_Name|PartID"
-                                  dlg.txtX.Text = "10" : dlg.txtY.Text = "40" : dlg.txtXL.Text = "100" : dlg.txtYL.Text = "100"
-                                  dlg.btnAdd.PerformClick()
-                                  ' The barcode dragged 50 right and 20 down.
-                                  Dim code = dlg.pnlLabel.Controls.OfType(Of clsLabelInfoButton).Last
-                                  Mouse(code, "OnMouseDown", 5, 5, MouseButtons.Left)
-                                  Mouse(code, "OnMouseMove", 55, 25, MouseButtons.Left)
-                                  Mouse(code, "OnMouseUp", 55, 25, MouseButtons.Left)
-                                  dlg.btnSave.PerformClick()
-                                  dlg.btnNew.PerformClick()
-                                  cleared = dlg.pnlLabel.Controls.Count = 0
-                                  dlg.cboTemplate.SelectedItem = "Shelf"
-                                  reopened.AddRange(dlg.pnlLabel.Controls.OfType(Of clsLabelInfoButton))
-                                  labelSize = dlg.pnlLabel.Size
-                                  dlg.Close()
-                              End Sub)
-        ' frmPost's Label Designer button.
-        Dim post As New frmPost
-        post.Show()
-        post.btnlblDesigner.PerformClick()
-        Assert.True(designed())
-        Assert.True(cleared)
-        Assert.Equal(New Size(300, 150), labelSize)
-        Assert.Equal({"Part_Name", "AddBarCode"}, reopened.Select(Function(b) b.lbl_Info).ToArray)
-        Assert.Equal(New Point(60, 60), New Point(reopened(1).lbl_X_Pos, reopened(1).lbl_Y_Pos))
-        Assert.Equal(New Point(60, 60), reopened(1).Location)
-        ' The template as the label run reads it.
-        Dim template As clsLabelSet
-        Using fs As New FileStream(dir & "/LabelTemplates/Shelf.xml", FileMode.Open)
-            template = New Xml.Serialization.XmlSerializer(GetType(clsLabelSet)).Deserialize(fs)
-        End Using
-        Assert.Equal(New Point(300, 150), template.labeSize)
-        Assert.Equal("Png", template.LabelType)
-        Assert.Equal(16, template.lstLabelPos(0)._fontSize)
-        Assert.Equal("Part_Name|PartID", template.lstLabelPos(1)._Discription)
-        Assert.Equal({60.0F, 60.0F, 100.0F, 100.0F}, {template.lstLabelPos(1)._X_pos, template.lstLabelPos(1)._Y_pos, template.lstLabelPos(1)._XL, template.lstLabelPos(1)._YL})
+        ' In the program the settings folder is Application.CommonAppDataPath, where clsLabels
+        ' reads the templates: the designer saves there, as it does in the program.
+        Dim data As String = Application.CommonAppDataPath
+        Dim made = {data & "/temp/Sheet_1.bmp", data & "/temp/_PartsInfo.XML", data & "/LabelTemplates/Shelf.xml"}
+        modMyini.SettingsFolder = data
+        Try
+            Dim reopened As New List(Of clsLabelInfoButton)
+            Dim labelSize As Size
+            Dim cleared As Boolean
+            Dim designed = Answer(Function(f) TypeOf f Is frmlblDesiner,
+                                  Sub(f)
+                                      Dim dlg = CType(f, frmlblDesiner)
+                                      dlg.cboTemplate.Text = "Shelf"
+                                      dlg.txtLabelX.Text = "300"
+                                      dlg.txtLabelY.Text = "150"
+                                      dlg.cboLabelType.SelectedItem = "Png"
+                                      dlg.cboInfo.SelectedItem = "Part_Name"
+                                      dlg.txtFontSize.Text = "16"
+                                      dlg.btnAdd.PerformClick()
+                                      dlg.cboInfo.SelectedItem = "AddBarCode"
+                                      dlg.txtDiscription.Text = "Part_Name|PartID"
+                                      dlg.txtX.Text = "10" : dlg.txtY.Text = "40" : dlg.txtXL.Text = "80" : dlg.txtYL.Text = "80"
+                                      dlg.btnAdd.PerformClick()
+                                      ' The barcode dragged 50 right and 20 down.
+                                      Dim code = dlg.pnlLabel.Controls.OfType(Of clsLabelInfoButton).Last
+                                      Mouse(code, "OnMouseDown", 5, 5, MouseButtons.Left)
+                                      Mouse(code, "OnMouseMove", 55, 25, MouseButtons.Left)
+                                      Mouse(code, "OnMouseUp", 55, 25, MouseButtons.Left)
+                                      dlg.btnSave.PerformClick()
+                                      dlg.btnNew.PerformClick()
+                                      cleared = dlg.pnlLabel.Controls.Count = 0
+                                      dlg.cboTemplate.SelectedItem = "Shelf"
+                                      reopened.AddRange(dlg.pnlLabel.Controls.OfType(Of clsLabelInfoButton))
+                                      labelSize = dlg.pnlLabel.Size
+                                      dlg.Close()
+                                  End Sub)
+            ' frmPost's Label Designer button.
+            Dim post As New frmPost
+            post.Show()
+            post.btnlblDesigner.PerformClick()
+            modMyini.SettingsFolder = dir
+            Assert.True(designed())
+            Assert.True(cleared)
+            Assert.Equal(New Size(300, 150), labelSize)
+            Assert.Equal({"Part_Name", "AddBarCode"}, reopened.Select(Function(b) b.lbl_Info).ToArray)
+            Assert.Equal(New Point(60, 60), New Point(reopened(1).lbl_X_Pos, reopened(1).lbl_Y_Pos))
+            Assert.Equal(New Point(60, 60), reopened(1).Location)
+            Dim template As clsLabelSet
+            Using fs As New FileStream(made(2), FileMode.Open)
+                template = New Xml.Serialization.XmlSerializer(GetType(clsLabelSet)).Deserialize(fs)
+            End Using
+            Assert.Equal(16, template.lstLabelPos(0)._fontSize)
+
+            ' The next label run with this template: a Png label of its size, the barcode where
+            ' it was dragged to, of the part's name and ID.
+            Dim folder As String = LabelRun("Shelf")
+            Using label As New Bitmap(folder & "/lbl_7.png"), box = label.Clone(New Rectangle(55, 55, 90, 90), label.PixelFormat)
+                Assert.Equal(New Size(300, 150), label.Size)
+                Dim code = New BarcodeReader With {.Options = New Common.DecodingOptions With {.TryHarder = True}}.Decode(box)
+                Assert.Equal("Side|12", code.Text)
+            End Using
+        Finally
+            For Each f In made
+                File.Delete(f)
+            Next
+        End Try
     End Sub
+
+    ''' <summary>
+    ''' A post's label run (clsScriptCNC.PrintLabels, as a post script asks) with the post's label
+    ''' template named template, for one Maple sheet holding part 7 ("Side", label lbl_7) and one
+    ''' waste piece; what the posting leaves in temp (the sheet picture, the parts list) is put there
+    ''' first. Returns the labels' folder once the label file is written.
+    ''' </summary>
+    Private Shared Function LabelRun(ByVal template As String) As String
+        Dim data As String = Application.CommonAppDataPath
+        Dim frm = StartMain()
+        Dim maple As New clsMaterial With {._Name = "Maple", ._Thicknes = 0.75}
+        maple.Sheets.Add(New clsSheets With {._SizeX = 96, ._SizeY = 48})
+        maple.Parts.Add(New clsParts With {.CadNumber = 7, .File_Name = "/parts/side_1.dxf", .Part_Name = "Side", .PartID = "12", .Width = 12, .Length = 30, .SheetNumber = 0, .DidFit = True, .LabelName = "lbl_7"})
+        maple.Waste.Add(New clsWaste With {.sheetNumber = 0, .WasteStart = New CalneLix.XYZ With {.X = 20, .Y = 0.25}, .WasteEnd = New CalneLix.XYZ With {.X = 95.75, .Y = 47.75}})
+        frm.Material.Add("Maple", maple)
+        Directory.CreateDirectory(data & "/temp")
+        Using sheet As New Bitmap(1920, 960), fs As New FileStream(data & "/temp/Sheet_1.bmp", FileMode.Create)
+            sheet.Save(fs, Imaging.ImageFormat.Bmp)
+        End Using
+        Dim parts As New clsPartsXML
+        frm.saveXMLNew("Maple", parts, 0)
+        Using fs As New FileStream(data & "/temp/_PartsInfo.XML", FileMode.Create)
+            Call New Xml.Serialization.XmlSerializer(GetType(clsPartsXML)).Serialize(fs, parts)
+        End Using
+        frm.frmToolPathPane.LabelFile = template
+
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "pn3lbl_" & Guid.NewGuid.ToString("N"))
+        Call New clsScriptCNC().PrintLabels(folder, "", 2, "", "Bmp")
+        Dim sw = Stopwatch.StartNew
+        While Not File.Exists(folder & "/_PartsInfo_PartsInfo.pnlbl") And sw.ElapsedMilliseconds < 20000
+            Pump()
+        End While
+        Return folder
+    End Function
 
     ''' <summary>
     ''' A mouse event raised on a control, as the mouse would.
