@@ -137,6 +137,9 @@ Partial Public Class frmMain
         isSilent = args.Length > 2
         LoadParts(importFile)
         If isSilent Then
+            ' As the Save Tool Paths button does, with the job's layers listed first.
+            frmToolPathPane.ListJobLayers()
+            frmToolPathPane.CalulateSave = True
             frmToolPathPane.cmdSaveToolPaths2(args(2))
             isSilent = False
         End If
