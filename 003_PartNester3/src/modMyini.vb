@@ -63,7 +63,7 @@ Module modMyini
 
         If Not SingleNode Is Nothing Then
             ' if the node already exists, change the value
-            SingleNode.ChildNodes(0).InnerText = SettingValue
+            SingleNode.InnerText = SettingValue
         Else
 
             ' otherwise create the nodes and set the value

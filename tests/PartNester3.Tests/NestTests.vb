@@ -325,6 +325,15 @@ Public Class NestTests
     End Sub
 
     <Fact>
+    Public Shared Sub Settings_ASettingSavedEmptyTakesANewValue()
+        If Outside(AddressOf Settings_ASettingSavedEmptyTakesANewValue) Then Exit Sub
+        NewSettings()
+        XMLWriteSettings("Nesting", "Waste_Layer", "", "")
+        XMLWriteSettings("Nesting", "Waste_Layer", "zWaste", "")
+        Assert.Equal("zWaste", XMLReadSetting("Nesting", "Waste_Layer", "", ""))
+    End Sub
+
+    <Fact>
     Public Shared Sub Waste_SavedSettingsDrawWasteAndTrimOutlines()
         If Outside(AddressOf Waste_SavedSettingsDrawWasteAndTrimOutlines) Then Exit Sub
         Dim frm = StartWithJob()
