@@ -123,6 +123,8 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub DockingPaneManager_Resize(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' The Tool Paths pane's scrolling panel keeps to the pane's height, so all of it can be reached.
+        If sender Is frmToolPathPane Then frmToolPathPane.Panel1.Height = Math.Max(0, frmToolPathPane.ClientSize.Height - frmToolPathPane.Panel1.Top)
         My_Resize()
     End Sub
 
