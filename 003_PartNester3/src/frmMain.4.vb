@@ -106,7 +106,6 @@ Partial Public Class frmMain
         Dim Cad As New AxEWdraw
         Cad.Name = "Cad" & Cad2.Count
         Cad.Dock = DockStyle.Fill
-        Cad.Visible = (Cad2.Count = 0)
         Me.Controls.Add(Cad)
         Cad.BringToFront()
         Cad2.Add(Cad)

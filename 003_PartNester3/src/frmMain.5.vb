@@ -199,22 +199,16 @@ Partial Public Class frmMain
             Dim last As Integer = pts.Count - 1
             Dim closed As Boolean = Math.Abs(pts(0).X - pts(last).X) < 0.000001 And Math.Abs(pts(0).Y - pts(last).Y) < 0.000001
             UseLayer(pl._LayerName)
-            Dim before As Integer = Cad2(0).GetEntSize
-            Cad2(0).ToDrawPolyLine()
-            Cad2(0).SendCommandStr(Pt(pts(0).X, pts(0).Y, pts(0).Z))
+            Dim segs As New List(Of minMax)
             For c As Integer = 0 To last - 1
-                If pts(c).isArc Then
-                    Cad2(0).SendCommandStr("a")
-                    Cad2(0).SendCommandStr(Pt(pts(c).vX, pts(c).vY, pts(c).Z))
-                    Cad2(0).SendCommandStr(Pt(pts(c + 1).X, pts(c + 1).Y, pts(c + 1).Z))
-                    Cad2(0).SendCommandStr("l")
-                ElseIf closed And c = last - 1 Then
-                    Cad2(0).SendCommandStr("c")
-                Else
-                    Cad2(0).SendCommandStr(Pt(pts(c + 1).X, pts(c + 1).Y, pts(c + 1).Z))
-                End If
+                Dim seg As New minMax
+                seg.minx = pts(c).X : seg.miny = pts(c).Y : seg.minz = pts(c).Z
+                seg.maxx = pts(c + 1).X : seg.maxy = pts(c + 1).Y : seg.maxz = pts(c + 1).Z
+                seg.Vx = pts(c).vX : seg.Vy = pts(c).vY : seg.Vz = pts(c).Z : seg.isArc = pts(c).isArc
+                segs.Add(seg)
             Next
-            Cad2(0).SendCommandStr("")
+            Dim before As Integer = Cad2(0).GetEntSize
+            SendPolyLine(segs, closed)
             TagLast(userData, before)
         Next
         For Each cr As clsCircles In dxf.lstCircles
@@ -227,6 +221,30 @@ Partial Public Class frmMain
                 TagLast(userData, before)
             End If
         Next
+    End Sub
+
+    ''' <summary>
+    ''' Types a polyline into the view's polyline tool: the first segment's start, then each
+    ''' segment's end ("a", middle, end, "l" for an arc); a closed one ends with "c" in place of
+    ''' the last straight segment's end.
+    ''' </summary>
+    Private Sub SendPolyLine(ByVal segs As List(Of minMax), ByVal closed As Boolean)
+        Cad2(0).ToDrawPolyLine()
+        Cad2(0).SendCommandStr(Pt(segs(0).minx, segs(0).miny, segs(0).minz))
+        For s As Integer = 0 To segs.Count - 1
+            Dim seg As minMax = segs(s)
+            If seg.isArc Then
+                Cad2(0).SendCommandStr("a")
+                Cad2(0).SendCommandStr(Pt(seg.Vx, seg.Vy, seg.Vz))
+                Cad2(0).SendCommandStr(Pt(seg.maxx, seg.maxy, seg.maxz))
+                Cad2(0).SendCommandStr("l")
+            ElseIf closed And s = segs.Count - 1 Then
+                Cad2(0).SendCommandStr("c")
+            Else
+                Cad2(0).SendCommandStr(Pt(seg.maxx, seg.maxy, seg.maxz))
+            End If
+        Next
+        Cad2(0).SendCommandStr("")
     End Sub
 
     ''' <summary>
@@ -403,6 +421,19 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
+    ''' One part for a parts XML: its info and its placed outlines.
+    ''' </summary>
+    Private Function NewPartXML(ByVal pt As clsParts) As clsPartXML
+        Dim partXML As New clsPartXML
+        partXML.PartInfo = pt
+        If pt.DXFGoe IsNot Nothing Then
+            partXML.lstPolyLines = pt.DXFGoe.lstPolyLines
+            partXML.lstCircles = pt.DXFGoe.lstCircles
+        End If
+        Return partXML
+    End Function
+
+    ''' <summary>
     ''' The job as a parts XML: the sheets (CadKey) and every part with its placed outlines. With a
     ''' file name it is also written there (".xml" added when the name has another ending).
     ''' </summary>
@@ -411,13 +442,7 @@ Partial Public Class frmMain
         job.lstMaterial = CadKey
         For Each key As String In Material.Keys
             For Each pt As clsParts In Material(key).Parts
-                Dim partXML As New clsPartXML
-                partXML.PartInfo = pt
-                If pt.DXFGoe IsNot Nothing Then
-                    partXML.lstPolyLines = pt.DXFGoe.lstPolyLines
-                    partXML.lstCircles = pt.DXFGoe.lstCircles
-                End If
-                job.lstParts.Add(partXML)
+                job.lstParts.Add(NewPartXML(pt))
             Next
         Next
         If fileName > "" Then
@@ -452,9 +477,8 @@ Partial Public Class frmMain
                     dxf.WriteCircle(c, layer)
                 Case 2, 3, 7, 8, 9
                     Dim pts As New List(Of XYZ)
-                    Dim seg As New minMax
-                    For s As Integer = 0 To Cad2(0).GetPolyLineSegmentSize(ent) - 1
-                        Cad2(0).GetPolyLineSegment(ent, s, seg.minx, seg.miny, seg.minz, seg.maxx, seg.maxy, seg.maxz, seg.Vx, seg.Vy, seg.Vz, seg.isArc)
+                    Dim segs As List(Of minMax) = EntitySegments(ent)
+                    For Each seg As minMax In segs
                         Dim p As New XYZ
                         p.X = seg.minx
                         p.Y = seg.miny
@@ -468,10 +492,11 @@ Partial Public Class frmMain
                         pts.Add(p)
                     Next
                     If pts.Count = 0 Then Continue For
+                    Dim lastSeg As minMax = segs(segs.Count - 1)
                     Dim e As New XYZ
-                    e.X = seg.maxx
-                    e.Y = seg.maxy
-                    e.Z = seg.maxz
+                    e.X = lastSeg.maxx
+                    e.Y = lastSeg.maxy
+                    e.Z = lastSeg.maxz
                     pts.Add(e)
                     dxf.WritePolyLine(pts, layer, "")
             End Select

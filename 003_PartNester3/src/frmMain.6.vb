@@ -35,12 +35,7 @@ Partial Public Class frmMain
         Dim pieces As New List(Of List(Of minMax))
         Dim ents As New List(Of Integer)
         For Each ent As Integer In SelectedEnts()
-            Dim segs As New List(Of minMax)
-            For s As Integer = 0 To Cad2(0).GetPolyLineSegmentSize(ent) - 1
-                Dim mm As New minMax
-                Cad2(0).GetPolyLineSegment(ent, s, mm.minx, mm.miny, mm.minz, mm.maxx, mm.maxy, mm.maxz, mm.Vx, mm.Vy, mm.Vz, mm.isArc)
-                segs.Add(mm)
-            Next
+            Dim segs As List(Of minMax) = EntitySegments(ent)
             If segs.Count > 0 Then
                 pieces.Add(segs)
                 ents.Add(ent)
@@ -90,6 +85,27 @@ Partial Public Class frmMain
         Cad2(0).Refresh()
     End Sub
 
+    ''' <summary>
+    ''' One segment of a polyline (or rectangle) in the sheet view: start in min, end in max, an
+    ''' arc's middle point in V.
+    ''' </summary>
+    Private Function EntitySegment(ent As Integer, index As Integer) As minMax
+        Dim mm As New minMax
+        Cad2(0).GetPolyLineSegment(ent, index, mm.minx, mm.miny, mm.minz, mm.maxx, mm.maxy, mm.maxz, mm.Vx, mm.Vy, mm.Vz, mm.isArc)
+        Return mm
+    End Function
+
+    ''' <summary>
+    ''' All segments of a polyline (or rectangle) in the sheet view, in order; none for other entities.
+    ''' </summary>
+    Private Function EntitySegments(ent As Integer) As List(Of minMax)
+        Dim segs As New List(Of minMax)
+        For s As Integer = 0 To Cad2(0).GetPolyLineSegmentSize(ent) - 1
+            segs.Add(EntitySegment(ent, s))
+        Next
+        Return segs
+    End Function
+
     Private Function SamePoint(x1 As Double, y1 As Double, x2 As Double, y2 As Double) As Boolean
         Return getToloracne(x1, x2) < 0.01 And getToloracne(y1, y2) < 0.01
     End Function
@@ -133,8 +149,7 @@ Partial Public Class frmMain
         End If
         If Cad2(0).GetEntSize <= DistStart Then Exit Sub
         Dim line As Integer = Cad2(0).GetEntID(Cad2(0).GetEntSize)
-        Dim mm As New minMax
-        Cad2(0).GetPolyLineSegment(line, 0, mm.minx, mm.miny, mm.minz, mm.maxx, mm.maxy, mm.maxz, mm.Vx, mm.Vy, mm.Vz, mm.isArc)
+        Dim mm As minMax = EntitySegment(line, 0)
         DistXYZ.X = mm.maxx - mm.minx
         DistXYZ.Y = mm.maxy - mm.miny
         DistXYZ.Z = mm.maxz - mm.minz
@@ -220,27 +235,21 @@ Partial Public Class frmMain
                     send(turn(mm.Vx, mm.Vy, mm.Vz))
                     send(turn(mm.maxx, mm.maxy, mm.maxz))
                 Case Else 'polylines and rectangles
-                    Dim size As Integer = Cad2(0).GetPolyLineSegmentSize(ent)
-                    If size = 0 Then Continue For
-                    Dim first As New minMax
-                    Cad2(0).GetPolyLineSegment(ent, 0, first.minx, first.miny, first.minz, first.maxx, first.maxy, first.maxz, first.Vx, first.Vy, first.Vz, first.isArc)
-                    Cad2(0).SetCurLayer(Cad2(0).GetEntLayer(ent))
-                    Cad2(0).ToDrawPolyLine()
-                    send(turn(first.minx, first.miny, first.minz))
-                    For s As Integer = 0 To size - 1
-                        Cad2(0).GetPolyLineSegment(ent, s, mm.minx, mm.miny, mm.minz, mm.maxx, mm.maxy, mm.maxz, mm.Vx, mm.Vy, mm.Vz, mm.isArc)
-                        If mm.isArc Then
-                            Cad2(0).SendCommandStr("a")
-                            send(turn(mm.Vx, mm.Vy, mm.Vz))
-                            send(turn(mm.maxx, mm.maxy, mm.maxz))
-                            Cad2(0).SendCommandStr("l")
-                        ElseIf s = size - 1 And size > 1 And SamePoint(mm.maxx, mm.maxy, first.minx, first.miny) Then
-                            Cad2(0).SendCommandStr("c")
-                        Else
-                            send(turn(mm.maxx, mm.maxy, mm.maxz))
-                        End If
+                    Dim segs As List(Of minMax) = EntitySegments(ent)
+                    If segs.Count = 0 Then Continue For
+                    Dim first As minMax = segs(0)
+                    Dim lastSeg As minMax = segs(segs.Count - 1)
+                    Dim closed As Boolean = segs.Count > 1 And SamePoint(lastSeg.maxx, lastSeg.maxy, first.minx, first.miny)
+                    For Each seg As minMax In segs
+                        Dim a As XYZ = turn(seg.minx, seg.miny, seg.minz)
+                        Dim b As XYZ = turn(seg.maxx, seg.maxy, seg.maxz)
+                        Dim v As XYZ = turn(seg.Vx, seg.Vy, seg.Vz)
+                        seg.minx = a.X : seg.miny = a.Y : seg.minz = a.Z
+                        seg.maxx = b.X : seg.maxy = b.Y : seg.maxz = b.Z
+                        seg.Vx = v.X : seg.Vy = v.Y : seg.Vz = v.Z
                     Next
-                    Cad2(0).SendCommandStr("")
+                    Cad2(0).SetCurLayer(Cad2(0).GetEntLayer(ent))
+                    SendPolyLine(segs, closed)
             End Select
             Cad2(0).Delete(ent)
             Cad2(0).AddOrRemoveSelect(Cad2(0).GetEntID(Cad2(0).GetEntSize))

@@ -38,15 +38,7 @@ Partial Public Class frmMain
         ErrorSub = "saveXMLNew"
         If Not Material.ContainsKey(materialKey) Then Exit Sub
         For Each part As clsParts In Material(materialKey).Parts
-            If part.SheetNumber = sheetNo And part.DidFit Then
-                Dim partXML As New clsPartXML
-                partXML.PartInfo = part
-                If part.DXFGoe IsNot Nothing Then
-                    partXML.lstPolyLines = part.DXFGoe.lstPolyLines
-                    partXML.lstCircles = part.DXFGoe.lstCircles
-                End If
-                parts.lstParts.Add(partXML)
-            End If
+            If part.SheetNumber = sheetNo And part.DidFit Then parts.lstParts.Add(NewPartXML(part))
         Next
     End Sub
 
