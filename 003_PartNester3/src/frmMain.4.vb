@@ -154,7 +154,14 @@ Partial Public Class frmMain
             MessageBox.Show("Could not find " & FileName)
             Exit Sub
         End If
-        Process.Start(FileName)
+        ' Mono's Process.Start runs a document itself instead of handing it on: where xdg-open is on
+        ' the PATH (Linux), it opens the file with the system's program for its type.
+        Dim Opener As String = Environment.GetEnvironmentVariable("PATH").Split(IO.Path.PathSeparator).Select(Function(d) IO.Path.Combine(d, "xdg-open")).FirstOrDefault(AddressOf IO.File.Exists)
+        If Opener IsNot Nothing Then
+            Process.Start(Opener, """" & FileName.Replace("\"c, "/"c) & """")
+        Else
+            Process.Start(FileName)
+        End If
     End Sub
 
 End Class

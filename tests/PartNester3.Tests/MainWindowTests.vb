@@ -55,19 +55,34 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Shared Sub MenuAndToolbar_ReachExecuteWithTheirId_HelpReportsAMissingPdf()
-        If Outside(AddressOf MenuAndToolbar_ReachExecuteWithTheirId_HelpReportsAMissingPdf) Then Exit Sub
-        NewSettings()
+    Public Shared Sub MenuAndToolbar_ReachExecuteWithTheirId_HelpHandsOnTheShippedPdf()
+        If Outside(AddressOf MenuAndToolbar_ReachExecuteWithTheirId_HelpHandsOnTheShippedPdf) Then Exit Sub
+        Dim dir = NewSettings()
         Dim frm = StartMain()
         ' Pan (1502) and Orbit (1503) check their own button.
         Dim pan = CType(ToolButton(frm, "Pan"), ToolStripButton)
         pan.PerformClick()
         Assert.True(pan.Checked)
         Assert.False(CType(ToolButton(frm, "Orbit"), ToolStripButton).Checked)
-        ' Help (1400) opens SettingsFolder\PartNester Help.pdf; here there is none.
-        Dim message = AnswerMessage()
+        ' Help (1400) opens SettingsFolder\PartNester Help.pdf, which the start copied there, with
+        ' xdg-open: here one on the PATH that writes down what it was handed.
+        Dim help = dir & "/PartNester Help.pdf"
+        Assert.StartsWith("%PDF-", File.ReadAllText(help))
+        File.WriteAllText(dir & "/xdg-open", "#!/bin/sh" & vbLf & "echo ""$1"" > """ & dir & "/opened""" & vbLf)
+        Diagnostics.Process.Start("chmod", "+x """ & dir & "/xdg-open""").WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", dir & ":" & Environment.GetEnvironmentVariable("PATH"))
+        Dim messages = AnswerMessages()
         MenuItem(frm, "&Help", "Help").PerformClick()
-        Assert.Contains("PartNester Help.pdf", message())
+        For i As Integer = 1 To 50
+            If File.Exists(dir & "/opened") Then Exit For
+            Pump()
+        Next
+        Assert.Equal(help, File.ReadAllText(dir & "/opened").Trim)
+        ' Without the document, Help says so.
+        File.Delete(help)
+        MenuItem(frm, "&Help", "Help").PerformClick()
+        Pump()
+        Assert.Equal({"Could not find " & dir & "\PartNester Help.pdf"}, messages)
         Assert.False(frm.IsDisposed)
     End Sub
 
