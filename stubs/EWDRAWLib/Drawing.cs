@@ -224,12 +224,39 @@ namespace EWDRAWLib
 
         List<Ent> Visible() { return Ents.Where(e => { var l = FindLayer(e.Layer); return l == null || l.Visible; }).ToList(); }
 
+        /// <summary>Where drawing points show in a view of the given size; null when nothing is visible.</summary>
+        Func<P3, PointF> Map(int width, int height)
+        {
+            double minX, minY, scale, ox, oy;
+            if (!Fit(width, height, out minX, out minY, out scale, out ox, out oy)) return null;
+            return p => new PointF((float)(ox + (p.X - minX) * scale), (float)(height - oy - (p.Y - minY) * scale));
+        }
+
+        /// <summary>The visible entity whose outline passes nearest the view's pixel, within tolerance
+        /// pixels (the later one of two as near); 0 when none does.</summary>
+        public int Pick(int width, int height, Point pixel, double tolerance)
+        {
+            var map = Map(width, height);
+            int found = 0;
+            if (map == null) return found;
+            foreach (var e in Visible())
+                foreach (var sp in e.Outline().Select(pts => pts.Select(map).ToList()))
+                    for (int i = 0; i < sp.Count; i++)
+                    {
+                        PointF a = sp[i], b = sp[Math.Min(i + 1, sp.Count - 1)];
+                        double dx = b.X - a.X, dy = b.Y - a.Y, l2 = dx * dx + dy * dy;
+                        double t = l2 == 0 ? 0 : Math.Max(0, Math.Min(1, ((pixel.X - a.X) * dx + (pixel.Y - a.Y) * dy) / l2));
+                        double d = Math.Sqrt(Math.Pow(a.X + t * dx - pixel.X, 2) + Math.Pow(a.Y + t * dy - pixel.Y, 2));
+                        if (d <= tolerance) { tolerance = d; found = e.Id; }
+                    }
+            return found;
+        }
+
         public void Render(Graphics g, int width, int height, Color back, ICollection<int> selected, int selectionColor, int pointSize)
         {
             g.Clear(back);
-            double minX, minY, scale, ox, oy;
-            if (!Fit(width, height, out minX, out minY, out scale, out ox, out oy)) return;
-            Func<P3, PointF> map = p => new PointF((float)(ox + (p.X - minX) * scale), (float)(height - oy - (p.Y - minY) * scale));
+            var map = Map(width, height);
+            if (map == null) return;
             foreach (var e in Visible())
             {
                 var c = ToColor(selected.Contains(e.Id) ? selectionColor : ColorOf(e));

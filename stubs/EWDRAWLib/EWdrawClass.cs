@@ -4,7 +4,8 @@
 // current layer) and answers the programs' queries from it. Copy, MoveTo, Stretch, Delete, Offset
 // (closed outlines through Clipper2), Undo/Redo, SaveEwd/OpenEwd (a plain text format of its own),
 // DeleteAll and SaveViewToBMP work for real. Views, zoom, pan, orbit, materials, textures and
-// lights are accepted and render nothing. Its window paints the entities on a plain background.
+// lights are accepted and render nothing. Its window paints the entities on a plain background,
+// the selected ones in the selection colour; a left click on an outline picks that entity.
 using System;
 using System.Collections.Generic;
 using System.Drawing;
@@ -27,6 +28,8 @@ namespace EWDRAWLib
         readonly List<P3> buffer3D = new List<P3>();
         int selectionColor = 255;
         int pointSize = 50;
+        Point pressedAt;                // where the left button went down: a click picks
+        const int PickPixels = 4;       // how near the cursor an outline must pass to be picked
 
         public EWdrawClass()
         {
@@ -104,6 +107,7 @@ namespace EWDRAWLib
         {
             base.OnMouseDown(e);
             Focus();
+            if (e.Button == MouseButtons.Left) pressedAt = e.Location;
             RaiseView(e, (s, b, k, x, y) => s.ViewMouseDown(b, k, x, y));
         }
 
@@ -116,6 +120,13 @@ namespace EWDRAWLib
         protected override void OnMouseUp(MouseEventArgs e)
         {
             base.OnMouseUp(e);
+            // A left click (down and up at about one spot) toggles the entity under the cursor in
+            // the selection, as AddOrRemoveSelect does; the events reach the program as before.
+            if (e.Button == MouseButtons.Left && Math.Abs(e.X - pressedAt.X) <= 2 && Math.Abs(e.Y - pressedAt.Y) <= 2)
+            {
+                int ent = dwg.Pick(ClientSize.Width, ClientSize.Height, e.Location, PickPixels);
+                if (ent != 0) AddOrRemoveSelect(ent);
+            }
             RaiseView(e, (s, b, k, x, y) => s.ViewMouseUp(b, k, x, y));
             foreach (var s in sinks.ToArray()) s.MouseUp((short)ButtonCode(e.Button), (short)ShiftCode(), e.X, e.Y);
         }

@@ -220,6 +220,46 @@ Public Class CadTests
         Assert.False(pane.btnStretch.Enabled)
     End Sub
 
+    ''' <summary>
+    ''' Presses and releases the left button at a drawing point of the sheet view, through the
+    ''' view's own mouse events; its pixel is found from the status bar's cursor read-out at two.
+    ''' </summary>
+    Private Shared Sub ClickView(ByVal frm As frmMain, ByVal x As Double, ByVal y As Double)
+        Dim view As Control = frm.Cad2(0).Controls(0)
+        Dim mouse = Sub(name As String, px As Integer, py As Integer, button As MouseButtons)
+                        GetType(Control).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(view, {New MouseEventArgs(button, 1, px, py, 0)})
+                    End Sub
+        Dim readOut = Function(px As Integer) As Double()
+                          mouse("OnMouseMove", px, px, MouseButtons.None)
+                          Return {CDbl(frm.StatusX.Text.Substring(3)), CDbl(frm.statusY.Text.Substring(3))}
+                      End Function
+        Dim p0 = readOut(0), p1 = readOut(100)
+        Dim atX = CInt((x - p0(0)) / (p1(0) - p0(0)) * 100), atY = CInt((y - p0(1)) / (p1(1) - p0(1)) * 100)
+        mouse("OnMouseDown", atX, atY, MouseButtons.Left)
+        mouse("OnMouseUp", atX, atY, MouseButtons.Left)
+    End Sub
+
+    <Fact>
+    Public Shared Sub ClickOnAnOutline_PicksItForTheDrawingPanesMove()
+        If Outside(AddressOf ClickOnAnOutline_PicksItForTheDrawingPanesMove) Then Exit Sub
+        Dim frm = StartWithDrawingPane()
+        Dim cad = frm.Cad2(0)
+        MenuItem(frm, "&Draw", "Rectangle").PerformClick()
+        Enter(frm, "10,10", "40,30")
+        Dim rect As Integer = LastEnt(frm)
+        MenuItem(frm, "&Draw", "Circle").PerformClick()
+        Enter(frm, "60,25", "5")
+        ' A click on the rectangle's left edge picks it, and it alone.
+        ClickView(frm, 10, 20)
+        Assert.Equal(1, cad.GetSelectEntSize)
+        Assert.True(cad.IsSelected(rect))
+        MenuItem(frm, "&Modify", "Move").PerformClick()
+        frm.frmdrawingPane.optRelitive.Checked = True
+        frm.frmdrawingPane.txtMoveX.Text = "5" : frm.frmdrawingPane.txtMoveY.Text = "2" : frm.frmdrawingPane.txtMoveZ.Text = "0"
+        Click(frm.frmdrawingPane.btnMove)
+        Assert.Equal({15.0, 12, 45, 32}, Box(frm, rect))
+    End Sub
+
     <Fact>
     Public Shared Sub ViewsUndoRedoDistance_AndTheViewEvents()
         If Outside(AddressOf ViewsUndoRedoDistance_AndTheViewEvents) Then Exit Sub
