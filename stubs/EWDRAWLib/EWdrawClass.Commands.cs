@@ -136,6 +136,7 @@ namespace EWDRAWLib
                             if (tool == Tool.Line) AddEnt(new Ent { Type = Ent.TPoly, Segs = { close } });
                             else { segments.Add(close); MakePolyLine(true); }
                         }
+                        else if (tool == Tool.PolyLine && segments.Count > 0) MakePolyLine(true);   // already back at its first point
                         CancelCommand();
                     }
                     else if (tool == Tool.PolyLine && (word == "a" || word == "arc")) { arcMode = true; arcMiddle = null; }

@@ -267,6 +267,16 @@ Public Class NestTests
         Pump()
         Assert.Equal(polys + circles, cad.GetEntSize)
         Assert.Equal("", cad.GetEntityUserData(cad.GetEntID(1)))
+        ' A closed outline away from the origin, written by CalneLix, comes in whole too (read back,
+        ' it ends on its first point twice).
+        Dim piece As New CalneLix.clsDXF
+        piece.WritePolyLine({New CalneLix.XYZ With {.X = 70}, New CalneLix.XYZ With {.X = 90}, New CalneLix.XYZ With {.X = 90, .Y = 6},
+                             New CalneLix.XYZ With {.X = 70, .Y = 6}, New CalneLix.XYZ With {.X = 70}}.ToList, "Cut")
+        piece.WriteDXF(SettingsFolder & "\piece.dxf")
+        AnswerFile(SettingsFolder & "\piece.dxf")
+        frm.ImportDXFToolStripMenuItem.PerformClick()
+        Pump()
+        Assert.Equal(polys + circles + 1, cad.GetEntSize)
 
         File.WriteAllText(SettingsFolder & "\importDXFLayers.xml", "<clsImportLayers><lstlayers /></clsImportLayers>")
         Using rule As New frmImportLayer
