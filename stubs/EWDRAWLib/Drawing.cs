@@ -239,14 +239,12 @@ namespace EWDRAWLib
             var map = Map(width, height);
             int found = 0;
             if (map == null) return found;
+            var at = new P3(pixel.X, pixel.Y, 0);
             foreach (var e in Visible())
-                foreach (var sp in e.Outline().Select(pts => pts.Select(map).ToList()))
+                foreach (var sp in e.Outline().Select(pts => pts.Select(map).Select(q => new P3(q.X, q.Y, 0)).ToList()))
                     for (int i = 0; i < sp.Count; i++)
                     {
-                        PointF a = sp[i], b = sp[Math.Min(i + 1, sp.Count - 1)];
-                        double dx = b.X - a.X, dy = b.Y - a.Y, l2 = dx * dx + dy * dy;
-                        double t = l2 == 0 ? 0 : Math.Max(0, Math.Min(1, ((pixel.X - a.X) * dx + (pixel.Y - a.Y) * dy) / l2));
-                        double d = Math.Sqrt(Math.Pow(a.X + t * dx - pixel.X, 2) + Math.Pow(a.Y + t * dy - pixel.Y, 2));
+                        double d = Geo.DistToSeg(at, sp[i], sp[Math.Min(i + 1, sp.Count - 1)]);
                         if (d <= tolerance) { tolerance = d; found = e.Id; }
                     }
             return found;
@@ -291,6 +289,14 @@ namespace EWDRAWLib
             cx = (a2 * (b.Y - c.Y) + b2 * (c.Y - a.Y) + c2 * (a.Y - b.Y)) / d;
             cy = (a2 * (c.X - b.X) + b2 * (a.X - c.X) + c2 * (b.X - a.X)) / d;
             return true;
+        }
+
+        /// <summary>How far p lies from the segment a-b (in X and Y).</summary>
+        public static double DistToSeg(P3 p, P3 a, P3 b)
+        {
+            double dx = b.X - a.X, dy = b.Y - a.Y, l2 = dx * dx + dy * dy;
+            double t = l2 < 1e-24 ? 0 : Math.Max(0, Math.Min(1, ((p.X - a.X) * dx + (p.Y - a.Y) * dy) / l2));
+            return p.Dist2D(new P3(a.X + t * dx, a.Y + t * dy, 0));
         }
 
         static double Norm(double a) { a %= 2 * Math.PI; if (a <= 0) a += 2 * Math.PI; return a; }

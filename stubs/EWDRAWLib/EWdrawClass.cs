@@ -465,7 +465,7 @@ namespace EWDRAWLib
             int near = 0; double best = double.MaxValue;
             for (int i = 0; i + 1 < pts.Count; i++)
             {
-                double d = DistToSeg(pick, pts[i], pts[i + 1]);
+                double d = Geo.DistToSeg(pick, pts[i], pts[i + 1]);
                 if (d < best) { best = d; near = i; }
             }
             var q0 = pts[near]; var q1 = pts[near + 1];
@@ -488,13 +488,6 @@ namespace EWDRAWLib
             var e = new Ent { Type = Ent.TPoly };
             for (int i = 1; i < outPts.Count; i++) e.Segs.Add(Seg.Line(outPts[i - 1], outPts[i]));
             return e;
-        }
-
-        static double DistToSeg(P3 p, P3 a, P3 b)
-        {
-            double dx = b.X - a.X, dy = b.Y - a.Y, l2 = dx * dx + dy * dy;
-            double t = l2 < 1e-24 ? 0 : Math.Max(0, Math.Min(1, ((p.X - a.X) * dx + (p.Y - a.Y) * dy) / l2));
-            return p.Dist2D(new P3(a.X + t * dx, a.Y + t * dy, 0));
         }
 
         // ---- selection ----
