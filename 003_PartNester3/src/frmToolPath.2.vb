@@ -167,11 +167,7 @@ Partial Public Class frmToolPath
         ErrorSub = "SaveTemplate"
         Dim newTemp As New clsLayerTemp
         Dim i As Integer
-        Dim key As String
         Dim test As Boolean = False
-        Dim newString As String
-        Dim selectcutabbrv As String = XMLReadSetting("Machine", "LayerTools", "LayerTools", SettingsFolder & "\MachineSettings.xml")
-        Dim LayerFile As String = SettingsFolder & "\MachineSettings\" & selectcutabbrv & ".dat"
         If Check_values() = False Then Exit Sub
         If cboLayers.Text = "" Then
             MessageBox.Show("A layer name must be selected")
@@ -266,16 +262,27 @@ Partial Public Class frmToolPath
         Else
             LayerTemps(newTemp.LayerName) = newTemp
         End If
-        For Each key In LayerTemps.Keys
-            Console.WriteLine(LayerTemps(key).LayerName)
-            newString = newString & LayerTemps(key).CSV & vbCrLf
-        Next
-        IO.File.WriteAllText(LayerFile, newString)
+        WriteLayerFile()
         ' Refreshes usedTools and recolours the layer list so a conflicting tool number shows as
         ' soon as the template is saved.
         ToolsUsed()
         CheckToolNumbers(True)
 
+    End Sub
+
+    ''' <summary>
+    ''' Writes every template of LayerTemps, one CSV line each, to the template file of the machine
+    ''' in use.
+    ''' </summary>
+    Private Sub WriteLayerFile()
+        Dim newString As String = ""
+        Dim selectcutabbrv As String = XMLReadSetting("Machine", "LayerTools", "LayerTools", SettingsFolder & "\MachineSettings.xml")
+        Dim LayerFile As String = SettingsFolder & "\MachineSettings\" & selectcutabbrv & ".dat"
+        For Each key As String In LayerTemps.Keys
+            Console.WriteLine(LayerTemps(key).LayerName)
+            newString = newString & LayerTemps(key).CSV & vbCrLf
+        Next
+        IO.File.WriteAllText(LayerFile, newString)
     End Sub
     ''' <summary>
     ''' AddOrRemoveSelect toggles, so the first call clears any existing selection. The second then

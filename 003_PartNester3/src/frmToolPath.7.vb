@@ -155,14 +155,10 @@ Partial Public Class frmToolPath
             MessageBox.Show("A post must be selected")
             Exit Sub
         End If
-        Dim selectcutabbrv As String = XMLReadSetting("Machine", "LayerTools", "LayerTools", SettingsFolder & "\MachineSettings.xml")
-        Dim LayerFile As String = SettingsFolder & "\MachineSettings\" & selectcutabbrv & ".dat"
-        Dim newString As String = ""
         For Each key As String In LayerTemps.Keys
             LayerTemps(key).PostProcessor = cboPost.Text
-            newString = newString & LayerTemps(key).CSV & vbCrLf
         Next
-        File.WriteAllText(LayerFile, newString)
+        WriteLayerFile()
     End Sub
 
     ''' <summary>
