@@ -40,7 +40,7 @@ Public Class clsImport
         For x = 1 To tmpArray.Count - 1
             'Break up the comma delimited data into useArray
             useArray = tmpArray(x).Split(",")
-            If useArray.Count > 1 Then
+            If useArray.Count > 4 Then
                 For y = 0 To theImports.Count - 1
                     ' For each value in useArray compare to imports list
                     If useArray(0) = theImports(y).importName Then
@@ -66,12 +66,12 @@ Public Class clsImport
                         newImport = New clsImport
                         newImport.importName = useArray(0)
                         newImport.drawerType = tmpStyle
-                        newImport.drawerCount = useArray(4)
+                        newImport.drawerCount = tmpCount
                         newImport.realName = tmpCab
                         newImport.PartName = PartName
                         theImports.Add(newImport)
                     ElseIf ans = DialogResult.Cancel Then
-                        Exit Sub
+                        Exit For
                     End If
                 End If
                 If tmpCab <> "Skip This" Then

@@ -59,16 +59,26 @@ Public Class CalneLixJobs
     End Sub
 
     <Fact>
-    Public Shared Sub Import_CancelStopsWithoutSavingTheTable()
-        If Outside(AddressOf Import_CancelStopsWithoutSavingTheTable) Then Exit Sub
+    Public Shared Sub Import_CancelStopsAndKeepsTheCodesMappedBefore()
+        If Outside(AddressOf Import_CancelStopsAndKeepsTheCodesMappedBefore) Then Exit Sub
         Dim frm = StartMain()
         Dim csv = SettingsFolder & "\job.csv"
-        File.WriteAllLines(csv, {"Code,W,H,D,Qty", "X1,30,34.5,24,1"})
-        Answer(Of frmImport)(Sub(dlg) dlg.btnCancel.PerformClick())
+        File.WriteAllLines(csv, {"Code,W,H,D,Qty", "X1,30,34.5,24,1", "X2,36,34.5,24,1", "X3,24,34.5,24,1"})
+        Answer(Of frmImport)(Sub(dlg)
+                                 dlg.cboCabType.SelectedItem = "Base"
+                                 dlg.cboDrawerCount.SelectedIndex = 2
+                                 Answer(Of frmImport)(Sub(d2) d2.btnCancel.PerformClick())
+                                 dlg.btnOK.PerformClick()
+                             End Sub)
         Dim imp As New clsImport
         imp.readFile(csv)
-        Assert.Empty(frm.Cabinets)
-        Assert.False(File.Exists(SettingsFolder & "\ImportTable.bin"))
+        Assert.Equal({30.0}, frm.Cabinets.Select(Function(c) c.Width))
+        ' X1 is kept with the drawer count chosen in the dialog.
+        Using fs As New FileStream(SettingsFolder & "\ImportTable.bin", FileMode.Open)
+            Dim table As List(Of clsImport) = New Runtime.Serialization.Formatters.Binary.BinaryFormatter().Deserialize(fs)
+            Assert.Equal({"X1"}, table.Select(Function(i) i.importName))
+            Assert.Equal(CInt(frm.cboDrawerCount.Items(2)), table(0).drawerCount)
+        End Using
     End Sub
 
     <Fact>
