@@ -32,9 +32,8 @@ Public Class FixedShelf
         Return True
     End Function
     Public Function getSettings(ByVal CabType)
-        ' Cut is read with False passed as text instead of its current value, although _Cut starts
-        ' True. Every other key here passes the current value.
-        _Cut = XMLReadSetting(CabType & SettingName, "Cut", False.ToString, xmlCabSettingsFile)
+        ' Cut, like every other key here, passes the current value.
+        _Cut = XMLReadSetting(CabType & SettingName, "Cut", _Cut.ToString, xmlCabSettingsFile)
         _LayerName = XMLReadSetting(CabType & SettingName, "LayerName", _LayerName, xmlCabSettingsFile)
         _Space = XMLReadSetting(CabType & SettingName, "Space", _Space.ToString, xmlCabSettingsFile)
         _FromFront = XMLReadSetting(CabType & SettingName, "FromFront", _FromFront.ToString, xmlCabSettingsFile)
@@ -57,7 +56,7 @@ Public Class FixedShelf
     Public lstHeights As New List(Of Double)
 
     ''' <summary>
-    ''' Except for Cut, these starting values are what getSettings passes with each key. Dado width
+    ''' These starting values are what getSettings passes with each key. Dado width
     ''' and depth start at 0.
     ''' </summary>
     Private _Cut As Boolean = True
