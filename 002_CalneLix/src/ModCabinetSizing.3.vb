@@ -149,9 +149,10 @@ Partial Module ModCabinetSizing
         Dim path1 As String
         path1 = modMyini.SettingsFolder & "\Doors\" & cb.MDFDrawer & ".bin"
 
-        Dim fs1 As New System.IO.FileStream(path1, IO.FileMode.Open)
-        MPDList = bf.Deserialize(fs1)    'Deserialize the object.
-        fs1.Close()  'Close the stream.
+        Using fs1 As New System.IO.FileStream(path1, IO.FileMode.Open)
+            MPDList = bf.Deserialize(fs1)    'Deserialize the object.
+            fs1.Close()  'Close the stream.
+        End Using
         Dim pt1 As New XYZ, pt2 As New XYZ
         For I = 0 To MPDList.lstDoorOffsets.Count - 1
             pt1.X = MPDList.lstDoorOffsets(I).RightLeft
@@ -177,9 +178,10 @@ Partial Module ModCabinetSizing
         Dim path1 As String
         path1 = modMyini.SettingsFolder & "\Doors\" & cb.MDFDoor & ".bin"
 
-        Dim fs1 As New System.IO.FileStream(path1, IO.FileMode.Open)
-        MPDList = bf.Deserialize(fs1)    'Deserialize the object.
-        fs1.Close()  'Close the stream.
+        Using fs1 As New System.IO.FileStream(path1, IO.FileMode.Open)
+            MPDList = bf.Deserialize(fs1)    'Deserialize the object.
+            fs1.Close()  'Close the stream.
+        End Using
         Dim pt1 As New XYZ, pt2 As New XYZ
         For I = 0 To MPDList.lstDoorOffsets.Count - 1
             pt1.X = MPDList.lstDoorOffsets(I).TopBottom

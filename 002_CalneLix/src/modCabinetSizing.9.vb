@@ -104,8 +104,8 @@ Partial Module ModCabinetSizing
         Dim DadoLess As Double
         Dim LessDado As Double
         QtyFixedShelves = fs.lstHeights.Count
-        ' A corner uses one fewer fixed shelf than lstHeights holds.
-        cb.Parts("Fixed Shelves").Qty = QtyFixedShelves - 1
+        ' A corner uses one fewer fixed shelf than lstHeights holds, times the cabinet quantity.
+        cb.Parts("Fixed Shelves").Qty = cb.Qty * (QtyFixedShelves - 1)
 
         ' LessDado is 0 unless fixed-shelf dados are cut, so the reduction only lengthens the
         ' shelf when dados exist.
