@@ -12,7 +12,7 @@ Partial Module ModCabinetSizing
         CamCon = DirectCast(cb.FetureList.Item("CamConector"), CamConector)
         ' When the script runs and useDefault is off, no default holes are drawn for this part.
         If CamCon.UseScript Then
-            RunScript(CamCon.ScriptName, cb, "Bottom")
+            RunScript(CamCon.ScriptName, cb, partname)
             If Not CamCon.useDefault Then Exit Sub
         End If
         ' depth is taken from the fetched feature, so the configured CamHoleDepth is used.
@@ -205,7 +205,7 @@ Partial Module ModCabinetSizing
                 End If
             Else
                 PP.X = cb.Parts(partname).X - CamCon.PegHoleInset + BD
-                PP.Y = CamCon.FrontBackInst
+                PP.Y = CamCon.EdgeInset
                 PP.Z = depth
                 PP.radius = CamCon.PegHoleDiameter / 2
                 DXF.WriteCircle(PP, CamCon.LayerNamePeg, "T")
