@@ -537,7 +537,7 @@ Partial Module ModCabinetSizing
         p = New XYZ
         p.X = cb.Parts("Back Nailer").X
         p.Y = 0
-        p.Z = -1 * cb.Parts("Left Side").MaterialThickness
+        p.Z = -1 * cb.Parts("Back Nailer").MaterialThickness
         pArray.Add(p)
 
         p = New XYZ
