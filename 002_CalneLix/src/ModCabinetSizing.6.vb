@@ -129,7 +129,7 @@ Partial Module ModCabinetSizing
         If Not fs.Cut Then Exit Sub
         Dim Allowance As Double
         Dim i As Integer
-        Dim fsShelf As New FixedShelf
+        Dim fsShelf As FixedShelf = fs
         If fsShelf.UseScript Then
             RunScript(fsShelf.ScriptName, cb, PartName)
             If Not fsShelf.useDefault Then Exit Sub
@@ -410,22 +410,23 @@ Partial Module ModCabinetSizing
             If Not bd.useDefault Then Exit Sub
         End If
         If Not bd.Cut Then Exit Sub
+        Allowance = bd.Allowance
 
         If cb.constructionType = 1 Or cb.constructionType = 5 Then
             p1.X = -1 * BitAllowance
-            p1.Y = cb.Parts("Bottom").Y - bd.Inset + Allowance
+            p1.Y = cb.Parts("Top").Y - bd.Inset + Allowance
             p1.Z = -1 * (bd.Depth + Allowance)
-            p2.X = cb.Parts("Bottom").X - bd.Inset
-            p2.Y = cb.Parts("Bottom").Y - bd.Inset - bd.Width
+            p2.X = cb.Parts("Top").X - bd.Inset
+            p2.Y = cb.Parts("Top").Y - bd.Inset - bd.Width
 
             p2.Z = -1 * (bd.Depth + Allowance)
             DXF.WriteRectangle(p1, p2, bd.LayerName)
 
-            p1.X = cb.Parts("Bottom").Y - bd.Inset
+            p1.X = cb.Parts("Top").Y - bd.Inset
             p1.Y = -1 * BitAllowance
             p1.Z = -1 * (bd.Depth + Allowance)
-            p2.X = cb.Parts("Bottom").X - bd.Inset - bd.Width - Allowance
-            p2.Y = cb.Parts("Bottom").Y - bd.Inset
+            p2.X = cb.Parts("Top").X - bd.Inset - bd.Width - Allowance
+            p2.Y = cb.Parts("Top").Y - bd.Inset
 
             p2.Z = -1 * (bd.Depth + Allowance)
             DXF.WriteRectangle(p1, p2, bd.LayerName)
@@ -495,6 +496,7 @@ Partial Module ModCabinetSizing
             If Not bd.useDefault Then Exit Sub
         End If
         If Not bd.Cut Then Exit Sub
+        Allowance = bd.Allowance
 
         If cb.constructionType = 1 Or cb.constructionType = 3 Or cb.constructionType = 4 Then
             p1.X = -1 * BitAllowance
