@@ -30,7 +30,7 @@ Partial Module ModCabinetSizing 'Partial
         SecondPoint.Y = cb.Parts("Metal Bottom").Y
         SecondPoint.Z = -1 * cb.Parts("Metal Bottom").MaterialThickness
         ' Layer suffix is the thickness with "." turned into "_", e.g. 0.75 gives CutLayer &
-        ' "0_75". The metal back outlines below reuse this bottom-based suffix.
+        ' "0_75". The metal back outlines below use the back's own thickness for their suffix.
         Dim thick As String = cb.Parts("Metal Bottom").MaterialThickness.ToString.Replace(".", "_")
         DXF.WriteRectangle(OriginPoint, SecondPoint, CutLayer & thick)
 
@@ -101,7 +101,7 @@ Partial Module ModCabinetSizing 'Partial
             SecondPoint.X = cb.Parts(PartName).X
             SecondPoint.Y = cb.Parts(PartName).Y
             SecondPoint.Z = -1 * cb.Parts("Metal Back").MaterialThickness
-            DXF.WriteRectangle(OriginPoint, SecondPoint, CutLayer & thick)
+            DXF.WriteRectangle(OriginPoint, SecondPoint, CutLayer & cb.Parts("Metal Back").MaterialThickness.ToString.Replace(".", "_"))
 
             If MB.AddBackHoles Then
 
@@ -136,8 +136,8 @@ Partial Module ModCabinetSizing 'Partial
             ' The index comes right after the name, e.g. drawer 0 of cabinet 3 gives "Metal
             ' Back0_3.dxf".
             DXF.WriteDXF(SettingsFolder & "\DXF\" & PartName & i & "_" & Number & ".dxf")
-            ' Unlike the bottom row, this quantity is part Qty alone, not times cabinet Qty.
-            csv &= PartName & i & "_" & Number & ".dxf," & PartName & "," & cb.Parts(PartName).Y & "," & cb.Parts(PartName).X & "," & cb.Parts(PartName).MaterialThickness & "," & cb.Parts(PartName).MaterialThickness & " " & cb.Parts(PartName).MaterialName & ",2," & cb.Parts(PartName).Qty & ", 0, 0, F" & vbNewLine
+            ' Like the bottom row, this quantity is part Qty times cabinet Qty.
+            csv &= PartName & i & "_" & Number & ".dxf," & PartName & "," & cb.Parts(PartName).Y & "," & cb.Parts(PartName).X & "," & cb.Parts(PartName).MaterialThickness & "," & cb.Parts(PartName).MaterialThickness & " " & cb.Parts(PartName).MaterialName & ",2," & cb.Parts(PartName).Qty * cb.Qty & ", 0, 0, F" & vbNewLine
 
         Next
 
@@ -226,6 +226,7 @@ Partial Module ModCabinetSizing 'Partial
         End If
 
         Dim FS As New FixedShelf
+        FS = cb.FetureList("FixedShelves")
 
         If FS.UseScript Then  'dcoe Script
 
