@@ -75,9 +75,8 @@ Public Class PocketHolesBack
         _Spacing = XMLReadSetting(CabType & SettingName, "Spacing", _Spacing, xmlCabSettingsFile)
         _Onsides = XMLReadSetting(CabType & SettingName, "Onsides", _Onsides, xmlCabSettingsFile)
         _OnTopBottom = XMLReadSetting(CabType & SettingName, "OnTopBottom", _OnTopBottom, xmlCabSettingsFile)
-        ' Cut is read with True as its default argument, while the constructor starts it at False
-        ' and the other reads use current field values.
-        _Cut = XMLReadSetting(CabType & SettingName, "Cut", True, xmlCabSettingsFile)
+        ' Cut is read with its current field value as its default argument, like the other reads.
+        _Cut = XMLReadSetting(CabType & SettingName, "Cut", _Cut, xmlCabSettingsFile)
         _useScript = XMLReadSetting(CabType & SettingName, "useScript", _useScript, xmlCabSettingsFile)
         _useDefault = XMLReadSetting(CabType & SettingName, "useDefalut", _useDefault, xmlCabSettingsFile)
         _ScriptName = XMLReadSetting(CabType & SettingName, "ScriptName", _ScriptName, xmlCabSettingsFile)
