@@ -207,20 +207,20 @@ Public Class clsDXF
         CircleData += "5" & vbCrLf
         CircleData += "0" & vbCrLf
         CircleData += "10" & vbCrLf
-        CircleData += xyz.X.ToString & vbCrLf
+        CircleData += Convert.ToString(xyz.X, System.Globalization.CultureInfo.InvariantCulture) & vbCrLf
         CircleData += "20" & vbCrLf
-        CircleData += xyz.Y.ToString & vbCrLf
+        CircleData += Convert.ToString(xyz.Y, System.Globalization.CultureInfo.InvariantCulture) & vbCrLf
         CircleData += "30" & vbCrLf
-        CircleData += xyz.Z.ToString & vbCrLf
+        CircleData += Convert.ToString(xyz.Z, System.Globalization.CultureInfo.InvariantCulture) & vbCrLf
         CircleData += "40" & vbCrLf
         ' Code 40 is the radius, taken from the point itself.
-        CircleData += xyz.radius.ToString & vbCrLf
+        CircleData += Convert.ToString(xyz.radius, System.Globalization.CultureInfo.InvariantCulture) & vbCrLf
         CircleData += "210" & vbCrLf
-        CircleData += x & vbCrLf
+        CircleData += x.ToString(System.Globalization.CultureInfo.InvariantCulture) & vbCrLf
         CircleData += "220" & vbCrLf
-        CircleData += y & vbCrLf
+        CircleData += y.ToString(System.Globalization.CultureInfo.InvariantCulture) & vbCrLf
         CircleData += "230" & vbCrLf
-        CircleData += z & vbCrLf
+        CircleData += z.ToString(System.Globalization.CultureInfo.InvariantCulture) & vbCrLf
         ' Trailing 0 line so the next entity name, or ENDSEC, can follow directly.
         CircleData += "0" & vbCrLf
         cir.Add(CircleData)
