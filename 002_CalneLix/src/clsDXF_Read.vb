@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Globalization
 Imports System.Text.RegularExpressions
 Imports devDept.Eyeshot
 Public Class clsDXF_Read
@@ -18,9 +19,9 @@ Public Class clsDXF_Read
         Dim pattern_Vertex_XY As String = "(^VERTEX)[\s\S]*?(?=VERTEX[\r\n]|SEQEND)"
         Dim pattern_Circle As String = "(^CIRCLE)[\s\S]*?(?=\s230)"
         pattern_Circle = "(^CIRCLE)[\s\S]*?(\s230\r\n.*)"
-        ' Only this last assignment is used. A circle block runs until the next occurrence of
-        ' CIRCLE, END, LINE, ENDSEC or POLYLINE, wherever that text appears.
-        pattern_Circle = "(^CIRCLE)[\s\S]*?(?=CIRCLE|END|LINE|ENDSEC|POLYLINE)"
+        ' Only this last assignment is used. A circle block runs until the next group 0 line
+        ' that starts another entity or ends the section.
+        pattern_Circle = "(^CIRCLE)[\s\S]*?(?=^\s*0\r\n[A-Z])"
 
         If IO.File.Exists(FileName) = False Then
             MessageBox.Show("The DXF file being nested does not exist:" & FileName)
@@ -60,13 +61,13 @@ Public Class clsDXF_Read
                 thisClsPL.Code70 = RY
             End If
             matchList = Regex.Matches(matchesPolyLines(i).Value, "(?<=^\s*?210\r\n).*?(?=\r\n)", RegexOptions.Multiline)
-            If matchList.Count > 0 Then thisClsPL.Vx = CDbl(matchList(0).Value)
+            If matchList.Count > 0 Then thisClsPL.Vx = Double.Parse(matchList(0).Value, CultureInfo.InvariantCulture)
             matchList = Regex.Matches(matchesPolyLines(i).Value, "(?<=^\s*?220\r\n).*?(?=\r\n)", RegexOptions.Multiline)
-            If matchList.Count > 0 Then thisClsPL.Vy = CDbl(matchList(0).Value)
+            If matchList.Count > 0 Then thisClsPL.Vy = Double.Parse(matchList(0).Value, CultureInfo.InvariantCulture)
             matchList = Regex.Matches(matchesPolyLines(i).Value, "(?<=^\s*?230\r\n).*?(?=$)", RegexOptions.Multiline)
             ' In multiline mode $ matches only before the \n, so the captured 230 value still ends
             ' in a carriage return. It is stripped before CDbl.
-            If matchList.Count > 0 Then thisClsPL.Vz = CDbl(matchList(0).Value.Replace(vbCr, ""))
+            If matchList.Count > 0 Then thisClsPL.Vz = Double.Parse(matchList(0).Value.Replace(vbCr, ""), CultureInfo.InvariantCulture)
             matchVertexList = Regex.Matches(matchesPolyLines(i).Value, pattern_Vertex_XY, RegexOptions.Multiline)
             Dim jj As Integer
 
@@ -92,11 +93,11 @@ Public Class clsDXF_Read
                 If matchList.Count > 0 Then thisXYZ.radius = matchList(0).Value
                 thisClsPL.lineXYZ.Add(thisXYZ)
             Next
-            ' Any positive group 70 value closes the outline by appending a copy of the first
+            ' A group 70 value with the closed bit (1) set closes the outline by appending a copy of the first
             ' vertex, e.g. A, B, C becomes A, B, C, A. A closed polyline with no vertices throws
             ' on Item(0). The bulge is copied only when positive.
             If thisClsPL.Code70 > "" Then
-                If CDbl(thisClsPL.Code70) > 0 Then
+                If (CInt(thisClsPL.Code70) And 1) = 1 Then
                     thisXYZ = New XYZ
                     thisXYZ.X = thisClsPL.lineXYZ.Item(0).X
                     thisXYZ.Y = thisClsPL.lineXYZ.Item(0).Y
@@ -305,6 +306,8 @@ Public Class clsDXF_Read
         Dim thisXYZ As New XYZ
         Dim thisZ As Double
         Dim is_closed As Integer
+        lstPolyLines.Clear()
+        lstCircles.Clear()
         ' Scans for a line that is exactly ENTITIES. Without one the index runs past the array and
         ' throws.
         Do While MyFile(intIdx) <> "ENTITIES"
@@ -351,15 +354,15 @@ Public Class clsDXF_Read
                         End If
                     Loop
                     'if close polyline: add first point
-                    If is_closed = 1 Then
+                    If (is_closed And 1) = 1 Then
                         thisXYZ = New XYZ
                         thisXYZ.X = thisCls.lineXYZ.Item(0).X
                         thisXYZ.Y = thisCls.lineXYZ.Item(0).Y
                         thisXYZ.Z = thisZ
                         thisCls.lineXYZ.Add(thisXYZ)
                     End If
-                    ' Adds to the class field, which is not cleared on entry, so entities from
-                    ' earlier calls are still in it.
+                    ' Adds to the class field, which is cleared on entry, so entities from
+                    ' earlier calls are not in it.
                     lstPolyLines.Add(thisCls)
                 Loop
             End If
