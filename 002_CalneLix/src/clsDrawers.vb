@@ -30,12 +30,13 @@ Public Class clsDrawers
         sw.Close()
 
 
-        ' Write failures only show a message box. Save returns True either way, so the result
-        ' doesn't signal success.
+        ' Write failures show a message box. Save then returns False, so the result
+        ' signals success.
         Try
             IO.File.WriteAllText(SettingsFolder & "\Drawers\Brands\" & _Brand & ".xml", xmlstr)
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            Return False
         End Try
 
         Return True
@@ -131,6 +132,7 @@ Public Class clsDrawerStyle
             IO.File.WriteAllText(SettingsFolder & "\Drawers\Styles\" & _StyleName & ".xml", xmlstr)
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            Return False
         End Try
 
         Return True
