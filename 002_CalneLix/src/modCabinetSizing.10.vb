@@ -20,7 +20,7 @@ Partial Module ModCabinetSizing
         bathheight = 0
 
         If sh.UseScript Then
-            RunScript(sh.ScriptName, cb, "Side")
+            RunScript(sh.ScriptName, cb, side)
             If Not sh.useDefault Then Exit Sub
         End If
 
