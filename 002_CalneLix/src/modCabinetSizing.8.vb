@@ -79,7 +79,7 @@ Partial Module ModCabinetSizing
 
                     p = New XYZ
                     p.X = cb.Parts("Top").X - cb.Parts("Right Side").Y
-                    p.Y = cb.Parts("Top").X - cb.Parts("Left Side").Y
+                    p.Y = cb.Parts("Top").Y - cb.Parts("Left Side").Y
                     p.Z = -cb.Parts("Top").MaterialThickness
                     l1.Add(p)
 
@@ -110,13 +110,13 @@ Partial Module ModCabinetSizing
 
                 p = New XYZ
                 p.X = _blindDao.Depth
-                p.Y = cb.Parts("Top").X - cb.Parts("Left Side").Y
+                p.Y = cb.Parts("Top").Y - cb.Parts("Left Side").Y
                 p.Z = -cb.Parts("Top").MaterialThickness
                 l1.Add(p)
 
                 p = New XYZ
                 p.X = _blindDao.Depth
-                p.Y = cb.Parts("Top").X - cb.Parts("Left Side").Y + _blindDao.Blind
+                p.Y = cb.Parts("Top").Y - cb.Parts("Left Side").Y + _blindDao.Blind
                 p.Z = -cb.Parts("Top").MaterialThickness
                 l1.Add(p)
 
@@ -200,7 +200,7 @@ Partial Module ModCabinetSizing
 
                     p = New XYZ
                     p.X = cb.Parts("Top").X - cb.Parts("Right Side").Y + cornerdis
-                    p.Y = cb.Parts("Top").X - cb.Parts("Left Side").Y + cornerdis
+                    p.Y = cb.Parts("Top").Y - cb.Parts("Left Side").Y + cornerdis
                     p.Z = -cb.Parts("Top").MaterialThickness
                     l1.Add(p)
 
@@ -229,13 +229,13 @@ Partial Module ModCabinetSizing
 
                 p = New XYZ
                 p.X = _blindDao.Depth
-                p.Y = cb.Parts("Top").X - cb.Parts("Left Side").Y + cornerdis
+                p.Y = cb.Parts("Top").Y - cb.Parts("Left Side").Y + cornerdis
                 p.Z = -cb.Parts("Top").MaterialThickness
                 l1.Add(p)
 
                 p = New XYZ
                 p.X = _blindDao.Depth
-                p.Y = cb.Parts("Top").X - cb.Parts("Left Side").Y + cornerdis + _blindDao.Blind
+                p.Y = cb.Parts("Top").Y - cb.Parts("Left Side").Y + cornerdis + _blindDao.Blind
                 p.Z = -cb.Parts("Top").MaterialThickness
                 l1.Add(p)
 
@@ -405,7 +405,7 @@ Partial Module ModCabinetSizing
 
                     p = New XYZ
                     p.X = cb.Parts("Bottom").X - cb.Parts("Right Side").Y
-                    p.Y = cb.Parts("Bottom").X - cb.Parts("Left Side").Y
+                    p.Y = cb.Parts("Bottom").Y - cb.Parts("Left Side").Y
                     p.Z = -cb.Parts("Bottom").MaterialThickness
                     l1.Add(p)
 
@@ -434,13 +434,13 @@ Partial Module ModCabinetSizing
 
                 p = New XYZ
                 p.X = _blindDao.Depth
-                p.Y = cb.Parts("Bottom").X - cb.Parts("Left Side").Y
+                p.Y = cb.Parts("Bottom").Y - cb.Parts("Left Side").Y
                 p.Z = -cb.Parts("Bottom").MaterialThickness
                 l1.Add(p)
 
                 p = New XYZ
                 p.X = _blindDao.Depth
-                p.Y = cb.Parts("Bottom").X - cb.Parts("Left Side").Y + _blindDao.Blind
+                p.Y = cb.Parts("Bottom").Y - cb.Parts("Left Side").Y + _blindDao.Blind
                 p.Z = -cb.Parts("Bottom").MaterialThickness
                 l1.Add(p)
 
@@ -522,7 +522,7 @@ Partial Module ModCabinetSizing
 
                     p = New XYZ
                     p.X = cb.Parts("Bottom").X - cb.Parts("Right Side").Y + cornerdis
-                    p.Y = cb.Parts("Bottom").X - cb.Parts("Left Side").Y + cornerdis
+                    p.Y = cb.Parts("Bottom").Y - cb.Parts("Left Side").Y + cornerdis
                     p.Z = -cb.Parts("Bottom").MaterialThickness
                     l1.Add(p)
 
@@ -551,13 +551,13 @@ Partial Module ModCabinetSizing
 
                 p = New XYZ
                 p.X = _blindDao.Depth
-                p.Y = cb.Parts("Bottom").X - cb.Parts("Left Side").Y + cornerdis
+                p.Y = cb.Parts("Bottom").Y - cb.Parts("Left Side").Y + cornerdis
                 p.Z = -cb.Parts("Bottom").MaterialThickness
                 l1.Add(p)
 
                 p = New XYZ
                 p.X = _blindDao.Depth
-                p.Y = cb.Parts("Bottom").X - cb.Parts("Left Side").Y + cornerdis + _blindDao.Blind
+                p.Y = cb.Parts("Bottom").Y - cb.Parts("Left Side").Y + cornerdis + _blindDao.Blind
                 p.Z = -cb.Parts("Bottom").MaterialThickness
                 l1.Add(p)
 
