@@ -134,7 +134,7 @@ Partial Module ModCabinetSizing
         ' Qty is still set.
         If cb.constructionType = 0 Or cb.constructionType = 1 Or cb.constructionType = 2 Then
             cb.Parts("Shelf").X = cb.Width - cb.Parts("Left Side").MaterialThickness - DadoLess - cs.SideClear
-            cb.Parts("Shelf").Y = cb.Width - cb.Parts("Left Side").MaterialThickness - DadoLess - cs.SideClear
+            cb.Parts("Shelf").Y = cb.Width - cb.Parts("Right Side").MaterialThickness - DadoLess - cs.SideClear
         End If
 
         Return cb
@@ -263,7 +263,7 @@ Partial Module ModCabinetSizing
             cb.Parts("Back").Y = cb.Width - cb.Parts("Right Side").MaterialThickness - cb.Parts("Left Side").MaterialThickness + RecessAddback
 
             If cb.FetureList("NoTop").Cut = True Then
-                cb.Parts("Back").X = cb.Parts("Back").X + cb.Parts("Bottom").MaterialThickness - RecessAddback / 2
+                cb.Parts("Back").X = cb.Parts("Back").X + cb.Parts("Top").MaterialThickness - RecessAddback / 2
             End If
 
         ElseIf cb.constructionType = 5 Then
@@ -341,7 +341,7 @@ Partial Module ModCabinetSizing
             cb.Parts("Back").X = cb.Height - cb.Parts("Top").MaterialThickness - ToeKickNotchless - Top + RecessAddback
             cb.Parts("Back").Y = cb.Width - cb.Parts("Right Side").MaterialThickness - cb.Parts("Left Side").MaterialThickness + RecessAddback - Dado.Inset
 
-            cb.Parts("Back2").X = cb.Height - cb.Parts("Bottom").MaterialThickness - ToeKickNotchless - Top + RecessAddback
+            cb.Parts("Back2").X = cb.Height - cb.Parts("Top").MaterialThickness - ToeKickNotchless - Top + RecessAddback
             cb.Parts("Back2").Y = cb.Width - cb.Parts("Right Side").MaterialThickness - cb.Parts("Back").MaterialThickness - Inset + RecessAddback
         End If
 
