@@ -52,6 +52,7 @@ Module modMyini
             xmldoc.Load(filetouse)
         Else
             MakeNewFile(MainHeading, SettingName, SettingValue, filetouse)
+            xmldoc.Load(filetouse)
         End If
 
         Dim Child As Xml.XmlNode
