@@ -103,7 +103,9 @@ Public Class clsParts
             If Not String.IsNullOrEmpty(Value) Then
                 Dim bytes As Byte() = Convert.FromBase64String(Value) ' Convert the string to a byte array
                 Using ms As New MemoryStream(bytes)
-                    _lblImage = Image.FromStream(ms) ' Reconstruct the image from the memory stream
+                    Using img As Image = Image.FromStream(ms) ' Reconstruct the image from the memory stream
+                        _lblImage = New Bitmap(img)
+                    End Using
                 End Using
             End If
         End Set
