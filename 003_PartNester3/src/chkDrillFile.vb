@@ -61,10 +61,11 @@ Public Class chkDrillFile
         Dim cancel As Boolean = False
         CheckSettings(cancel)
 
-        ' Setting e.Cancel keeps the form open, but the writes below still run. Whatever text is
-        ' in the fields is saved even when the close is refused.
+        ' Setting e.Cancel keeps the form open, and the writes below are skipped. Nothing is
+        ' saved when the close is refused.
         If cancel Then
             e.Cancel = True
+            Exit Sub
         End If
 
         XMLWriteSettings("Placments", Me.Name & "_Top", Me.Top, "")
