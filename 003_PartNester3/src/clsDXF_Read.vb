@@ -39,8 +39,8 @@ Public Class clsDXF_Read
         Dim sCirclePattern As String = "(^CIRCLE)[\s\S]*?(?=\s230)"
         sCirclePattern = "(^CIRCLE)[\s\S]*?(\s230\r\n.*)"
         ' Only this last pattern is used. A circle block ends just before the next occurrence of
-        ' any listed word, wherever that word appears in the text.
-        sCirclePattern = "(^CIRCLE)[\s\S]*?(?=CIRCLE|END|LINE|ENDSEC|POLYLINE)"
+        ' any listed word on the value line of a group 0 code.
+        sCirclePattern = "(^CIRCLE)[\s\S]*?(?<=^\s*0\r\n.*)(?=CIRCLE|END|LINE|ENDSEC|POLYLINE)"
 
         If Not File.Exists(FileName) Then
             MessageBox.Show("The DXF file being nested does not exist:" & FileName)
@@ -142,11 +142,11 @@ Public Class clsDXF_Read
                 clsPolyLine.lineXYZ.Add(xyz)
             Next
 
-            ' Code70 is a string compared with 0, so it is converted to a number. Any positive
-            ' flag, not only 1, appends a copy of the first vertex. Example: "1" or "9" adds the
-            ' copy, "0" does not. A flagged polyline with no vertices throws on lineXYZ(0).
+            ' Code70 is a string, so it is converted to a number. Any flag with the closed bit
+            ' (1) set appends a copy of the first vertex. Example: "1" or "9" adds the
+            ' copy, "0" or "8" does not. A closed polyline with no vertices throws on lineXYZ(0).
             If clsPolyLine.Code70 > "" Then
-                If clsPolyLine.Code70 > 0 Then
+                If (CInt(clsPolyLine.Code70) And 1) = 1 Then
                     xyz = New XYZ
                     xyz.X = clsPolyLine.lineXYZ(0).X
                     xyz.Y = clsPolyLine.lineXYZ(0).Y
@@ -256,9 +256,9 @@ Public Class clsDXF_Read
         Dim sPOLYLine As String = "(^POLYLINE)[\s\S]*?(SEQEND)"
         Dim sVertexline As String = "(^VERTEX)[\s\S]*?(?=VERTEX[\r\n]|SEQEND)"
         Dim sCirclePattern As String = "(^CIRCLE)[\s\S]*?(?=\s230)"
-        ' Only this pattern is used. Each circle block runs through the first 230 line and its
-        ' value line, so every circle needs 210, 220 and 230.
-        sCirclePattern = "(^CIRCLE)[\s\S]*?(\s230\r\n.*)"
+        ' Only this pattern is used. A circle block ends just before the next occurrence of any
+        ' listed word on the value line of a group 0 code.
+        sCirclePattern = "(^CIRCLE)[\s\S]*?(?<=^\s*0\r\n.*)(?=CIRCLE|END|LINE|ENDSEC|POLYLINE)"
 
         sFile = File.ReadAllText(FileName)
 
@@ -336,7 +336,7 @@ Public Class clsDXF_Read
             Next
 
             If clsPolyLine.Code70 > "" Then
-                If clsPolyLine.Code70 > 0 Then
+                If (CInt(clsPolyLine.Code70) And 1) = 1 Then
                     xyz = New XYZ
                     xyz.X = clsPolyLine.lineXYZ(0).X
                     xyz.Y = clsPolyLine.lineXYZ(0).Y
@@ -359,15 +359,24 @@ Public Class clsDXF_Read
             clsCircle._LayerName = RegexResultCIRCLEX(0).Value
 
             xyz = New XYZ
-            ' There is no fallback here: a circle without 210, 220 or 230 throws.
+            ' The extrusion defaults to 0,0,1 when 210, 220 or 230 is absent.
+            xyz.vX = 0.0
+            xyz.vY = 0.0
+            xyz.vZ = 1.0
             RegexResultCIRCLEX = Regex.Matches(RegexResult3(j).Value, "(?<=^\s*?210\r\n).*?(?=\r\n)", RegexOptions.Multiline)
-            xyz.vX = RegexResultCIRCLEX(0).Value
+            If RegexResultCIRCLEX.Count > 0 Then
+                xyz.vX = RegexResultCIRCLEX(0).Value
+            End If
 
             RegexResultCIRCLEX = Regex.Matches(RegexResult3(j).Value, "(?<=^\s*?220\r\n).*?(?=\r\n)", RegexOptions.Multiline)
-            xyz.vY = RegexResultCIRCLEX(0).Value
+            If RegexResultCIRCLEX.Count > 0 Then
+                xyz.vY = RegexResultCIRCLEX(0).Value
+            End If
 
             RegexResultCIRCLEX = Regex.Matches(RegexResult3(j).Value, "(?<=^\s*?230\r\n).*?(?=$)", RegexOptions.Multiline)
-            xyz.vZ = RegexResultCIRCLEX(0).Value.Replace(vbCr, "")
+            If RegexResultCIRCLEX.Count > 0 Then
+                xyz.vZ = RegexResultCIRCLEX(0).Value.Replace(vbCr, "")
+            End If
 
             RegexResultCIRCLEX = Regex.Matches(RegexResult3(j).Value, "(?<=^\s*?10\r\n).*?(?=\r\n)", RegexOptions.Multiline)
             xyz.X = RegexResultCIRCLEX(0).Value
@@ -376,7 +385,7 @@ Public Class clsDXF_Read
             xyz.Y = RegexResultCIRCLEX(0).Value
 
             ' vX is compared as a number. If the X extrusion is zero, 39 may replace Z as in
-            ' DXF_Replace and Thirty9 is 0. Otherwise 39 is required, its value goes to Thirty9,
+            ' DXF_Replace and Thirty9 is 0. Otherwise a 39 value, if present, goes to Thirty9,
             ' and Z comes from 30.
             If xyz.vX = 0.0 Then
                 RegexResultCIRCLEX = Regex.Matches(RegexResult3(j).Value, "(?<=^\s*?39\r\n).*?(?=\r\n)", RegexOptions.Multiline)
@@ -397,7 +406,9 @@ Public Class clsDXF_Read
                 xyz.Thirty9 = 0
             Else
                 RegexResultCIRCLEX = Regex.Matches(RegexResult3(j).Value, "(?<=^\s*?39\r\n).*?(?=\r\n)", RegexOptions.Multiline)
-                xyz.Thirty9 = RegexResultCIRCLEX(0).Value
+                If RegexResultCIRCLEX.Count > 0 Then
+                    xyz.Thirty9 = RegexResultCIRCLEX(0).Value
+                End If
 
                 RegexResultCIRCLEX = Regex.Matches(RegexResult3(j).Value, "(?<=^\s*?30\r\n).*?(?=\r\n)", RegexOptions.Multiline)
                 xyz.Z = RegexResultCIRCLEX(0).Value
