@@ -43,10 +43,9 @@ Public Class clsImageHelper
     ''' bytes are not an image.
     ''' </summary>
     Public Shared Function ImageFromBase64String(ByVal base64 As String)
-        Using MS As New MemoryStream(Convert.FromBase64String(base64))
-            Dim Img As Image = Image.FromStream(MS)
-            MS.Close()
-            Return Img
-        End Using
+        'The stream must stay open for the lifetime of the image
+        Dim MS As New MemoryStream(Convert.FromBase64String(base64))
+        Dim Img As Image = Image.FromStream(MS)
+        Return Img
     End Function
 End Class
