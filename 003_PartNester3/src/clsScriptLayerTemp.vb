@@ -7,7 +7,7 @@ Public Class clsScriptLayerTemp
 
     Dim LayerTemps As New Dictionary(Of String, clsLayerTemp)
     Public Sub LayersLoad()
-        Dim fName As String = XMLReadSetting("Machine", "LayerTools", "LayerTools.dat", SettingsFolder & "\MachineSettings.xml")
+        Dim fName As String = XMLReadSetting("Machine", "LayerTools", "LayerTools", SettingsFolder & "\MachineSettings.xml")
         ' ".dat" is appended to the configured name.
         Dim cutKeyFile = SettingsFolder & "\MachineSettings\" & fName & ".dat"
 
@@ -19,8 +19,8 @@ Public Class clsScriptLayerTemp
             For i As Integer = 0 To UBound(x)
                 Dim tmp As New clsLayerTemp
                 tmp.FromCSV(x(i))
-                ' A repeated LayerName throws and stops the load partway.
-                LayerTemps.Add(tmp.LayerName, tmp)
+                ' A repeated LayerName keeps the last line read for that layer.
+                LayerTemps(tmp.LayerName) = tmp
             Next
             For Each key0 As Object In LayerTemps.Keys
                 Console.WriteLine(LayerTemps(key0).LayerName)
