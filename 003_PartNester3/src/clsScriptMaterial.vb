@@ -130,8 +130,7 @@ Public Class clsScriptMaterial
                     Return (aPart.Start_Y * frmMain.frmToolPathPane.Scale2)
                 End If
             Catch ex As Exception
-                MessageBox.Show("Here" & GetPart_Y)
-                Exit Property
+                Throw
             End Try
 
         End Get
@@ -265,7 +264,7 @@ Public Class clsScriptMaterial
                 number = frmMain.Material(frmMain.Material.Keys(index)).Waste(Pindex).sheetNumber
                 Return number
             Catch ex As Exception
-                Return number
+                Throw
             End Try
 
 
