@@ -9,7 +9,7 @@ Public Class frmDXFLayerList
         Load_TextBoxes()
         Panel1.Width = 350
         Me.Width = 380
-        btnSave.Left = Panel1.Width - btnSave.Width
+        btnSave.Left = Panel1.Left + Panel1.Width - btnSave.Width
         ' Keeps the Save button directly under the panel and right-aligned with it after resizing.
         btnSave.Top = Panel1.Top + Panel1.Height
 
