@@ -126,9 +126,9 @@ Public Class frmdrwDrawing
 		' Absolute mode shows coordinates rounded to 3 decimals. Relative mode shows 0, so a click
 		' without edits moves nothing.
 		If optAbsolute.Checked = True Then
-			txtMoveX.Text = Math.Round(test1.minx, 3)
-			txtMoveY.Text = Math.Round(test1.miny, 3)
-			txtMoveZ.Text = Math.Round(test1.minz, 3)
+			txtMoveX.Text = Math.Round(test2.minx, 3)
+			txtMoveY.Text = Math.Round(test2.miny, 3)
+			txtMoveZ.Text = Math.Round(test2.minz, 3)
 		Else
 			txtMoveX.Text = 0
 			txtMoveY.Text = 0
@@ -136,9 +136,9 @@ Public Class frmdrwDrawing
 		End If
 
 		If optCopyAbsolute.Checked = True Then
-			txtCopyX.Text = Math.Round(test1.minx, 3)
-			txtCopyY.Text = Math.Round(test1.miny, 3)
-			txtCopyZ.Text = Math.Round(test1.minz, 3)
+			txtCopyX.Text = Math.Round(test2.minx, 3)
+			txtCopyY.Text = Math.Round(test2.miny, 3)
+			txtCopyZ.Text = Math.Round(test2.minz, 3)
 		Else
 			txtCopyX.Text = 0
 			txtCopyY.Text = 0
@@ -146,9 +146,9 @@ Public Class frmdrwDrawing
 		End If
 
 		' Each field holds max minus min. For example, min x 2 and max x 7.5 give 5.5.
-		txtStretchX.Text = Math.Round(test1.maxx - test1.minx, 3)
-		txtStretchY.Text = Math.Round(test1.maxy - test1.miny, 3)
-		txtStretchZ.Text = Math.Round(test1.maxz - test1.minz, 3)
+		txtStretchX.Text = Math.Round(test2.maxx - test2.minx, 3)
+		txtStretchY.Text = Math.Round(test2.maxy - test2.miny, 3)
+		txtStretchZ.Text = Math.Round(test2.maxz - test2.minz, 3)
 
 		Return test2
 
@@ -383,9 +383,9 @@ Public Class frmdrwDrawing
         test3 = frmMain.Cad2.Item(0)
         Sidepos = XMLReadSetting("Drawing", "OffsetSide", "Outside", "")
 
-        x = txtCopyX.Text
-		y = txtCopyY.Text
-		z = txtCopyZ.Text
+        x = Val(txtCopyX.Text)
+		y = Val(txtCopyY.Text)
+		z = Val(txtCopyZ.Text)
 
 		test1 = GetSelectedBounds()
 
@@ -472,7 +472,7 @@ Public Class frmdrwDrawing
                 lblHelp.Text += "2,2,2      coordinate" & vbCrLf
                 lblHelp.Text += "@2,2,2  relative coordinate" & vbCrLf
                 lblHelp.Text += "<30       current length And angle" & vbCrLf
-                lblHelp.Text += "6           current angle  & vbcrlf" & vbCrLf
+                lblHelp.Text += "6           current angle  " & vbCrLf
 
             Case "enter the point"
 
@@ -482,7 +482,7 @@ Public Class frmdrwDrawing
                 lblHelp.Text += "2,2,2      coordinate" & vbCrLf
                 lblHelp.Text += "@2,2,2  relative coordinate" & vbCrLf
                 lblHelp.Text += "<30       current length And angle" & vbCrLf
-                lblHelp.Text += "6           current angle  & vbcrlf" & vbCrLf
+                lblHelp.Text += "6           current angle  " & vbCrLf
 
             Case "Center point"
 
@@ -492,7 +492,7 @@ Public Class frmdrwDrawing
                 lblHelp.Text += "2,2,2      coordinate" & vbCrLf
                 lblHelp.Text += "@2,2,2  relative coordinate" & vbCrLf
                 lblHelp.Text += "<30       current length And angle" & vbCrLf
-                lblHelp.Text += "6           current angle  & vbcrlf" & vbCrLf
+                lblHelp.Text += "6           current angle  " & vbCrLf
 
             Case "Specify radius of circle"
 
@@ -507,7 +507,7 @@ Public Class frmdrwDrawing
                 lblHelp.Text += "2,2,2      coordinate" & vbCrLf
                 lblHelp.Text += "@2,2,2  relative coordinate" & vbCrLf
                 lblHelp.Text += "<30       current length And angle" & vbCrLf
-                lblHelp.Text += "6           current angle  & vbcrlf" & vbCrLf
+                lblHelp.Text += "6           current angle  " & vbCrLf
 
 
             Case "enter end corner"
@@ -518,7 +518,7 @@ Public Class frmdrwDrawing
                 lblHelp.Text += "2,2,2      coordinate" & vbCrLf
                 lblHelp.Text += "@2,2,2  relative coordinate" & vbCrLf
                 lblHelp.Text += "<30       current length And angle" & vbCrLf
-                lblHelp.Text += "6           current angle  & vbcrlf" & vbCrLf
+                lblHelp.Text += "6           current angle  " & vbCrLf
 
 
             ' An empty prompt resets the panel to its idle state.
