@@ -53,6 +53,10 @@ Public Class frmImportLayer
     End Sub
 
     Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
+        If Not IsNumeric(txtDepth.Text) Then
+            lblInfo.Text = "Info: depth must be a number."
+            Exit Sub
+        End If
         UpdateXMLlist()
 
         lblInfo.Text = "Info:"
