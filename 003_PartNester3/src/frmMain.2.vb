@@ -270,9 +270,9 @@ Partial Public Class frmMain
         End With
 
         'Not floating , no x
-        DockingPaneManager.Panes(0).Options = XtremeDockingPane.PaneOptions.xtpPaneNoFloatable + XtremeDockingPane.PaneOptions.xtpPaneNoHideable
         DockingPaneManager.Panes(1).Options = XtremeDockingPane.PaneOptions.xtpPaneNoFloatable + XtremeDockingPane.PaneOptions.xtpPaneNoHideable
         DockingPaneManager.Panes(2).Options = XtremeDockingPane.PaneOptions.xtpPaneNoFloatable + XtremeDockingPane.PaneOptions.xtpPaneNoHideable
+        DockingPaneManager.Panes(3).Options = XtremeDockingPane.PaneOptions.xtpPaneNoFloatable + XtremeDockingPane.PaneOptions.xtpPaneNoHideable
 
         DockingPaneManager.Panes(3).Hidden = True
 
