@@ -179,7 +179,7 @@ Public Class frmMaterial
     End Sub
     Private Sub TextOverlay_TextChanged(sender As Object, e As EventArgs) Handles TextOverlay.TextChanged
 
-        If IsNumeric(TextOverlay.Text) = False Then
+        If TextOverlay.Text <> "" AndAlso IsNumeric(TextOverlay.Text) = False Then
             MessageBox.Show("Has to be a number")
         End If
 
@@ -238,6 +238,14 @@ Public Class frmMaterial
 
         Dim i As Integer
         Dim found As Boolean = False
+        For i = 0 To lvMaterial.Items.Count - 1
+            For Each cell As ListViewItem.ListViewSubItem In lvMaterial.Items(i).SubItems
+                If IsNumeric(cell.Text) = False Then
+                    MessageBox.Show("Has to be a number")
+                    Exit Sub
+                End If
+            Next
+        Next
         For i = 0 To material.MaterialTypes.Count - 1
             If material.MaterialTypes.Keys(i) = cboMaterialName.Text Then
                 material.MaterialTypes(cboMaterialName.Text).MaterialType.Clear()
@@ -267,7 +275,8 @@ Public Class frmMaterial
         If found = True Then
             material.MaterialTypes(cboMaterialName.Text) = MaterialType
         Else
-            material.MaterialTypes.Add(objScrap._name, MaterialType)
+            material.MaterialTypes.Add(cboMaterialName.Text, MaterialType)
+            cboMaterialName.Items.Add(cboMaterialName.Text)
         End If
 
         SaveMaterial()
@@ -292,12 +301,15 @@ Public Class frmMaterial
         Dim BF As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
         Dim FS As New System.IO.FileStream(FilePath, System.IO.FileMode.Open)
 
-        material = BF.Deserialize(FS)
+        Try
+            material = BF.Deserialize(FS)
 
-        For i = 0 To material.MaterialTypes.Count - 1
-            cboMaterialName.Items.Add(material.MaterialTypes.Keys(i))
-        Next
-        FS.Close()
+            For i = 0 To material.MaterialTypes.Count - 1
+                cboMaterialName.Items.Add(material.MaterialTypes.Keys(i))
+            Next
+        Finally
+            FS.Close()
+        End Try
 
     End Sub
     Private Sub cboMaterialName_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) _
