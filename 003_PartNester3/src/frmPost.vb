@@ -127,9 +127,10 @@ Public Class frmPost
                 TB.Text = TB.Text.Insert(pos, val)
                 TB.SelectionStart = pos + val.Length
             Else
-                TB.Text = TB.Text.Insert(pos, "<StartScript>" & vbNewLine & _
+                val = "<StartScript>" & vbNewLine & _
                 "   GetValue = 2+2" & vbNewLine & _
-                "</StartScript>" & vbNewLine)
+                "</StartScript>" & vbNewLine
+                TB.Text = TB.Text.Insert(pos, val)
 
                 TB.SelectionStart = pos + val.Length
             End If
