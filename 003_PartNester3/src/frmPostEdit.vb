@@ -45,9 +45,10 @@ Public Class frmPostEdit
             synEdit.Text = synEdit.Text.Insert(P, S)
             synEdit.SelectionStart = P + S.Length
         Else
-            synEdit.Text = synEdit.Text.Insert(P, "<StartScript>" + vbCrLf + "   GetValue = 2+2" + vbCrLf + "</StartScript>" + vbCrLf)
+            Dim Block As String = "<StartScript>" + vbCrLf + "   GetValue = 2+2" + vbCrLf + "</StartScript>" + vbCrLf
+            synEdit.Text = synEdit.Text.Insert(P, Block)
 
-            synEdit.SelectionStart = P + S.Length
+            synEdit.SelectionStart = P + Block.Length
         End If
     End Sub
 
