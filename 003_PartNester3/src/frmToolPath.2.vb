@@ -200,7 +200,7 @@ Partial Public Class frmToolPath
             MessageBox.Show("Stepover has to be has to be a number")
             Exit Sub
         End If
-        If CDbl(txtStepOver.Text) > CDbl(txtToolDiameter.Text) Then
+        If IsNumeric(txtToolDiameter.Text) AndAlso CDbl(txtStepOver.Text) > CDbl(txtToolDiameter.Text) Then
             MessageBox.Show("The step over should be less than the tool diameter")
             Exit Sub
         End If
@@ -244,8 +244,8 @@ Partial Public Class frmToolPath
         If optOnLine.Checked Then newTemp.ToolOffset = clsLayerTemp.ToolOffsets.online
         If optDrill.Checked Then newTemp.ToolOffset = clsLayerTemp.ToolOffsets.drill
         If optDrillBank.Checked Then newTemp.ToolOffset = clsLayerTemp.ToolOffsets.drillbank
-        If optConventional.Checked Then newTemp.CutDirection = clsLayerTemp.Direction.Climb
-        If optClimb.Checked Then newTemp.CutDirection = clsLayerTemp.Direction.Conventional
+        If optConventional.Checked Then newTemp.CutDirection = clsLayerTemp.Direction.Conventional
+        If optClimb.Checked Then newTemp.CutDirection = clsLayerTemp.Direction.Climb
         ' CutLayer records whether the selected layer is ticked in the list, not whether it is
         ' selected.
         newTemp.CutLayer = cboLayers.GetItemChecked(cboLayers.SelectedIndex)

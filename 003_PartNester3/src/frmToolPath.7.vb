@@ -91,12 +91,10 @@ Partial Public Class frmToolPath
             Case Else
                 optOutSide.Checked = True
         End Select
-        ' SaveTemplate stores Conventional as Climb and Climb as Conventional, so they are shown the
-        ' same way round.
         If t.CutDirection = clsLayerTemp.Direction.Climb Then
-            optConventional.Checked = True
-        Else
             optClimb.Checked = True
+        Else
+            optConventional.Checked = True
         End If
         cboPost.SelectedIndex = cboPost.Items.IndexOf(t.PostProcessor)
     End Sub
