@@ -401,6 +401,7 @@ Partial Public Class frmToolPath
         If isBeamSaw = False Then
 
             XMLParts = frmMain.saveXML("")
+            WrittenFiles.Clear()
             Dim test As Boolean = OffsetToolPahts()
             runScript(thisPost.Script, "All_File", New Object() {"test"})
             For i = 0 To frmMain.Cad2.Count - 1

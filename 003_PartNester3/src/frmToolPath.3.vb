@@ -610,9 +610,9 @@ Partial Public Class frmToolPath
                     Console.WriteLine(Path.GetExtension(folderEntries(Index)))
 
 
-                    ' Every file in the folder of CNCFileNameMaster with the post's extension is
+                    ' Only the files written in this run with the post's extension are
                     ' considered. The comparison is case-sensitive.
-                    If Path.GetExtension(folderEntries(Index)) = "." & cnc_drill.FileExtinsion Then
+                    If Path.GetExtension(folderEntries(Index)) = "." & cnc_drill.FileExtinsion.Trim.TrimStart("."c) AndAlso WrittenFiles.Exists(Function(f) String.Equals(Path.GetFileName(f), Path.GetFileName(folderEntries(Index)), StringComparison.OrdinalIgnoreCase)) Then
 
 
                         ' The sheet number is the text between "[Sheet]" and "[Tool]" in the file

@@ -9,6 +9,8 @@ Partial Public Class frmToolPath
     Inherits System.Windows.Forms.Form
 
 #Region "Saving/Loading"
+    ' The files SaveToolPaths wrote in this save run; cmdSaveToolPaths2 empties it at the start.
+    Private WrittenFiles As New List(Of String)
     Sub SaveToolPaths()
 
         Dim Part As List(Of clsParts)
@@ -278,7 +280,7 @@ GOD078:
                         bDummy = Cads.GetEntBoundingBox(entNo, mm.minx, mm.miny, mm.minz, mm.maxx, mm.maxy, mm.maxz)
                         entType = Cads.GetEntType(entNo)
 
-                        Savetheents(entNo, entType, Cads, SpltdFileName(1), sheet)
+                        Savetheents(entNo, entType, Cads, Matches(1), sheet)
                     End If
 
                 End If
@@ -360,11 +362,12 @@ GOD078:
                     ' nothing creates no file.
                     If CNCFile > "" Then
 
-                        ' Only the first file written for a sheet is overwritten. Later writes for
-                        ' that sheet append.
-                        If frstPass = True Then
+                        ' Each file is overwritten on its first write in this run. Later writes to
+                        ' the same file append.
+                        If Not WrittenFiles.Contains(OinDirctPath) Then
                             My.Computer.FileSystem.WriteAllText(OinDirctPath, CNCFile, False)
                             frstPass = False
+                            WrittenFiles.Add(OinDirctPath)
                         Else
                             My.Computer.FileSystem.WriteAllText(OinDirctPath, CNCFile & vbNewLine, True)
                         End If
@@ -389,14 +392,14 @@ GOD078:
                 If nombre = "" Then
 
 
-                    ' Remaining unowned entities on other toolpath layers go last. Only the
-                    ' segment after the first underscore is used as the layer key.
+                    ' Remaining unowned entities on other toolpath layers go last. The layer
+                    ' key is the name without the prefix and the onion suffix.
                     If layerName.Contains("ToolPath_") = True And layerName.Contains("ToolPath_" & layer2WasteOvrlay) = False And layerName.Contains("ToolPath_" & layer1Provent) = False Then
                         Dim layerNameNumb() As String = layerName.Split("_")
                         bDummy = Cads.GetEntBoundingBox(entNo, mm.minx, mm.miny, mm.minz, mm.maxx, mm.maxy, mm.maxz)
 
                         entType = Cads.GetEntType(entNo)
-                        Savetheents(entNo, entType, Cads, layerNameNumb(1), sheet)
+                        Savetheents(entNo, entType, Cads, layerName.Replace("ToolPath_", "").Replace("_Onion", ""), sheet)
                     End If
                 End If
             Next
@@ -469,12 +472,11 @@ GOD078:
             ' "job[Sheet]2[Tool]5.nc" gives "2", which is then used as CadKey(2 - 1).
             Dim rgx As New Regex("\[Sheet\].*?\[Tool\]", RegexOptions.Singleline)
 
-            ' Every file in the output folder with this extension and the marker is rewritten, not
-            ' only those from this run.
+            ' Only files written in this run with this extension and the marker are rewritten.
             For i = 0 To rec.Count - 1 'Searching through all sheet files to order parts.
 
                 Console.WriteLine(Path.GetExtension(rec(i)))
-                If Path.GetExtension(rec(i)) = "." & Post.FileExtinsion Then
+                If Path.GetExtension(rec(i)) = "." & Post.FileExtinsion.Trim.TrimStart("."c) AndAlso WrittenFiles.Exists(Function(f) String.Equals(Path.GetFileName(f), Path.GetFileName(rec(i)), StringComparison.OrdinalIgnoreCase)) Then
                     Dim OutPut As Object
                     OutPut = rgx.Match(rec(i)).Value
                     OutPut = Replace(OutPut, "[Sheet]", "")
