@@ -72,8 +72,6 @@ Partial Public Class frmToolPath
             Dim sizeY As Double = My.Forms.frmMain.CadKey(SheetNo)._SizeY
             a.miny = sizeY * Scale2 - a.miny
             a.maxy = sizeY * Scale2 - a.maxy
-            a.maxz = Math.Round(-1 * (a.maxz * Scale2), r)
-            a.minz = Math.Round(-1 * (a.minz * Scale2), r)
 
         End If
 
@@ -86,11 +84,11 @@ Partial Public Class frmToolPath
 
         cutting1 = cutting1 & (BasicScript(post.BeginMoveBlock, "BeginMoveBlock"))
         ' Each Replace scans all of cutting1, so every placeholder in a block must be filled
-        ' before the next block is appended, or the next block's values land in it. Removing ","
-        ' drops the group separator, so 1234.5 is written as 1234.5, not 1,234.5.
-        cutting1 = cutting1.Replace("[newX]", FormatNumber(a.minx, r, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault).Replace(",", ""))
-        cutting1 = cutting1.Replace("[newY]", FormatNumber(a.miny, r, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault).Replace(",", ""))
-        cutting1 = cutting1.Replace("[newZ]", FormatNumber(o + a.minz, r, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault).Replace(",", "")) & vbCrLf
+        ' before the next block is appended, or the next block's values land in it. Digit
+        ' grouping is turned off, so 1234.5 is written as 1234.5, not 1,234.5.
+        cutting1 = cutting1.Replace("[newX]", FormatNumber(a.minx, r, TriState.UseDefault, TriState.UseDefault, TriState.False))
+        cutting1 = cutting1.Replace("[newY]", FormatNumber(a.miny, r, TriState.UseDefault, TriState.UseDefault, TriState.False))
+        cutting1 = cutting1.Replace("[newZ]", FormatNumber(o + a.minz, r, TriState.UseDefault, TriState.UseDefault, TriState.False)) & vbCrLf
 
 
         ' The circle is cut as two half arcs about the centre (minx, miny). With centre (50, 40)
