@@ -226,17 +226,17 @@ Partial Public Class frmToolPath
             If Direction = 0 Then
 
                 txt = txt & BasicScript(post.CircleCommand, "CircleCommand")
-                txt = txt.Replace("[newX]", FormatNumber(xyz.maxx, , TriState.UseDefault, TriState.UseDefault, TriState.UseDefault).Replace(",", ""))
+                txt = txt.Replace("[newX]", FormatNumber(xyz.maxx, vStep, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault).Replace(",", ""))
 
             Else
                 txt = txt & BasicScript(post.CircleCommandCW, "CircleCommandCW")
-                txt = txt.Replace("[newX]", FormatNumber(xyz.maxx, , TriState.UseDefault, TriState.UseDefault, TriState.UseDefault).Replace(",", ""))
+                txt = txt.Replace("[newX]", FormatNumber(xyz.maxx, vStep, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault).Replace(",", ""))
 
             End If
             txt = txt.Replace("[newY]", FormatNumber(xyz.maxy, vStep, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault).Replace(",", ""))
-            txt = txt.Replace("[newI]", FormatNumber(i, vStep, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault))
-            txt = txt.Replace("[newJ]", FormatNumber(j, vStep, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault))
-            txt = txt.Replace("[NewR]", FormatNumber(xyz.Radius, vStep, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault))
+            txt = txt.Replace("[newI]", FormatNumber(i, vStep, TriState.UseDefault, TriState.UseDefault, TriState.False))
+            txt = txt.Replace("[newJ]", FormatNumber(j, vStep, TriState.UseDefault, TriState.UseDefault, TriState.False))
+            txt = txt.Replace("[NewR]", FormatNumber(xyz.Radius, vStep, TriState.UseDefault, TriState.UseDefault, TriState.False))
             ' The A tags get the start point as raw Double text, not rounded to RoundTo.
             txt = txt.Replace("[AnewI]", xyz.minx)
             txt = txt.Replace("[AnewJ]", xyz.miny) & vbCrLf
