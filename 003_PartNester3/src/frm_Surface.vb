@@ -310,6 +310,7 @@ Public Class frm_Surface
 
         Dim scrPost As clsPost
         scrPost = New clsPost()
+        Call scrPost.LoadPostData(cboPostName.Text)
         Dim RetStr As String
         Dim layerName As String = "Material Surface"
         Dim isPositivePlunge As Boolean = CBool(XMLReadSetting("ToolPath", "PositivePlunge", frmMain.enumToolPathPlungeRapid.ZAxis, ""))
