@@ -42,10 +42,10 @@ Module modDrillBank
             ' DrillSpacingX replaces the 1.259 default.
             drillSpacingX = objDrillB.DrillSpacingX
             '*********************By Y make left to right******************************
-            Dim rowstart As Boolean = False
+            Dim rowstart As Boolean = True
             Do While allholes.Count <> 0 '101 -109 walk through each hole now that they are sorted
                 allholes.Sort(Function(x, y) x.Y.CompareTo(y.Y)) 'sort them before navigating though them
-                ' rowstart is False on entry, so the first seed is allholes(1), not allholes(0).
+                ' rowstart is True on entry, so the first seed is allholes(0).
                 ' After a row is found the next seed is index 0; after a miss, m moves one index
                 ' on.
                 p = New Holes_xyz ' has the newly added hole if any.
@@ -73,7 +73,7 @@ Module modDrillBank
                         Exit Do
                     End If
                     'check for hole that mathchs the Y hole spacing.
-                    diffY = Math.Abs(allholesy(allholesy.Count - 1).Y - allholes(j).Y + (newCount) * drillSpacingX)
+                    diffY = Math.Abs(allholesy(allholesy.Count - 1).Y - allholes(j).Y + (newCount) * objDrillB.DrillSpacingY)
                     diffX = Math.Abs(allholesy(allholesy.Count - 1).X - allholes(j).X)
 
                     ' Diameters must be exactly equal here, while spindle matching below allows
@@ -466,6 +466,7 @@ Module modDrillBank
             ' and then drills_Y.
             For i = 0 To allhole2y.Count - 1 '132 keep pushing throu
                 c = 0
+                movemX = True
                 Do
                     db = 0
                     For j = 0 To objDrillB.Drills_X.Count - 1 '134 loop though the bin drill list to get the bin number back
@@ -499,11 +500,11 @@ Module modDrillBank
                                     p.LayerName = allhole2y(i).LayerName
                                     p.XorY = "X"
                                     allhole2x.Add(p)
-                                    c = c + 1
                                     allhole2x(allhole2x.Count - 1).Drill_Bits = objDrillB.Drills_X(j).Binary
 
                                     p = New Holes_xyz
                                 Next
+                                movemX = False
 
                             End If
 
@@ -548,10 +549,10 @@ Module modDrillBank
                                     p.LayerName = allhole2y(i).LayerName
                                     p.XorY = "Y"
                                     allhole2x.Add(p)
-                                    c = c + 1
                                     allhole2x(allhole2x.Count - 1).Drill_Bits = objDrillB.drills_Y(j).Binary
                                     p = New Holes_xyz
                                 Next
+                                movemX = False
 
                             End If
 
@@ -669,16 +670,16 @@ Module modDrillBank
                         Dim t As Integer
                         t = 1 << c
                         p.Drill_Bits = p.Drill_Bits Or t
+                        Dim drillXY = New Drill_Bank
+                        drillXY.X = allholes(pcount).X
+                        drillXY.Y = allholes(pcount).Y
+                        drillXY.Diameter = allholes(pcount).HoleDia
                         ' Shifting by the spindle's offset turns the hole into the head origin, so
                         ' every other spindle's target is the origin plus its own offset. Spindle
                         ' 0 at (0,0) on a hole at (10,4) gives origin (10,4); spindle 2 at (2.5,0)
                         ' then looks for a hole at (12.5,4).
                         p.X = p.X - parts(c).X
                         p.Y = p.Y - parts(c).Y
-                        Dim drillXY = New Drill_Bank
-                        drillXY.X = allholes(pcount).X
-                        drillXY.Y = allholes(pcount).Y
-                        drillXY.Diameter = allholes(pcount).HoleDia
                         p.Holes.Add(drillXY)
                         allholes.RemoveAt(pcount)
                         scount = c
@@ -724,7 +725,9 @@ Module modDrillBank
             c = 0
             pfound = False
             pcount = 0
-            allhole2x.Add(p)
+            If p.Holes.Count > 0 Then
+                allhole2x.Add(p)
+            End If
 
 
             If allholes.Count = 0 Then
@@ -760,8 +763,8 @@ Module modDrillBank
 
 
         'Sort all holes by y then x....
-        allholes.Sort(Function(x, y) String.Compare(x.Y, y.Y))
-        allholes.Sort(Function(x, y) String.Compare(x.X, y.X))
+        allholes.Sort(Function(x, y) x.Y.CompareTo(y.Y))
+        allholes.Sort(Function(x, y) x.X.CompareTo(y.X))
 
         ' A sorted ListBox also compares its items as text.
         lb.Sorted = True
