@@ -106,8 +106,8 @@ Public Class frmFirstRun
             Dim clsTemp As New clsLayerTemp
             clsTemp.FromCSV(strLayers(x))
 
-            ' Add throws if two lines share a layer name.
-            LayerTemps.Add(clsTemp.LayerName, clsTemp)
+            ' Of two lines that share a layer name the last is kept.
+            LayerTemps(clsTemp.LayerName) = clsTemp
         Next
         For Each key In LayerTemps.Keys
             Console.WriteLine(LayerTemps.Item(key).LayerName)

@@ -7,15 +7,15 @@ Partial Public Class frmToolPath
         Dim i As Integer
         Dim selectcutabbrv As String = XMLReadSetting("Machine", "LayerTools", "LayerTools", SettingsFolder & "\MachineSettings.xml")
         Dim LayerFile As String = SettingsFolder & "\MachineSettings\" & selectcutabbrv & ".dat"
-        ' Replaces, not merges. If the file is missing, LayerTemps stays empty. Two lines with the
-        ' same layer name make Add throw.
+        ' Replaces, not merges. If the file is missing, LayerTemps stays empty. Of two lines with
+        ' the same layer name the last is kept.
         LayerTemps.Clear()
         If System.IO.File.Exists(LayerFile) Then
             Dim templates() = System.IO.File.ReadAllLines(LayerFile)
             For i = 0 To UBound(templates)
                 Dim newLayer As New clsLayerTemp
                 newLayer.FromCSV(templates(i))
-                LayerTemps.Add(newLayer.LayerName, newLayer)
+                LayerTemps(newLayer.LayerName) = newLayer
             Next
 
 
