@@ -55,6 +55,7 @@ Module modMyini
             XMLDoc.Load(myFile)
         Else
             MakeNewFile(MainHeading, SettingName, SettingValue, myFile)
+            XMLDoc.Load(myFile)
         End If
 
         ' Set a variable to hold the setting node
