@@ -30,9 +30,9 @@ Public Class clsImport
 
         If File.Exists(binPath) Then
             bf = New BinaryFormatter
-            fs = New FileStream(binPath, FileMode.Open)
-            theImports = bf.Deserialize(fs)
-            fs.Close()
+            Using fs1 As New FileStream(binPath, FileMode.Open)
+                theImports = bf.Deserialize(fs1)
+            End Using
         End If
         'Read the entire file And stick it in tmp
         tmpArray = File.ReadAllLines(importFile)

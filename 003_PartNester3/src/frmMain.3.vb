@@ -167,9 +167,9 @@ Partial Public Class frmMain
         ' leftovers are added.
         If File.Exists(SheetsFile) = True Then
             Dim formatter As New BinaryFormatter
-            Dim stream As New FileStream(SheetsFile, FileMode.Open)
-            MaterialUse = formatter.Deserialize(stream)
-            stream.Close()
+            Using stream As New FileStream(SheetsFile, FileMode.Open)
+                MaterialUse = formatter.Deserialize(stream)
+            End Using
         End If
         If MaterialUse.MaterialTypes.ContainsKey(MaterialName) Then
             Return MaterialUse.MaterialTypes.Item(MaterialName)
