@@ -268,15 +268,16 @@ Public Class NestTests
         Assert.Equal(polys + circles, cad.GetEntSize)
         Assert.Equal("", cad.GetEntityUserData(cad.GetEntID(1)))
         ' A closed outline away from the origin, written by CalneLix, comes in whole too (read back,
-        ' it ends on its first point twice).
+        ' it ends on its first point twice), and so does a circle on a layer whose name holds LINE.
         Dim piece As New CalneLix.clsDXF
         piece.WritePolyLine({New CalneLix.XYZ With {.X = 70}, New CalneLix.XYZ With {.X = 90}, New CalneLix.XYZ With {.X = 90, .Y = 6},
                              New CalneLix.XYZ With {.X = 70, .Y = 6}, New CalneLix.XYZ With {.X = 70}}.ToList, "Cut")
+        piece.WriteCircle(New CalneLix.XYZ With {.X = 80, .Y = 3, .Z = -0.5, .Radius = 1}, "OUTLINE")
         piece.WriteDXF(SettingsFolder & "\piece.dxf")
         AnswerFile(SettingsFolder & "\piece.dxf")
         frm.ImportDXFToolStripMenuItem.PerformClick()
         Pump()
-        Assert.Equal(polys + circles + 1, cad.GetEntSize)
+        Assert.Equal(polys + circles + 2, cad.GetEntSize)
 
         File.WriteAllText(SettingsFolder & "\importDXFLayers.xml", "<clsImportLayers><lstlayers /></clsImportLayers>")
         Using rule As New frmImportLayer
@@ -310,7 +311,7 @@ Public Class NestTests
     Public Shared Sub Settings_RefuseANonNumber_SaveTheSheetSizeNestingUses()
         If Outside(AddressOf Settings_RefuseANonNumber_SaveTheSheetSizeNestingUses) Then Exit Sub
         Dim frm = StartWithJob()
-        Dim refused As String = Nothing
+        Dim refused As String = Nothing, savedY As String = Nothing
         Dim red As Boolean
         Dim done = Answer(Function(f) TypeOf f Is chkDrillFile,
                           Sub(f)
@@ -319,6 +320,7 @@ Public Class NestTests
                               Dim message = AnswerMessage()
                               dlg.Close()
                               refused = message()
+                              savedY = XMLReadSetting("Nesting", "SheetY", "", "")
                               red = dlg.txtSheetY.BackColor = Color.Red And dlg.Visible
                               dlg.txtSheetY.Text = "30"
                               dlg.optFirstY.Checked = True
@@ -328,6 +330,8 @@ Public Class NestTests
         Assert.True(done())
         Assert.Equal("The value(s) in the red settings are not numbers.", refused)
         Assert.True(red)
+        ' The refused close saves nothing.
+        Assert.Equal("36", savedY)
         Assert.Equal("3", XMLReadSetting("Nesting", "Nest_Option", "", ""))
         Click(frm, "&Tools", "Nest")
         Assert.True(frm.CadKey.All(Function(s) s._SizeY = 30))

@@ -89,10 +89,16 @@ Public Class ToolPathTests
         pane.txtDepthPerPass.Text = "0.25"
         pane.txtToolDiameter.Text = "0.5"
         pane.txtStepOver.Text = "0.2"
+        pane.optClimb.Checked = True
         message = AnswerMessage()
         pane.btnSaveTemplate.PerformClick()
         Assert.Contains("Tool number is already used", message())
         Assert.StartsWith("Groove|0.5|0.25|0.2|", File.ReadAllLines(dat)(1))
+        ' Climb is stored as Climb and shown again when the layer is picked.
+        Assert.Equal(CInt(clsLayerTemp.Direction.Climb).ToString, File.ReadAllLines(dat)(1).Split("|"c)(5))
+        pane.cboLayers.SelectedIndex = 0
+        pane.cboLayers.SelectedIndex = 1
+        Assert.True(pane.optClimb.Checked)
 
         File.Copy(SeedPost, PostFolder & "\post\Other.pos")
         pane.loadPost()
@@ -371,8 +377,15 @@ Public Class ToolPathTests
     <Fact>
     Public Shared Sub Posting_OneFilePerTool_HeaderAndFooterOnce_ScriptPostRuns()
         If Outside(AddressOf Posting_OneFilePerTool_HeaderAndFooterOnce_ScriptPostRuns) Then Exit Sub
-        Dim frm = StartWithSheet("MDF", CutTemplate)
+        Dim frm = StartWithSheet("MDF", CutTemplate, CutTemplate.Replace("Cut|", "Groove|").Replace("|0|1|18000", "|0|2|18000"))
         XMLWriteSettings("ToolPath", "Single_File", "False", "")
+        Dim cad = frm.Cad2(0)
+        cad.SetCurLayer("Groove")
+        cad.AddOne3DVertex(2, 2, 0)
+        cad.AddOne3DVertex(8, 2, 0)
+        cad.SetEntityUserData(cad.PolyLine3D(False), "1")
+        cad.Clear3DPtBuf()
+        frm.frmToolPathPane.cboLayers.Items.Add("Groove", True)
         ' A post naming a script: runScript is called at each event through the script stand-in.
         File.WriteAllText(PostFolder & "\post\Generic.pos", File.ReadAllText(SeedPost).Replace("[Script]" & vbCrLf, "[Script]" & vbCrLf & "Events"))
         File.WriteAllText(PostFolder & "\post\Events.vbs", "Sub ToolChange(t)" & vbCrLf & "ScriptCNC.AddToFile ""(tool "" & t & "")""" & vbCrLf & "End Sub")
@@ -383,6 +396,13 @@ Public Class ToolPathTests
         Assert.Equal(1, Text.RegularExpressions.Regex.Matches(gcode, "T1 M6").Count)
         ' Two passes of five moves: the plunge, three corners and the closing one.
         Assert.Equal(10, CutPoints(gcode).Count)
+        ' A second run into the folder writes each tool's file anew and leaves another job's alone.
+        Dim tool2 As String = File.ReadAllText(dir & "\job[Sheet]1[Tool]2.nc")
+        File.WriteAllText(dir & "\old[Sheet]1[Tool]1.nc", "(old)")
+        Post(frm, "job")
+        Assert.Equal(gcode, File.ReadAllText(dir & "\job[Sheet]1[Tool]1.nc"))
+        Assert.Equal(tool2, File.ReadAllText(dir & "\job[Sheet]1[Tool]2.nc"))
+        Assert.Equal("(old)", File.ReadAllText(dir & "\old[Sheet]1[Tool]1.nc"))
     End Sub
 
     <Fact>
@@ -437,6 +457,10 @@ Public Class ToolPathTests
         Assert.Equal("X0", holes(0).DrillName)
         Assert.Equal(2, holes(0).X)
         Assert.Equal({"X1", "X2"}, holes(0).Holes.Select(Function(h) h.DrillName))
+        ' A single hole is drilled by its own spindle.
+        Dim one As New List(Of Holes_XYZ) From {New Holes_XYZ With {.X = 2, .Y = 3, .HoleDia = 0.197, .LayerName = "Holes"}}
+        drillbank(one)
+        Assert.Equal("X0", one.Single.DrillName)
     End Sub
 
     <Fact>
