@@ -151,7 +151,6 @@ Partial Module ModCabinetSizing
 
         Using fs1 As New System.IO.FileStream(path1, IO.FileMode.Open)
             MPDList = bf.Deserialize(fs1)    'Deserialize the object.
-            fs1.Close()  'Close the stream.
         End Using
         Dim pt1 As New XYZ, pt2 As New XYZ
         For I = 0 To MPDList.lstDoorOffsets.Count - 1
@@ -180,7 +179,6 @@ Partial Module ModCabinetSizing
 
         Using fs1 As New System.IO.FileStream(path1, IO.FileMode.Open)
             MPDList = bf.Deserialize(fs1)    'Deserialize the object.
-            fs1.Close()  'Close the stream.
         End Using
         Dim pt1 As New XYZ, pt2 As New XYZ
         For I = 0 To MPDList.lstDoorOffsets.Count - 1

@@ -129,10 +129,9 @@ Partial Module ModCabinetSizing
         If Not fs.Cut Then Exit Sub
         Dim Allowance As Double
         Dim i As Integer
-        Dim fsShelf As FixedShelf = fs
-        If fsShelf.UseScript Then
-            RunScript(fsShelf.ScriptName, cb, PartName)
-            If Not fsShelf.useDefault Then Exit Sub
+        If fs.UseScript Then
+            RunScript(fs.ScriptName, cb, PartName)
+            If Not fs.useDefault Then Exit Sub
         End If
         ' A zero dado depth means the shelves are not dadoed.
         If fs.DadoDepth = 0 Then Exit Sub

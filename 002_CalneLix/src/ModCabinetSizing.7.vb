@@ -225,8 +225,7 @@ Partial Module ModCabinetSizing 'Partial
 
         End If
 
-        Dim FS As New FixedShelf
-        FS = cb.FetureList("FixedShelves")
+        Dim FS As FixedShelf = cb.FetureList("FixedShelves")
 
         If FS.UseScript Then  'dcoe Script
 
@@ -238,7 +237,6 @@ Partial Module ModCabinetSizing 'Partial
         ' Bit allowance from global settings, default .125. It extends the pockets past the part
         ' edges so the bit clears the corners.
         Dim Bit As Double = XMLReadSetting("GlobalSettings", "BitAllowance", ".125", "")
-        FS = cb.FetureList("FixedShelves")
 
         If FS.DadoDepth > 0 And FS.DadoWidth < cb.Parts("Fixed Shelves").MaterialThickness Then
 
