@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Construction types as BackPocketHoles compares them with clsCabinet.constructionType (0-based).
-''' The first commit lacks this enum, so its values are not known; they are taken from the order of
+''' Its values are taken from the order of
 ''' the clsConstructionOptions captions: 0 backs inset in sides, tops and bottoms (pocket holes on
 ''' sides, then tops/bottoms), 1 the same with tops and bottoms dadoed (tops/bottoms first), 2 inset in
 ''' sides only (sides only), 3 inset in sides and bottom, 4 inset in sides and tops; 5, backs overlay

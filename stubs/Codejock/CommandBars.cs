@@ -80,7 +80,7 @@ namespace XtremeCommandBars
         {
             Keys keys = (Keys)key;
             if ((fVirt & 4) != 0) keys |= Keys.Shift;
-            if ((fVirt & 8) != 0) keys |= Keys.Control;
+            if ((fVirt & KeyBindingFlags.FCONTROL) != 0) keys |= Keys.Control;
             if ((fVirt & 16) != 0) keys |= Keys.Alt;
             Shortcuts[cmd] = keys;
             owner.StartKeyFilter();

@@ -121,7 +121,7 @@ namespace EWDRAWLib
         {
             base.OnMouseUp(e);
             // A left click (down and up at about one spot) toggles the entity under the cursor in
-            // the selection, as AddOrRemoveSelect does; the events reach the program as before.
+            // the selection, as AddOrRemoveSelect does; the mouse events are raised all the same.
             if (e.Button == MouseButtons.Left && Math.Abs(e.X - pressedAt.X) <= 2 && Math.Abs(e.Y - pressedAt.Y) <= 2)
             {
                 int ent = dwg.Pick(ClientSize.Width, ClientSize.Height, e.Location, PickPixels);

@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports PartNester3
 
 ''' <summary>
-''' CAD drawing and editing (issue 6): draw tools, modify tools, the Drawing pane, views, undo and
+''' CAD drawing and editing: draw tools, modify tools, the Drawing pane, views, undo and
 ''' Distance, and Cad Setup, each through frmMain / frmdrwDrawing as the program joins them; the
 ''' drawing is read back through the sheet view's queries.
 ''' </summary>

@@ -2,7 +2,7 @@ Imports PartNester3
 Imports ZXing
 
 ''' <summary>
-''' Labels (issue 8): printing them on label stock, the label files a post asks for, and the label
+''' Labels: printing them on label stock, the label files a post asks for, and the label
 ''' designer, each through the form or call the program joins them by. clsLabels keeps the stock
 ''' list, the label templates and the temp pictures in Application.CommonAppDataPath (its own
 ''' field, not SettingsFolder), so those tests put their files there and take them away again.

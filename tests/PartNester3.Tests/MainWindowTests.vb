@@ -1,7 +1,7 @@
 Imports PartNester3
 
 ''' <summary>
-''' The main window (issue 4): start, menu commands, Help/About/Register/Exit, command line and
+''' The main window: start, menu commands, Help/About/Register/Exit, command line and
 ''' the saved pane layout, each through frmMain as the program joins it.
 ''' </summary>
 Public Class MainWindowTests

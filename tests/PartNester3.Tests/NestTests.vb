@@ -1,7 +1,7 @@
 Imports PartNester3
 
 ''' <summary>
-''' Jobs, CSV import, nesting and sheets (issue 5), each through frmMain's menus as the program
+''' Jobs, CSV import, nesting and sheets, each through frmMain's menus as the program
 ''' joins them, and the packer's rules checked on what Nest and OnFinish placed.
 ''' </summary>
 Public Class NestTests

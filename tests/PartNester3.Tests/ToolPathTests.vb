@@ -2,7 +2,7 @@ Imports PartNester3
 
 ''' <summary>
 ''' Tool paths, G-code posting, the post editor, drill banks, post scripts, the surface file and
-''' the settings backup (issue 7), each through the pane, button or form the program joins it to.
+''' the settings backup, each through the pane, button or form the program joins it to.
 ''' </summary>
 Public Class ToolPathTests
 
@@ -123,7 +123,7 @@ Public Class ToolPathTests
     End Sub
 
     ''' <summary>
-    ''' The issue's whole run: a first start on the shipped seed (Getting started sets the shipped
+    ''' The whole run: a first start on the shipped seed (Getting started sets the shipped
     ''' post), File > Open CSV nests two parts, and Save Tool Paths posts the sheet.
     ''' </summary>
     <Fact>
