@@ -328,7 +328,7 @@ Partial Public Class frmToolPath
         ' Settings come back as text and are converted implicitly, so they must read
         ' "True"/"False" or a number.
         Dim isMetric As Boolean = XMLReadSetting("ToolPath", "Metric", "0", "")
-        Dim isSeperate As Boolean = XMLReadSetting("ToolPath", "Single_File", "True", "")
+        Dim isSingleFile As Boolean = XMLReadSetting("ToolPath", "Single_File", "True", "")
         Dim isBeamSaw As Boolean = XMLReadSetting("ToolPath", "BeamSaw", 0, "")
         Dim thismachineorigin As Integer = XMLReadSetting("ToolPath", "Machine_Origin", "1", "")
 
@@ -470,7 +470,7 @@ Partial Public Class frmToolPath
         ' Drill data is written only when the single-file setting is on. Otherwise the user is
         ' told to change it and nothing is written.
         If XMLReadSetting("ToolPath", "DrillFile", "0", "") = "True" Then
-            If isSeperate = True Then
+            If isSingleFile = True Then
                 XML_Drill_File(CNCDir & "\" & CNCFileName)
                 XMLParts = frmMain.saveXML(CNCDir & "\" & CNCFileName)
             Else

@@ -151,7 +151,7 @@ Partial Public Class frmToolPath
 
             Dim test As New AxEWDRAWLib.AxEWdraw
             test = frmMain.Cad2(0)
-            offset_SheetNo = frmMain.CadKey(SheetNo)._Key
+            offsetMaterialKey = frmMain.CadKey(SheetNo)._Key
 
             ' The entity count is read once, before any tool path entity is added to this sheet.
             Dim sizeEnt As Integer = test.GetEntSize()

@@ -21,7 +21,7 @@ Partial Public Class frmToolPath
         Dim bDummy As Boolean
         Dim ii, j, jj, sheet, mmm As Integer
         Dim Layers() As String
-        Dim nombre As String
+        Dim userData As String
         Dim i, entNo As Integer
         Dim MaterialName As String = "" 'stores last material name to keep track of how many sheets of the same material there is
         Dim MaterialKey As String = ""
@@ -39,7 +39,7 @@ Partial Public Class frmToolPath
         Dim ent As Integer
         Dim SpltdFileName() As String
         Dim PolyLinePnts As List(Of minMax) = New List(Of minMax)
-        Dim OinDirctPath As String
+        Dim toolFilePath As String
         Dim Post As clsPost = New clsPost
         Dim frstPass As Boolean
         Dim Repl1, Repl2 As String
@@ -48,7 +48,7 @@ Partial Public Class frmToolPath
         Dim LayerCnt As Integer
         ' Single_File True writes one file per sheet. False writes one file per sheet and tool,
         ' and all those files get their header and footer after the sheet loop.
-        Dim SaveParts As Boolean = CBool(XMLReadSetting("ToolPath", "Single_File", "True")) 'being used for G_Code ShopFloor Editor
+        Dim singleFile As Boolean = CBool(XMLReadSetting("ToolPath", "Single_File", "True")) 'being used for G_Code ShopFloor Editor
         Dim FirstPass As Boolean = True
         If CNCFile = "False" Then Exit Sub
 
@@ -220,7 +220,7 @@ GOD078:
             ' already split into cncPath and cncFileName.
             CNCFile = "" ' Clear out cnc string space for CNC string.
 
-            If SaveParts Then
+            If singleFile Then
                 AddToCNC(BasicScript(Post.BeginningCommands, "BeginningCommands"), cboLayers.Items(0), MaterialKey)
                 runScript(Post.Script, "BeginningCommands", sheet, MaterialSheetCnt)
             End If
@@ -228,35 +228,35 @@ GOD078:
 
             ' Loops thur all ents and Saves out layers not layed out by parts.
             '  Eg . Waste & CutOff layers.
-            Dim layer1Provent = XMLReadSetting("Nesting", "CutOff_Layer", "0CutOfflines")
-            Dim layer2WasteOvrlay = XMLReadSetting("Nesting", "Trim_Layer", "0Waste")
+            Dim cutOffLayer = XMLReadSetting("Nesting", "CutOff_Layer", "0CutOfflines")
+            Dim trimLayer = XMLReadSetting("Nesting", "Trim_Layer", "0Waste")
 
             ' Waste and cutoff layers are opened before any part layer so their cuts come first on
             ' the sheet.
-            If frmInfo.VectorsOnLayer(Cads, layer1Provent) = True Or frmInfo.VectorsOnLayer(Cads, layer2WasteOvrlay) = True Then
-                If LayerTemps(layer1Provent).CutLayer = -1 Then
-                    AddToCNC(BasicScript(Post.BeginningNewLayer, "BeginningNewLayer"), layer1Provent, MaterialKey)
-                    runScript(Post.Script, "NewLayer", layer1Provent, sheet)
+            If frmInfo.VectorsOnLayer(Cads, cutOffLayer) = True Or frmInfo.VectorsOnLayer(Cads, trimLayer) = True Then
+                If LayerTemps(cutOffLayer).CutLayer = -1 Then
+                    AddToCNC(BasicScript(Post.BeginningNewLayer, "BeginningNewLayer"), cutOffLayer, MaterialKey)
+                    runScript(Post.Script, "NewLayer", cutOffLayer, sheet)
                 End If
 
-                If LayerTemps.ContainsKey(layer2WasteOvrlay) AndAlso LayerTemps(layer2WasteOvrlay).CutLayer = -1 _
+                If LayerTemps.ContainsKey(trimLayer) AndAlso LayerTemps(trimLayer).CutLayer = -1 _
                     Then
-                    AddToCNC(BasicScript(Post.BeginningNewLayer, "BeginningNewLayer"), layer2WasteOvrlay, MaterialKey)
-                    runScript(Post.Script, "NewLayer", layer2WasteOvrlay, sheet)
+                    AddToCNC(BasicScript(Post.BeginningNewLayer, "BeginningNewLayer"), trimLayer, MaterialKey)
+                    runScript(Post.Script, "NewLayer", trimLayer, sheet)
                 End If
             End If
 
             'Loops though all the ents.
             For ii = 0 To ent
                 entNo = Cads.GetEntID(ii)
-                nombre = Cads.GetEntityUserData(entNo)
+                userData = Cads.GetEntityUserData(entNo)
                 layerName = Cads.GetEntLayer(entNo)
 
                 ' Entities with empty user data belong to no part. Only those on the waste or
                 ' cutoff toolpath layers are written in this pass.
-                If nombre = "" Then
+                If userData = "" Then
                     'Checks that layer is not drop down try clause
-                    If layerName.Contains("ToolPath_" & layer2WasteOvrlay) Or layerName.Contains("ToolPath_" & layer1Provent) Then
+                    If layerName.Contains("ToolPath_" & trimLayer) Or layerName.Contains("ToolPath_" & cutOffLayer) Then
                         Matches = layerName.Split("_")
                         ' Stripping the prefix and suffix keeps names that contain underscores
                         ' whole, e.g. "ToolPath_0Waste_Onion" becomes "0Waste". The result must be
@@ -301,8 +301,8 @@ GOD078:
 
                 'Updating Post files variables.
                 If frmInfo.VectorsOnLayer(Cads, Matches(1)) = True Then
-                    If LayerTemps(Matches(1)).CutLayer = -1 And Matches(1) <> layer2WasteOvrlay And Matches(1) _
-                        <> layer1Provent Then
+                    If LayerTemps(Matches(1)).CutLayer = -1 And Matches(1) <> trimLayer And Matches(1) _
+                        <> cutOffLayer Then
                         AddToCNC(BasicScript(Post.BeginningNewLayer, "BeginningNewLayer"), Matches(1), MaterialKey)
                         runScript(Post.Script, "NewLayer", Matches(1), sheet)
                     End If
@@ -327,10 +327,10 @@ GOD078:
 
                     For ii = 0 To ent
                         entNo = Cads.GetEntID(ii)
-                        nombre = Cads.GetEntityUserData(entNo)
+                        userData = Cads.GetEntityUserData(entNo)
                         layerName = Cads.GetEntLayer(entNo)
 
-                        If nombre = Part(i).CadNumber.ToString Then 'assumes all ents with a nombre = part name was created by part (Do not change the name)
+                        If userData = Part(i).CadNumber.ToString Then 'assumes all ents with a userData = part name was created by part (Do not change the name)
                             If layerName = Layers(jj) Then
                                 bDummy = Cads.GetEntBoundingBox(entNo, mm.minx, mm.miny, mm.minz, mm.maxx, mm.maxy, mm.maxz)
 
@@ -352,28 +352,28 @@ GOD078:
                     runScript(Post.Script, "DrillBank", Matches(1), sheet)
                 End If
 
-                If SaveParts = False Then
+                If singleFile = False Then
 
 
                     ' For example, base "job", sheet index 0, tool 3 and extension "nc" give
                     ' "job[Sheet]1[Tool]3.nc". The post-loop regex relies on this pattern.
-                    OinDirctPath = cncPath & "\" & cncFileName & "[Sheet]" & sheet + 1 & "[Tool]" & LayerTemps(Matches(1)).ToolNumber & "." & Post.FileExtinsion.Trim
+                    toolFilePath = cncPath & "\" & cncFileName & "[Sheet]" & sheet + 1 & "[Tool]" & LayerTemps(Matches(1)).ToolNumber & "." & Post.FileExtinsion.Trim
                     ' A string comparison, true for any non-empty text, so a layer that produced
                     ' nothing creates no file.
                     If CNCFile > "" Then
 
                         ' Each file is overwritten on its first write in this run. Later writes to
                         ' the same file append.
-                        If Not WrittenFiles.Contains(OinDirctPath) Then
-                            My.Computer.FileSystem.WriteAllText(OinDirctPath, CNCFile, False)
+                        If Not WrittenFiles.Contains(toolFilePath) Then
+                            My.Computer.FileSystem.WriteAllText(toolFilePath, CNCFile, False)
                             frstPass = False
-                            WrittenFiles.Add(OinDirctPath)
+                            WrittenFiles.Add(toolFilePath)
                         Else
-                            My.Computer.FileSystem.WriteAllText(OinDirctPath, CNCFile & vbNewLine, True)
+                            My.Computer.FileSystem.WriteAllText(toolFilePath, CNCFile & vbNewLine, True)
                         End If
 
 
-                        frmMain.CadKey(sheet).FileName = OinDirctPath
+                        frmMain.CadKey(sheet).FileName = toolFilePath
                     End If
                     ' Cleared so the next layer's text is not added to this tool's file.
                     CNCFile = ""
@@ -386,15 +386,15 @@ GOD078:
 
             For ii = 0 To ent
                 entNo = Cads.GetEntID(ii)
-                nombre = Cads.GetEntityUserData(entNo)
+                userData = Cads.GetEntityUserData(entNo)
                 layerName = Cads.GetEntLayer(entNo)
 
-                If nombre = "" Then
+                If userData = "" Then
 
 
                     ' Remaining unowned entities on other toolpath layers go last. The layer
                     ' key is the name without the prefix and the onion suffix.
-                    If layerName.Contains("ToolPath_") = True And layerName.Contains("ToolPath_" & layer2WasteOvrlay) = False And layerName.Contains("ToolPath_" & layer1Provent) = False Then
+                    If layerName.Contains("ToolPath_") = True And layerName.Contains("ToolPath_" & trimLayer) = False And layerName.Contains("ToolPath_" & cutOffLayer) = False Then
                         Dim layerNameNumb() As String = layerName.Split("_")
                         bDummy = Cads.GetEntBoundingBox(entNo, mm.minx, mm.miny, mm.minz, mm.maxx, mm.maxy, mm.maxz)
 
@@ -404,7 +404,7 @@ GOD078:
                 End If
             Next
 
-            If SaveParts Then
+            If singleFile Then
                 AddToCNC(Post.EndingCommands, cboLayers.Items(0), MaterialKey)
                 If Not Post.FileExtinsion.Contains(".") Then Post.FileExtinsion = "." & Post.FileExtinsion
 
@@ -463,7 +463,7 @@ GOD078:
         ' Restores the sheet that was on screen.
         frmMain.Cad2(0).OpenEwd(SettingsFolder & "\Sheets\" & frmMain.trkSheet.Value)
 
-        If SaveParts = False And _oneSheet < 0 Then 'Doing the stuf
+        If singleFile = False And _oneSheet < 0 Then 'Doing the stuf
 
             Dim rec As String() = Directory.GetFiles(cncPath)
 

@@ -14,9 +14,9 @@ Partial Public Class frmToolPath
         Dim a As minMax
         Dim post As New clsPost
         Dim cutting1 As String = ""
-        Dim µ1 As Double
+        Dim arcI As Double
         Dim incrementX As Double
-        Dim Xcenter As Double
+        Dim arcJ As Double
         Dim o As Double = 0
         Dim it As Double
         Dim r As Integer
@@ -98,15 +98,15 @@ Partial Public Class frmToolPath
         cutting1 = cutting1.Replace("[newX]", FormatNumber((a.minx - a.Radius), r, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault).Replace(",", ""))
         cutting1 = cutting1.Replace("[newY]", FormatNumber(a.miny, r, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault).Replace(",", ""))
         cutting1 = cutting1.Replace("[newZ]", FormatNumber(o + a.minz, r, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault).Replace(",", "")) & vbCrLf
-        µ1 = a.Radius
-        Xcenter = 0
+        arcI = a.Radius
+        arcJ = 0
 
         cutting1 = cutting1 & (BasicScript(post.CuttingCommad, "CuttingCommad"))
         cutting1 = cutting1.Replace("[newX]", FormatNumber(a.minx - a.Radius, r, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault).Replace(",", ""))
         cutting1 = cutting1.Replace("[newY]", FormatNumber(a.miny, r, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault).Replace(",", ""))
         cutting1 = cutting1.Replace("[newZ]", FormatNumber(o + a.minz, r, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault).Replace(",", "")) & vbCrLf
-        µ1 = a.Radius
-        Xcenter = 0
+        arcI = a.Radius
+        arcJ = 0
 
         Console.WriteLine(CInt(LayerTemps(layerName).CutDirection))
         If LayerTemps(layerName).CutDirection = clsLayerTemp.Direction.Conventional Then
@@ -122,15 +122,15 @@ Partial Public Class frmToolPath
 
         ' I, J and the centre values go in as plain Doubles, not through FormatNumber, so they are
         ' not rounded to r digits.
-        cutting1 = cutting1.Replace("[newI]", µ1)
-        cutting1 = cutting1.Replace("[newJ]", Xcenter)
+        cutting1 = cutting1.Replace("[newI]", arcI)
+        cutting1 = cutting1.Replace("[newJ]", arcJ)
         cutting1 = cutting1.Replace("[AnewI]", a.minx)
         cutting1 = cutting1.Replace("[cenX]", a.minx)
         cutting1 = cutting1.Replace("[cenY]", a.miny)
         cutting1 = cutting1.Replace("[AnewJ]", a.miny) & vbCrLf
 
-        µ1 = -1 * a.Radius
-        Xcenter = 0
+        arcI = -1 * a.Radius
+        arcJ = 0
         If LayerTemps(layerName).CutDirection = clsLayerTemp.Direction.Conventional Then
             cutting1 = cutting1 & (BasicScript(post.CircleCommand, "CircleCommand"))
             cutting1 = cutting1.Replace("[newX]", FormatNumber(a.minx - a.Radius, r, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault).Replace(",", ""))
@@ -142,8 +142,8 @@ Partial Public Class frmToolPath
         cutting1 = cutting1.Replace("[newY]", FormatNumber(a.miny, r, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault).Replace(",", ""))
         cutting1 = cutting1.Replace("[newZ]", FormatNumber(o + a.minz, r, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault).Replace(",", ""))
 
-        cutting1 = cutting1.Replace("[newI]", µ1)
-        cutting1 = cutting1.Replace("[newJ]", Xcenter)
+        cutting1 = cutting1.Replace("[newI]", arcI)
+        cutting1 = cutting1.Replace("[newJ]", arcJ)
         cutting1 = cutting1.Replace("[AnewI]", a.minx)
         cutting1 = cutting1.Replace("[cenX]", a.minx)
         cutting1 = cutting1.Replace("[cenY]", a.miny)

@@ -274,8 +274,8 @@ Partial Public Class frmToolPath
         Dim userData As String = cad.GetEntityUserData(ent)
 
         Dim bottom As Double = bx.minz
-        If bottom >= 0 And frmMain.Material.ContainsKey("" & offset_SheetNo) Then
-            bottom = -frmMain.Material(offset_SheetNo)._Thicknes
+        If bottom >= 0 And frmMain.Material.ContainsKey("" & offsetMaterialKey) Then
+            bottom = -frmMain.Material(offsetMaterialKey)._Thicknes
         End If
         bottom = bottom - t.AddToDepth
 

@@ -79,7 +79,7 @@ Partial Public Class frmToolPath
     Friend WithEvents txtAllowance As TextBox
     Friend WithEvents Label14 As Label
 
-    Private offset_SheetNo As String
+    Private offsetMaterialKey As String
     Dim MyObjScript As New clsScriptMaterial
     Public scrPost As New clsPost
     ''' <summary>
