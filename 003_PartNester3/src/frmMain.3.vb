@@ -184,9 +184,9 @@ Partial Public Class frmMain
         Dim m, n, h As Integer
         Dim NestType As Integer
         Dim strBlade As String
-        Dim Canrotate As Integer
+        Dim stockPriority As Integer
         Dim EdgeSpace As Integer
-        Dim Direction As Integer
+        Dim allowRotation As Integer
         Dim mline As String
         Dim link As Boolean
 
@@ -205,10 +205,10 @@ Partial Public Class frmMain
         'Get the size of the cut blade used
         strBlade = XMLReadSetting("Nesting", "Part_Spacing", ".5", "")
 
-        Canrotate = 3
+        stockPriority = 3
 
         'Gets if the parts can be rotating to take advantage of grain in ply
-        Direction = Val(XMLReadSetting("Nesting", "Allow_Rotaion", "0", ""))
+        allowRotation = Val(XMLReadSetting("Nesting", "Allow_Rotaion", "0", ""))
         link = XMLReadSetting("Nesting", "LinkParts", "0", "")
         Dim LinesMatch() As String
         Dim NeedsNewSheet As Boolean = False
@@ -264,9 +264,9 @@ Partial Public Class frmMain
             ' This compares the setting text with "True", so a stored "1" means no rotation and
             ' replaces the value read before the loop.
             If XMLReadSetting("Nesting", "Allow_Rotaion", "0", "") = "True" Then
-                Direction = 1
+                allowRotation = 1
             Else
-                Direction = 0
+                allowRotation = 0
             End If
             Optimization2DX1.BladeWidth = Val(strBlade * 1000)
 
@@ -277,24 +277,24 @@ Partial Public Class frmMain
 
                 For h = 0 To LeftOvers.MaterialType(n)._qty - 1
 
-                    Direction = LeftOvers._AllowRotation
+                    allowRotation = LeftOvers._AllowRotation
                     Optimization2DX1.SetRepositoryPiece(SheetNumber, LeftOvers.MaterialType(n)._x * 1000, LeftOvers.MaterialType(n)._Y * 1000, EdgeSpace, EdgeSpace, EdgeSpace, EdgeSpace, m, LeftOvers.MaterialType(n)._priority, 0)
                     ' Each leftover overwrites BladeWidth, so the last leftover's spacing is the
                     ' one in effect when this material is nested.
                     Optimization2DX1.BladeWidth = Val(LeftOvers.MaterialType(n)._PartSpacing * 1000)
                     SheetNumber = SheetNumber + 1
 
-                    ' After the leftovers, Canrotate holds the next free sheet number and is
+                    ' After the leftovers, stockPriority holds the next free sheet number and is
                     ' passed in the same slot as a leftover's _priority for every stock sheet;
                     ' with no leftovers it stays 3.
-                    Canrotate = SheetNumber
+                    stockPriority = SheetNumber
                 Next
             Next
 
             For h = 1 To Optimization2DX1.NumberOfRepositoryPieces
                 ' Stock sheets are numbered after the leftovers, e.g. with 3 leftovers SheetNumber
                 ' is 4 and the stock sheets get numbers 4 to 505.
-                Optimization2DX1.SetRepositoryPiece(h + (SheetNumber - 1), Initial_X * 1000, Initial_Y * 1000, EdgeSpace, EdgeSpace, EdgeSpace, EdgeSpace, m, Canrotate, 0)
+                Optimization2DX1.SetRepositoryPiece(h + (SheetNumber - 1), Initial_X * 1000, Initial_Y * 1000, EdgeSpace, EdgeSpace, EdgeSpace, EdgeSpace, m, stockPriority, 0)
             Next
 
             '**************************************
@@ -311,10 +311,10 @@ Partial Public Class frmMain
                     Me.Material(mline).Parts(h).Width = Me.Material(mline).Parts(h).Length
                     Me.Material(mline).Parts(h).Length = tmp
                 End If
-                ' Direction is only raised to 1 inside this loop, so once one part allows
+                ' allowRotation is only raised to 1 inside this loop, so once one part allows
                 ' rotation, every later part of this material is sent as rotatable.
                 If Me.Material(mline).Parts(h).CanRotate = 1 Then
-                    Direction = 1
+                    allowRotation = 1
                 End If
                 ' Parts the optimizer doesn't return keep DidFit False.
                 Me.Material(mline).Parts(h).DidFit = False
@@ -324,9 +324,9 @@ Partial Public Class frmMain
                     ' The part index h is sent as the piece ID, and OnFinish uses the returned ID
                     ' to index Parts directly, so a material's Parts list must not be reordered
                     ' between Nest and OnFinish.
-                    Optimization2DX1.SetDemandPiece(h, Material(mline).Parts(h).Width * 1000, Material(mline).Parts(h).Length * 1000, Direction, h, Me.Material(mline).Parts(h).Nest_Group)
+                    Optimization2DX1.SetDemandPiece(h, Material(mline).Parts(h).Width * 1000, Material(mline).Parts(h).Length * 1000, allowRotation, h, Me.Material(mline).Parts(h).Nest_Group)
                 Else
-                    Optimization2DX1.SetDemandPiece(h, Material(mline).Parts(h).Width * 1000, Material(mline).Parts(h).Length * 1000, Direction, h, 0)
+                    Optimization2DX1.SetDemandPiece(h, Material(mline).Parts(h).Width * 1000, Material(mline).Parts(h).Length * 1000, allowRotation, h, 0)
                 End If
             Next
 
@@ -360,7 +360,7 @@ Partial Public Class frmMain
         Dim whatMaterial As Integer
         Dim Priority As Integer
         Dim Canrotate As Integer
-        Dim Direction As Integer
+        Dim rotated As Integer
         Dim whatPart As Integer
         Dim TotalPartArea As Double = 0
         Dim TotalPartAreal As String = "0"
@@ -464,7 +464,7 @@ Partial Public Class frmMain
             'Loop that sets all of the parts with their nesting position
             'This table converts the returned location of parts into x and y coordinates of a normal nested layout.
             For i = 0 To used
-                Optimization2DX1.GetUtilizedDemandPiece(m, i, StartPoint(0), StartPoint(1), EndPoint(0), EndPoint(1), Direction, matsheet, Canrotate, Priority, whatPart)
+                Optimization2DX1.GetUtilizedDemandPiece(m, i, StartPoint(0), StartPoint(1), EndPoint(0), EndPoint(1), rotated, matsheet, Canrotate, Priority, whatPart)
 
                 ' 1 keeps the optimizer's corner, 2 mirrors X, 3 mirrors X and Y, 4 mirrors Y. The
                 ' mirrored side uses Width when unrotated and Length when rotated, e.g. sheet 96,
@@ -476,7 +476,7 @@ Partial Public Class frmMain
                         Me.Material(MaterialKey).Parts(whatPart).Start_X = StartPoint(0) / 1000
                         Me.Material(MaterialKey).Parts(whatPart).Start_Y = StartPoint(1) / 1000
                     Case 2 ' Square and Right angle
-                        If Direction = 0 Then
+                        If rotated = 0 Then
                             Me.Material(MaterialKey).Parts(whatPart).Start_X = sheets.sheetx / 1000 - StartPoint(0) / 1000 - Me.Material(MaterialKey).Parts(whatPart).Width
                             Me.Material(MaterialKey).Parts(whatPart).Start_Y = StartPoint(1) / 1000
                         Else
@@ -484,7 +484,7 @@ Partial Public Class frmMain
                             Me.Material(MaterialKey).Parts(whatPart).Start_Y = StartPoint(1) / 1000
                         End If
                     Case 3
-                        If Direction = 0 Then
+                        If rotated = 0 Then
                             Me.Material(MaterialKey).Parts(whatPart).Start_X = sheets.sheetx / 1000 - StartPoint(0) / 1000 - Me.Material(MaterialKey).Parts(whatPart).Width
                             Me.Material(MaterialKey).Parts(whatPart).Start_Y = sheets.sheetY / 1000 - StartPoint(1) / 1000 - Me.Material(MaterialKey).Parts(whatPart).Length
                         Else
@@ -492,7 +492,7 @@ Partial Public Class frmMain
                             Me.Material(MaterialKey).Parts(whatPart).Start_Y = sheets.sheetY / 1000 - StartPoint(1) / 1000 - Me.Material(MaterialKey).Parts(whatPart).Width
                         End If
                     Case 4
-                        If Direction = 0 Then
+                        If rotated = 0 Then
                             Me.Material(MaterialKey).Parts(whatPart).Start_X = StartPoint(0) / 1000
                             Me.Material(MaterialKey).Parts(whatPart).Start_Y = sheets.sheetY / 1000 - StartPoint(1) / 1000 - Me.Material(MaterialKey).Parts(whatPart).Length
                         Else
@@ -504,7 +504,7 @@ Partial Public Class frmMain
 
 
 
-                Me.Material(MaterialKey).Parts(whatPart).Is_rotated = Direction
+                Me.Material(MaterialKey).Parts(whatPart).Is_rotated = rotated
                 Me.Material(MaterialKey).Parts(whatPart).SheetNumber = Me.SheetNumber
                 Me.Material(MaterialKey).Parts(whatPart).MSheetNumber = m
                 Me.Material(MaterialKey).Parts(whatPart).DidFit = True
