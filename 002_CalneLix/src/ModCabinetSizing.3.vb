@@ -144,27 +144,27 @@ Partial Module ModCabinetSizing
     Private Sub DrawersMDF(cb As clsCabinet, DrawerNo As Integer)
         If cb.MDFDrawer = "" Then Exit Sub
         If cb.MDFDrawer = "Slab" Then Exit Sub
-        Dim MPDList As clsDoorStyle
+        Dim doorStyle As clsDoorStyle
         Dim bf As New Runtime.Serialization.Formatters.Binary.BinaryFormatter
         Dim path1 As String
         path1 = modMyini.SettingsFolder & "\Doors\" & cb.MDFDrawer & ".bin"
 
         Using fs1 As New System.IO.FileStream(path1, IO.FileMode.Open)
-            MPDList = bf.Deserialize(fs1)    'Deserialize the object.
+            doorStyle = bf.Deserialize(fs1)    'Deserialize the object.
         End Using
         Dim pt1 As New XYZ, pt2 As New XYZ
-        For I = 0 To MPDList.lstDoorOffsets.Count - 1
-            pt1.X = MPDList.lstDoorOffsets(I).RightLeft
-            pt1.Y = MPDList.lstDoorOffsets(I).TopBottom
-            pt1.Z = MPDList.lstDoorOffsets(I).Depth * -1
+        For I = 0 To doorStyle.lstDoorOffsets.Count - 1
+            pt1.X = doorStyle.lstDoorOffsets(I).RightLeft
+            pt1.Y = doorStyle.lstDoorOffsets(I).TopBottom
+            pt1.Z = doorStyle.lstDoorOffsets(I).Depth * -1
 
 
-            pt2.X = cb.DrawerFronts(DrawerNo).X - MPDList.lstDoorOffsets(I).RightLeft
-            pt2.Y = cb.DrawerFronts(DrawerNo).Y - MPDList.lstDoorOffsets(I).TopBottom
-            pt2.Z = MPDList.lstDoorOffsets(I).Depth * -1
+            pt2.X = cb.DrawerFronts(DrawerNo).X - doorStyle.lstDoorOffsets(I).RightLeft
+            pt2.Y = cb.DrawerFronts(DrawerNo).Y - doorStyle.lstDoorOffsets(I).TopBottom
+            pt2.Z = doorStyle.lstDoorOffsets(I).Depth * -1
 
 
-            DXF.WriteRectangle(pt1, pt2, MPDList.lstDoorOffsets(I).LayerName)
+            DXF.WriteRectangle(pt1, pt2, doorStyle.lstDoorOffsets(I).LayerName)
         Next
 
     End Sub
@@ -172,26 +172,26 @@ Partial Module ModCabinetSizing
     Private Sub DoorsMDF(cb As clsCabinet, partName As String)
         If cb.MDFDoor = "" Then Exit Sub
         If cb.MDFDoor = "Slab" Then Exit Sub
-        Dim MPDList As clsDoorStyle
+        Dim doorStyle As clsDoorStyle
         Dim bf As New Runtime.Serialization.Formatters.Binary.BinaryFormatter
         Dim path1 As String
         path1 = modMyini.SettingsFolder & "\Doors\" & cb.MDFDoor & ".bin"
 
         Using fs1 As New System.IO.FileStream(path1, IO.FileMode.Open)
-            MPDList = bf.Deserialize(fs1)    'Deserialize the object.
+            doorStyle = bf.Deserialize(fs1)    'Deserialize the object.
         End Using
         Dim pt1 As New XYZ, pt2 As New XYZ
-        For I = 0 To MPDList.lstDoorOffsets.Count - 1
-            pt1.X = MPDList.lstDoorOffsets(I).TopBottom
-            pt1.Y = MPDList.lstDoorOffsets(I).RightLeft
-            pt1.Z = MPDList.lstDoorOffsets(I).Depth * -1
+        For I = 0 To doorStyle.lstDoorOffsets.Count - 1
+            pt1.X = doorStyle.lstDoorOffsets(I).TopBottom
+            pt1.Y = doorStyle.lstDoorOffsets(I).RightLeft
+            pt1.Z = doorStyle.lstDoorOffsets(I).Depth * -1
 
 
-            pt2.X = cb.Parts(partName).X - MPDList.lstDoorOffsets(I).TopBottom
-            pt2.Y = cb.Parts(partName).Y - MPDList.lstDoorOffsets(I).RightLeft
-            pt2.Z = MPDList.lstDoorOffsets(I).Depth * -1
+            pt2.X = cb.Parts(partName).X - doorStyle.lstDoorOffsets(I).TopBottom
+            pt2.Y = cb.Parts(partName).Y - doorStyle.lstDoorOffsets(I).RightLeft
+            pt2.Z = doorStyle.lstDoorOffsets(I).Depth * -1
 
-            DXF.WriteRectangle(pt1, pt2, MPDList.lstDoorOffsets(I).LayerName)
+            DXF.WriteRectangle(pt1, pt2, doorStyle.lstDoorOffsets(I).LayerName)
         Next
 
     End Sub

@@ -562,12 +562,12 @@ Partial Module ModCabinetSizing
         DXF.WritePolyLine(pArray, CutLayer & layerMat)
 
         'add a notch
-        Dim abc As New BackNailer
-        abc = DirectCast(cb.FetureList("BackNailer"), BackNailer)
+        Dim nailer As New BackNailer
+        nailer = DirectCast(cb.FetureList("BackNailer"), BackNailer)
         ' No notch geometry is drawn here. It comes only from the script, and only when UseScript
         ' is set.
-        If abc.UseScript Then
-            RunScript(abc.ScriptName, cb, "BackNailer")
+        If nailer.UseScript Then
+            RunScript(nailer.ScriptName, cb, "BackNailer")
         End If
 
     End Sub

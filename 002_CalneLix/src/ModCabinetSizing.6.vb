@@ -49,9 +49,9 @@ Partial Module ModCabinetSizing
         ' While FullDado is set, the cabinet's constructionType is switched to 3 here and put back
         ' at the end of the method. No Exit Sub may go between the two, or the cabinet keeps type
         ' 3 for every later routine.
-        Dim m3 As Integer ' use for full back dado
+        Dim savedConstructionType As Integer ' use for full back dado
         If bds.FullDado Then
-            m3 = cb.constructionType
+            savedConstructionType = cb.constructionType
             cb.constructionType = 3
         End If
 
@@ -113,8 +113,8 @@ Partial Module ModCabinetSizing
             p2.Z = -1 * (bds.Depth + Allowance)
             DXF.WriteRectangle(p1, p2, bds.LayerName)
         End If
-        ' Restores the construction type saved in m3. This is the only place it is put back.
-        If bds.FullDado Then cb.constructionType = m3
+        ' Restores the construction type saved in savedConstructionType. This is the only place it is put back.
+        If bds.FullDado Then cb.constructionType = savedConstructionType
     End Sub
     ''' <summary>
     ''' Draws one blind groove per fixed shelf height on a side.
@@ -228,17 +228,17 @@ Partial Module ModCabinetSizing
         p2.Z = -1 * (bd.Depth + Allowance)
         DXF.WriteRectangle(p1, p2, bd.LayerName)
         'now deal with the top
-        Dim tst As NoTop = cb.FetureList("NoTop")
-        Dim tst1 As Boolean = tsStrecher.Cut
+        Dim noTopFeature As NoTop = cb.FetureList("NoTop")
+        Dim useStretcher As Boolean = tsStrecher.Cut
         ' A cut NoTop feature means there is no top to groove.
-        If Not tst.Cut Then
-            If tst1 Then
+        If Not noTopFeature.Cut Then
+            If useStretcher Then
                 ' When two stretchers of this width cover the whole side depth, the top is grooved
                 ' as if it were solid. With Y 24, a stretcher width of 12 gives 24 >= 24, so it is
                 ' treated as a full top.
-                If tsStrecher.Width * 2 >= cb.Parts(PartName).Y Then tst1 = False
+                If tsStrecher.Width * 2 >= cb.Parts(PartName).Y Then useStretcher = False
             End If
-            If Not tst1 Then
+            If Not useStretcher Then
                 p1.X = cb.Parts(PartName).X - cb.Parts("Top").MaterialThickness - RecessTop
                 p1.Y = bd.Blind - BitAllowance
                 If PartName = "Right Side" Then p1.Y = -1 * BitAllowance + Inset2

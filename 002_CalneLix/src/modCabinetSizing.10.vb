@@ -13,11 +13,11 @@ Partial Module ModCabinetSizing
         If Not sh.Cut Then Exit Sub
         Dim HoleCount, i As Integer
         Dim hdis As Double
-        Dim tknh, drwform, bathheight As Double
+        Dim tknh, drawerFrontHeight, backDadoOffset As Double
 
         tknh = 0
-        drwform = 0
-        bathheight = 0
+        drawerFrontHeight = 0
+        backDadoOffset = 0
 
         If sh.UseScript Then
             RunScript(sh.ScriptName, cb, side)
@@ -26,10 +26,10 @@ Partial Module ModCabinetSizing
 
         If tkn.Cut Then tknh = tkn.height
 
-        If cb.FetureList("DrawerHoles").Cut = True Then drwform = cb.DrawerStyle.lstDrawerTypes(0).lstDrawerType(0).FrontHeight
+        If cb.FetureList("DrawerHoles").Cut = True Then drawerFrontHeight = cb.DrawerStyle.lstDrawerTypes(0).lstDrawerType(0).FrontHeight
 
-        HoleCount = CInt((cb.Height - sh.disBottom - sh.disTop - tknh - drwform) / sh.Spacing)
-        hdis = (((sh.disTop + drwform + sh.disBottom + tknh) + (HoleCount * sh.Spacing)) - cb.Height) / 2
+        HoleCount = CInt((cb.Height - sh.disBottom - sh.disTop - tknh - drawerFrontHeight) / sh.Spacing)
+        hdis = (((sh.disTop + drawerFrontHeight + sh.disBottom + tknh) + (HoleCount * sh.Spacing)) - cb.Height) / 2
         'the following line gives equal number of holes from the top and bottom
         Dim h2btm As Double = sh.disBottom - hdis
 
@@ -37,14 +37,14 @@ Partial Module ModCabinetSizing
 
         tknh = tknh * -1
 
-        If bd.Cut Then bathheight = bd.Inset + bd.Width
+        If bd.Cut Then backDadoOffset = bd.Inset + bd.Width
         For i = 0 To HoleCount
             start = New XYZ
             start.X = h2btm + tknh + (sh.Spacing * i)
             If side = "Left Side" Then
-                start.Y = cb.Parts("Left Side").Y - sh.InsetBack - bathheight
+                start.Y = cb.Parts("Left Side").Y - sh.InsetBack - backDadoOffset
             Else
-                start.Y = sh.InsetBack + bathheight
+                start.Y = sh.InsetBack + backDadoOffset
             End If
             start.Z = -1 * sh.Depth
             start.radius = sh.Diameter / 2
@@ -67,11 +67,11 @@ Partial Module ModCabinetSizing
         If Not sh.Cut Then Exit Sub
         Dim HoleCount, i As Integer
         Dim hdis As Double
-        Dim tknh, drwform, bathheight As Double
+        Dim tknh, drawerFrontHeight, backDadoOffset As Double
 
         tknh = 0
-        drwform = 0
-        bathheight = 0
+        drawerFrontHeight = 0
+        backDadoOffset = 0
 
         Dim ap As New AddPartition
         ap = cb.FetureList("AddPartition")
@@ -83,10 +83,10 @@ Partial Module ModCabinetSizing
 
         If tkn.Cut Then tknh = tkn.height
 
-        If cb.FetureList("DrawerHoles").Cut = True Then drwform = cb.DrawerStyle.lstDrawerTypes(0).lstDrawerType(0).FrontHeight
+        If cb.FetureList("DrawerHoles").Cut = True Then drawerFrontHeight = cb.DrawerStyle.lstDrawerTypes(0).lstDrawerType(0).FrontHeight
 
-        HoleCount = CInt((cb.Height - sh.disBottom - sh.disTop - tknh - drwform) / sh.Spacing)
-        hdis = (((sh.disTop + drwform + sh.disBottom + tknh) + (HoleCount * sh.Spacing)) - cb.Height) / 2
+        HoleCount = CInt((cb.Height - sh.disBottom - sh.disTop - tknh - drawerFrontHeight) / sh.Spacing)
+        hdis = (((sh.disTop + drawerFrontHeight + sh.disBottom + tknh) + (HoleCount * sh.Spacing)) - cb.Height) / 2
         'the following line gives equal number of holes from the top and bottom
         Dim h2btm As Double = sh.disBottom - hdis
 
@@ -112,14 +112,14 @@ Partial Module ModCabinetSizing
             locations.Add(start)
         Next
 
-        If bd.Cut Then bathheight = bd.Inset + bd.Width
+        If bd.Cut Then backDadoOffset = bd.Inset + bd.Width
         For i = 0 To HoleCount
             start = New XYZ
             start.X = h2btm + tknh + (sh.Spacing * i)
             If side = "Left Side" Then
-                start.Y = cb.Parts("Left Side").Y - sh.InsetBack - bathheight
+                start.Y = cb.Parts("Left Side").Y - sh.InsetBack - backDadoOffset
             Else
-                start.Y = sh.InsetBack + bathheight
+                start.Y = sh.InsetBack + backDadoOffset
             End If
             start.Z = -1 * sh.Depth
             start.radius = sh.Diameter / 2

@@ -148,7 +148,7 @@ Partial Module ModCabinetSizing
         Dim DraLength As Integer = cb.DrawerStyle.DrawerCount - 1
         Dim tmpGlide As Double
         Dim Depth As Double
-        Dim JJJ As Integer
+        Dim lastGlide As Integer
 
         bd = cb.FetureList("BackDado")
         If bd.Cut Then
@@ -161,8 +161,8 @@ Partial Module ModCabinetSizing
         ' glide that is too long, so lstGlide must be sorted shortest first. Depth 23.25 with
         ' glides 18, 21 and 24 gives 21. If the list is empty, or the first glide is already too
         ' long, tmpGlide stays 0 and the bottom's Y becomes 0.
-        JJJ = cb.DrawerBrand.lstGlide.Count - 1
-        For I = 0 To JJJ
+        lastGlide = cb.DrawerBrand.lstGlide.Count - 1
+        For I = 0 To lastGlide
             If cb.DrawerBrand.lstGlide(I).Length > Depth Then
                 Exit For
             End If
@@ -642,7 +642,7 @@ Partial Module ModCabinetSizing
         TKN = cb.FetureList("ToeKickNotch")
         Dim TS As TopStrecher = cb.FetureList("TopStrecher")
         Dim pnt As New XYZ
-        Dim Dither As Double = 0
+        Dim toeKickHeight As Double = 0
         Dim TopHorizantalDadoless As Double = 0
         Dim DoorTypes As Doors
 
@@ -660,7 +660,7 @@ Partial Module ModCabinetSizing
         End If
 
         ' A toe kick notch raises the lower hinge pair by the notch height.
-        If TKN.Cut Then Dither = TKN.height
+        If TKN.Cut Then toeKickHeight = TKN.height
         ' With drawers or a vertical stretcher, the upper hinges drop below the first drawer
         ' front.
         If cb.FetureList("DrawerHoles").Cut = True Or TS.IsVert Then
@@ -670,7 +670,7 @@ Partial Module ModCabinetSizing
         pnt = New XYZ
         ' Each pair is centred on its position and spaced Space apart. UpBottom 4 with Space 1.25
         ' gives holes at 3.375 and 4.625.
-        pnt.X = Dither + hng.UpBottom - (hng.Space / 2)
+        pnt.X = toeKickHeight + hng.UpBottom - (hng.Space / 2)
 
         If side = "Left Side" Then
             pnt.Y = hng.Inset
