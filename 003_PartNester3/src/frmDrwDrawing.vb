@@ -77,28 +77,28 @@ Public Class frmdrwDrawing
 	''' </summary>
 	Private Function GetSelectedBounds() As minMax
 
-		Dim test3 As AxEWdraw = New AxEWdraw
-		Dim test1 As New minMax
-		Dim test2 As New minMax
+		Dim cad As AxEWdraw
+		Dim entBox As New minMax
+		Dim bounds As New minMax
 
 		Dim i As Integer
 		Dim EntID As Integer
 		Dim isok As Boolean
 
 		If frmMain.Cad2.Count = 0 Then Exit Function
-		test3 = frmMain.Cad2.Item(0)
+		cad = frmMain.Cad2.Item(0)
 
 
-		For i = 0 To test3.GetSelectEntSize - 1
-			EntID = test3.GetSelectEnt(i)
-			isok = (test3.GetEntBoundingBox(EntID, test1.minx, test1.miny, test1.minz,
-												test1.maxx, test1.maxy, test1.maxz))
-			If test1.maxx > test2.maxx Then test2.maxx = test1.maxx
-			If test1.maxy > test2.maxy Then test2.maxy = test1.maxy
-			If test1.maxz > test2.maxz Then test2.maxz = test1.maxz
+		For i = 0 To cad.GetSelectEntSize - 1
+			EntID = cad.GetSelectEnt(i)
+			isok = (cad.GetEntBoundingBox(EntID, entBox.minx, entBox.miny, entBox.minz,
+												entBox.maxx, entBox.maxy, entBox.maxz))
+			If entBox.maxx > bounds.maxx Then bounds.maxx = entBox.maxx
+			If entBox.maxy > bounds.maxy Then bounds.maxy = entBox.maxy
+			If entBox.maxz > bounds.maxz Then bounds.maxz = entBox.maxz
 			' Any non-empty user data on a selected entity disables all editing groups and stops
 			' here.
-			If test3.GetEntityUserData(EntID) > "" Then
+			If cad.GetEntityUserData(EntID) > "" Then
 
 
 				Call Ifnotselected()
@@ -107,18 +107,18 @@ Public Class frmdrwDrawing
 		Next
 		' The minimum is seeded from a real coordinate rather than a default, so the second pass
 		' can only lower it. For example, a seed of 9 with an entity min of 5 gives 5.
-		test2.minx = test1.maxx
-		test2.miny = test1.maxy
-		test2.minz = test1.maxz
+		bounds.minx = entBox.maxx
+		bounds.miny = entBox.maxy
+		bounds.minz = entBox.maxz
 
-		For i = 0 To test3.GetSelectEntSize - 1
-			EntID = test3.GetSelectEnt(i)
-			isok = (test3.GetEntBoundingBox(EntID, test1.minx, test1.miny, test1.minz,
-												test1.maxx, test1.maxy, test1.maxz))
+		For i = 0 To cad.GetSelectEntSize - 1
+			EntID = cad.GetSelectEnt(i)
+			isok = (cad.GetEntBoundingBox(EntID, entBox.minx, entBox.miny, entBox.minz,
+												entBox.maxx, entBox.maxy, entBox.maxz))
 
-			If test1.minx < test2.minx Then test2.minx = test1.minx
-			If test1.miny < test2.miny Then test2.miny = test1.miny
-			If test1.minz < test2.minz Then test2.minz = test1.minz
+			If entBox.minx < bounds.minx Then bounds.minx = entBox.minx
+			If entBox.miny < bounds.miny Then bounds.miny = entBox.miny
+			If entBox.minz < bounds.minz Then bounds.minz = entBox.minz
 
 		Next
 
@@ -126,9 +126,9 @@ Public Class frmdrwDrawing
 		' Absolute mode shows coordinates rounded to 3 decimals. Relative mode shows 0, so a click
 		' without edits moves nothing.
 		If optAbsolute.Checked = True Then
-			txtMoveX.Text = Math.Round(test2.minx, 3)
-			txtMoveY.Text = Math.Round(test2.miny, 3)
-			txtMoveZ.Text = Math.Round(test2.minz, 3)
+			txtMoveX.Text = Math.Round(bounds.minx, 3)
+			txtMoveY.Text = Math.Round(bounds.miny, 3)
+			txtMoveZ.Text = Math.Round(bounds.minz, 3)
 		Else
 			txtMoveX.Text = 0
 			txtMoveY.Text = 0
@@ -136,9 +136,9 @@ Public Class frmdrwDrawing
 		End If
 
 		If optCopyAbsolute.Checked = True Then
-			txtCopyX.Text = Math.Round(test2.minx, 3)
-			txtCopyY.Text = Math.Round(test2.miny, 3)
-			txtCopyZ.Text = Math.Round(test2.minz, 3)
+			txtCopyX.Text = Math.Round(bounds.minx, 3)
+			txtCopyY.Text = Math.Round(bounds.miny, 3)
+			txtCopyZ.Text = Math.Round(bounds.minz, 3)
 		Else
 			txtCopyX.Text = 0
 			txtCopyY.Text = 0
@@ -146,11 +146,11 @@ Public Class frmdrwDrawing
 		End If
 
 		' Each field holds max minus min. For example, min x 2 and max x 7.5 give 5.5.
-		txtStretchX.Text = Math.Round(test2.maxx - test2.minx, 3)
-		txtStretchY.Text = Math.Round(test2.maxy - test2.miny, 3)
-		txtStretchZ.Text = Math.Round(test2.maxz - test2.minz, 3)
+		txtStretchX.Text = Math.Round(bounds.maxx - bounds.minx, 3)
+		txtStretchY.Text = Math.Round(bounds.maxy - bounds.miny, 3)
+		txtStretchZ.Text = Math.Round(bounds.maxz - bounds.minz, 3)
 
-		Return test2
+		Return bounds
 
 	End Function
 
@@ -198,7 +198,7 @@ Public Class frmdrwDrawing
 
     'function moves a object
     Private Sub btnMove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMove.Click
-        Dim test3 As New AxEWdraw
+        Dim cad As AxEWdraw
         Dim x As Double
         Dim y As Double
         Dim z As Double
@@ -208,31 +208,31 @@ Public Class frmdrwDrawing
         y = txtMoveY.Text
         z = txtMoveZ.Text
 
-        Dim test2 As New minMax
+        Dim bounds As minMax
 
-        test3 = frmMain.Cad2.Item(0)
+        cad = frmMain.Cad2.Item(0)
 
 
-        test2 = GetSelectedBounds()
+        bounds = GetSelectedBounds()
 
         Dim n As Integer
         Dim EntID As Integer
-        For n = 0 To test3.GetSelectEntSize - 1
-            EntID = test3.GetSelectEnt(n)
+        For n = 0 To cad.GetSelectEntSize - 1
+            EntID = cad.GetSelectEnt(n)
             Dim check As Object
             ' In absolute mode the base point is the selection's min corner, so the typed point is
             ' where that corner lands. In relative mode the base is the origin, so 10,0,0 shifts
             ' the selection 10 along X.
             If optAbsolute.Checked = True Then
-                check = test3.MoveTo(EntID, New Object() {test2.minx, test2.miny, test2.minz}, New Object() {x, y, z})
+                check = cad.MoveTo(EntID, New Object() {bounds.minx, bounds.miny, bounds.minz}, New Object() {x, y, z})
             Else
-                check = test3.MoveTo(EntID, New Object() {0, 0, 0}, New Object() {x, y, z})
+                check = cad.MoveTo(EntID, New Object() {0, 0, 0}, New Object() {x, y, z})
             End If
-            test3.RedisplayEntity(check)
-            test3.AddOrRemoveSelect(check)
+            cad.RedisplayEntity(check)
+            cad.AddOrRemoveSelect(check)
         Next
         ' Ends any engine command left pending after the entities are moved.
-        test3.CancelCommand()
+        cad.CancelCommand()
     End Sub
 
     ''' <summary>
@@ -240,14 +240,14 @@ Public Class frmdrwDrawing
     ''' the option.
     ''' </summary>
     Private Sub optRelitive_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles optRelitive.CheckedChanged
-        Dim test2 As New minMax
-        test2 = GetSelectedBounds()
-        If test2 Is Nothing = False Then
+        Dim bounds As minMax
+        bounds = GetSelectedBounds()
+        If bounds Is Nothing = False Then
 
             If optAbsolute.Checked = True Then
-                txtMoveX.Text = Math.Round(test2.minx, 3)
-                txtMoveY.Text = Math.Round(test2.miny, 3)
-                txtMoveZ.Text = Math.Round(test2.minz, 3)
+                txtMoveX.Text = Math.Round(bounds.minx, 3)
+                txtMoveY.Text = Math.Round(bounds.miny, 3)
+                txtMoveZ.Text = Math.Round(bounds.minz, 3)
             Else
                 txtMoveX.Text = 0
                 txtMoveY.Text = 0
@@ -272,14 +272,14 @@ Public Class frmdrwDrawing
     End Sub
 
     Private Sub optCopyAbsolute_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optCopyAbsolute.CheckedChanged
-        Dim test2 As New minMax
-        test2 = GetSelectedBounds()
-        If test2 Is Nothing = False Then
+        Dim bounds As minMax
+        bounds = GetSelectedBounds()
+        If bounds Is Nothing = False Then
 
             If optCopyAbsolute.Checked = True Then
-                txtCopyX.Text = Math.Round(test2.minx, 3)
-                txtCopyY.Text = Math.Round(test2.miny, 3)
-                txtCopyZ.Text = Math.Round(test2.minz, 3)
+                txtCopyX.Text = Math.Round(bounds.minx, 3)
+                txtCopyY.Text = Math.Round(bounds.miny, 3)
+                txtCopyZ.Text = Math.Round(bounds.minz, 3)
             Else
                 txtCopyX.Text = 0
                 txtCopyY.Text = 0
@@ -302,7 +302,7 @@ Public Class frmdrwDrawing
     End Sub
 
     Private Sub btnCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCopy.Click
-        Dim test3 As New AxEWdraw
+        Dim cad As AxEWdraw
         Dim x As Double
         Dim y As Double
         Dim z As Double
@@ -311,26 +311,26 @@ Public Class frmdrwDrawing
         y = txtCopyY.Text
         z = txtCopyZ.Text
 
-        Dim test2 As New minMax
+        Dim bounds As minMax
 
-        test3 = frmMain.Cad2.Item(0)
+        cad = frmMain.Cad2.Item(0)
 
-        test2 = GetSelectedBounds()
+        bounds = GetSelectedBounds()
 
         Dim n As Integer
         Dim EntID As Integer
-        For n = 0 To test3.GetSelectEntSize - 1
-            EntID = test3.GetSelectEnt(n)
+        For n = 0 To cad.GetSelectEntSize - 1
+            EntID = cad.GetSelectEnt(n)
             Dim check As Object
             If optCopyAbsolute.Checked = True Then
-                check = test3.Copy(EntID, New Object() {test2.minx, test2.miny, test2.minz}, New Object() {x, y, z})
+                check = cad.Copy(EntID, New Object() {bounds.minx, bounds.miny, bounds.minz}, New Object() {x, y, z})
             Else
-                check = test3.Copy(EntID, New Object() {0, 0, 0}, New Object() {x, y, z})
+                check = cad.Copy(EntID, New Object() {0, 0, 0}, New Object() {x, y, z})
             End If
-            test3.RedisplayEntity(check)
-            test3.AddOrRemoveSelect(check)
+            cad.RedisplayEntity(check)
+            cad.AddOrRemoveSelect(check)
         Next
-        test3.CancelCommand()
+        cad.CancelCommand()
     End Sub
 
     ''' <summary>
@@ -371,23 +371,23 @@ Public Class frmdrwDrawing
 	''' </summary>
 	Private Sub btnOffset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOffset.Click
 
-        Dim test3 As New AxEWdraw
+        Dim cad As AxEWdraw
         Dim Sidepos As String
 
         Dim x As Double
         Dim y As Double
         Dim z As Double
 
-        Dim test1 As New minMax
+        Dim bounds As minMax
 
-        test3 = frmMain.Cad2.Item(0)
+        cad = frmMain.Cad2.Item(0)
         Sidepos = XMLReadSetting("Drawing", "OffsetSide", "Outside", "")
 
         x = Val(txtCopyX.Text)
 		y = Val(txtCopyY.Text)
 		z = Val(txtCopyZ.Text)
 
-		test1 = GetSelectedBounds()
+		bounds = GetSelectedBounds()
 
 		' Outside passes the fixed point (-1000,-1000,0) as the side point. Inside passes the
 		' selection's midpoint at z 0. Both creates one offset of each per entity. An unknown side
@@ -396,38 +396,38 @@ Public Class frmdrwDrawing
             Case "Outside"
                 Dim n As Integer
                 Dim EntID As Integer
-                For n = 0 To test3.GetSelectEntSize - 1
-                    EntID = test3.GetSelectEnt(n)
+                For n = 0 To cad.GetSelectEntSize - 1
+                    EntID = cad.GetSelectEnt(n)
                     Dim check As Object
-                    check = test3.Offset(txtOffsetDistance.Text, EntID, New Object() {-1000, -1000, 0})
-                    test3.RedisplayEntity(check)
-                    test3.AddOrRemoveSelect(check)
+                    check = cad.Offset(txtOffsetDistance.Text, EntID, New Object() {-1000, -1000, 0})
+                    cad.RedisplayEntity(check)
+                    cad.AddOrRemoveSelect(check)
                 Next
 
             Case "Inside"
                 Dim n As Integer
                 Dim EntID As Integer
-                For n = 0 To test3.GetSelectEntSize - 1
-                    EntID = test3.GetSelectEnt(n)
+                For n = 0 To cad.GetSelectEntSize - 1
+                    EntID = cad.GetSelectEnt(n)
                     Dim check As Object
-                    check = test3.Offset(txtOffsetDistance.Text, EntID, New Object() {test1.MidX, test1.MidY, 0})
-                    test3.RedisplayEntity(check)
-                    test3.AddOrRemoveSelect(check)
+                    check = cad.Offset(txtOffsetDistance.Text, EntID, New Object() {bounds.MidX, bounds.MidY, 0})
+                    cad.RedisplayEntity(check)
+                    cad.AddOrRemoveSelect(check)
                 Next
 
             Case "Both"
                 Dim n As Integer
                 Dim EntID As Integer
-                For n = 0 To test3.GetSelectEntSize - 1
-                    EntID = test3.GetSelectEnt(n)
+                For n = 0 To cad.GetSelectEntSize - 1
+                    EntID = cad.GetSelectEnt(n)
                     Dim check1 As Object
                     Dim check2 As Object
-                    check1 = test3.Offset(txtOffsetDistance.Text, EntID, New Object() {test1.MidX, test1.MidY, 0})
-                    check2 = test3.Offset(txtOffsetDistance.Text, EntID, New Object() {-1000, -1000, 0})
-                    test3.RedisplayEntity(check1)
-                    test3.AddOrRemoveSelect(check1)
-                    test3.RedisplayEntity(check2)
-                    test3.AddOrRemoveSelect(check2)
+                    check1 = cad.Offset(txtOffsetDistance.Text, EntID, New Object() {bounds.MidX, bounds.MidY, 0})
+                    check2 = cad.Offset(txtOffsetDistance.Text, EntID, New Object() {-1000, -1000, 0})
+                    cad.RedisplayEntity(check1)
+                    cad.AddOrRemoveSelect(check1)
+                    cad.RedisplayEntity(check2)
+                    cad.AddOrRemoveSelect(check2)
                 Next
 
             Case Else
@@ -435,7 +435,7 @@ Public Class frmdrwDrawing
         End Select
 
 
-        test3.CancelCommand()
+        cad.CancelCommand()
 
     End Sub
 
@@ -444,11 +444,11 @@ Public Class frmdrwDrawing
     ''' </summary>
     Private Sub btnGeneralOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGeneralOK.Click
 
-        Dim test2 As New AxEWdraw
+        Dim cad As AxEWdraw
 
-        test2 = frmMain.Cad2.Item(0)
+        cad = frmMain.Cad2.Item(0)
 
-        test2.SendCommandStr(txtGeneral.Text)
+        cad.SendCommandStr(txtGeneral.Text)
         txtGeneral.Text = ""
 
 
@@ -532,7 +532,7 @@ Public Class frmdrwDrawing
     End Sub
 
     Private Sub btnStretch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStretch.Click
-        Dim test3 As New AxEWdraw
+        Dim cad As AxEWdraw
 
         Dim x As Double
         Dim y As Double
@@ -543,27 +543,27 @@ Public Class frmdrwDrawing
         y = txtStretchY.Text
         z = txtStretchZ.Text
 
-        Dim test2 As New minMax
+        Dim bounds As minMax
 
-        test3 = frmMain.Cad2.Item(0)
+        cad = frmMain.Cad2.Item(0)
 
-        test2 = GetSelectedBounds()
+        bounds = GetSelectedBounds()
 
         Dim stretched As Boolean
         Dim n As Integer
         Dim EntID As Integer
-        For n = 0 To test3.GetSelectEntSize - 1
-            EntID = test3.GetSelectEnt(n)
+        For n = 0 To cad.GetSelectEntSize - 1
+            EntID = cad.GetSelectEnt(n)
             Dim check As Object
 
             ' The typed X and Y are the new size: the right half, then the top half moves out to it.
-            stretched = test3.Stretch(EntID, New Object() {test2.MidX, test2.miny, 0}, New Object() {test2.maxx, test2.maxy, 0}, New Object() {test2.maxx, 0, 0}, New Object() {test2.minx + x, 0, 0})
-            stretched = test3.Stretch(EntID, New Object() {test2.minx - x, test2.MidY, 0}, New Object() {test2.maxx + x, test2.maxy, 0}, New Object() {0, test2.maxy, 0}, New Object() {0, test2.miny + y, 0})
-            test3.RedisplayEntity(EntID)
-            test3.AddOrRemoveSelect(EntID)
+            stretched = cad.Stretch(EntID, New Object() {bounds.MidX, bounds.miny, 0}, New Object() {bounds.maxx, bounds.maxy, 0}, New Object() {bounds.maxx, 0, 0}, New Object() {bounds.minx + x, 0, 0})
+            stretched = cad.Stretch(EntID, New Object() {bounds.minx - x, bounds.MidY, 0}, New Object() {bounds.maxx + x, bounds.maxy, 0}, New Object() {0, bounds.maxy, 0}, New Object() {0, bounds.miny + y, 0})
+            cad.RedisplayEntity(EntID)
+            cad.AddOrRemoveSelect(EntID)
 
         Next
-        test3.CancelCommand()
+        cad.CancelCommand()
     End Sub
 
     ''' <summary>
@@ -573,10 +573,10 @@ Public Class frmdrwDrawing
     Private Sub txtGeneral_KeyUp(sender As Object, e As KeyEventArgs) Handles txtGeneral.KeyUp
         Select Case e.KeyCode
             Case Keys.Enter
-                Dim test2 As New AxEWdraw
-                test2 = frmMain.Cad2.Item(0)
+                Dim cad As AxEWdraw
+                cad = frmMain.Cad2.Item(0)
 
-                test2.SendCommandStr(txtGeneral.Text)
+                cad.SendCommandStr(txtGeneral.Text)
                 txtGeneral.Text = ""
                 txtGeneral.Focus()
         End Select
