@@ -404,7 +404,7 @@ Partial Public Class frmMain
                 End If
                 Cad_Unload()
             Case 1200
-                chkDrillFile.ShowDialog(Me)
+                frmNestSettings.ShowDialog(Me)
             Case 1204
                 frmCadSettings.ShowDialog(Me)
             Case 1205

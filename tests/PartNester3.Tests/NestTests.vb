@@ -313,9 +313,9 @@ Public Class NestTests
         Dim frm = StartWithJob()
         Dim refused As String = Nothing, savedY As String = Nothing
         Dim red As Boolean
-        Dim done = Answer(Function(f) TypeOf f Is chkDrillFile,
+        Dim done = Answer(Function(f) TypeOf f Is frmNestSettings,
                           Sub(f)
-                              Dim dlg = CType(f, chkDrillFile)
+                              Dim dlg = CType(f, frmNestSettings)
                               dlg.txtSheetY.Text = "forty"
                               Dim message = AnswerMessage()
                               dlg.Close()

@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class chkDrillFile
+Partial Class frmNestSettings
     Inherits System.Windows.Forms.Form
 
     'Form overrides dispose to clean up the component list.
@@ -1030,7 +1030,7 @@ Partial Class chkDrillFile
         Me.btnRestore.Text = "View Save / Restore Default Options"
         Me.btnRestore.UseVisualStyleBackColor = True
         '
-        'chkDrillFile
+        'frmNestSettings
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(9.0!, 20.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font

@@ -1,6 +1,6 @@
-Public Class chkDrillFile
+Public Class frmNestSettings
 
-    Private Sub Form1_Disposed(sender As Object, e As System.EventArgs) Handles Me.Disposed
+    Private Sub frmNestSettings_Disposed(sender As Object, e As System.EventArgs) Handles Me.Disposed
 
     End Sub
 
@@ -142,7 +142,7 @@ Public Class chkDrillFile
 
     End Sub
 
-    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmNestSettings_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         load_Settings()
     End Sub
 
