@@ -180,7 +180,7 @@ Partial Public Class frmToolPath
 
         sxyz.tXYZ = xyz
         ' Direction goes both to the script and to inlineCircle for every arc segment.
-        Dim Direction As Integer = 1 + trig.GetDirection222(xyz)
+        Dim Direction As Integer = 1 + trig.ChainWinding(xyz)
         runScript(post.Script, "CuttingCommands", layerName, SheetNo, Material_Key, Direction)
 
         If CBool(XMLReadSetting("ToolPath", "Zero_Z", "True", "")) = True Then

@@ -476,7 +476,7 @@ Partial Public Class frmToolPath
         Dim arcHeight2 As Double = xyz.GetArcHeight
         Dim el = endAngle + 0
         Dim st = startAngle
-        Dim dir As Integer = GetDirection2223(xyz1)
+        Dim dir As Integer = PolygonWinding(xyz1)
         Console.WriteLine(xyz.GetArcHeight)
         ' Both branches unwrap the same way, so the sweep is always in [0, 2π). The chords run
         ' with increasing angle from the start whatever the height.

@@ -76,7 +76,7 @@ Module trig
     ''' the last end back to the first start). An arc counts with its V point, so a single arc
     ''' has the winding of its own turn.
     ''' </summary>
-    Public Function GetDirection222(segments As List(Of minMax)) As Integer
+    Public Function ChainWinding(segments As List(Of minMax)) As Integer
         Dim pts As New List(Of minMax)
         For Each s As minMax In segments
             pts.Add(New minMax With {.minx = s.minx, .miny = s.miny})
@@ -85,14 +85,14 @@ Module trig
         If segments.Count > 0 Then
             pts.Add(New minMax With {.minx = segments(segments.Count - 1).maxx, .miny = segments(segments.Count - 1).maxy})
         End If
-        Return GetDirection2223(pts)
+        Return PolygonWinding(pts)
     End Function
 
     ''' <summary>
     ''' Winding of the polygon whose corners are the (minx, miny) of each entry: 0 anticlockwise
     ''' (or no area), 1 clockwise.
     ''' </summary>
-    Public Function GetDirection2223(pts As List(Of minMax)) As Integer
+    Public Function PolygonWinding(pts As List(Of minMax)) As Integer
         Dim area As Double = 0
         For i As Integer = 0 To pts.Count - 1
             Dim nxt As minMax = pts((i + 1) Mod pts.Count)
@@ -155,7 +155,7 @@ Module trig
     ''' The offset (dx, dy) of length dist square to the segment that moves it away from the part.
     ''' side tells where the part lies: "InSide" (an outside cut: the part is inside the outline,
     ''' so the move is outward) or "OUT" (an inside cut: the move is inward). dir is the way round
-    ''' the outline runs, as 1 + GetDirection222 gives it: Conventional anticlockwise, Climb
+    ''' the outline runs, as 1 + ChainWinding gives it: Conventional anticlockwise, Climb
     ''' clockwise. So outward is to the right of the segment for Conventional and to its left for
     ''' Climb. A segment of no length gives no offset.
     ''' </summary>

@@ -64,8 +64,8 @@ Public Class GeometryTests
         Assert.True(trig.isLeft(Arc(1, 0, 0.7071, 0.7071, 0, 1)))
         Assert.False(trig.isLeft(Arc(1, 0, 0, -1, 0, 1)))
         Dim square As New List(Of minMax) From {Seg(0, 0, 10, 0), Seg(10, 0, 10, 10), Seg(10, 10, 0, 10), Seg(0, 10, 0, 0)}
-        Assert.Equal(0, trig.GetDirection222(square))
-        Assert.Equal(1, trig.GetDirection222(New List(Of minMax) From {Seg(0, 0, 0, 10), Seg(0, 10, 10, 10), Seg(10, 10, 10, 0), Seg(10, 0, 0, 0)}))
+        Assert.Equal(0, trig.ChainWinding(square))
+        Assert.Equal(1, trig.ChainWinding(New List(Of minMax) From {Seg(0, 0, 0, 10), Seg(0, 10, 10, 10), Seg(10, 10, 10, 0), Seg(10, 0, 0, 0)}))
     End Sub
 
     <Fact>
