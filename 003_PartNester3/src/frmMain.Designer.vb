@@ -16,7 +16,7 @@ Partial Public Class frmMain
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.
-    ' The CAD views of the sheets are not made here: AddSheet makes them at start (frmMain.4.vb).
+    ' The CAD views of the sheets are not made here: AddSheet makes them at start (frmMain.Startup.vb).
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
