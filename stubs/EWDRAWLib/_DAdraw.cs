@@ -1,5 +1,5 @@
 // Stand-in for the EWDRAW CAD ActiveX control's type library (EWDRAWLib), which can't be had here.
-// _DAdraw is the control's dispatch interface, as AxEWdraw (001_AxEWDRAWLib) and PartNester3 call it;
+// _DAdraw is the control's dispatch interface, as AxEWdraw (AxEWDRAWLib) and PartNester3 call it;
 // EWdrawClass is the stand-in control behind it.
 namespace EWDRAWLib
 {
