@@ -41,7 +41,6 @@ Partial Public Class frmToolPath
         Dim PolyLinePnts As List(Of minMax) = New List(Of minMax)
         Dim toolFilePath As String
         Dim Post As clsPost = New clsPost
-        Dim frstPass As Boolean
         Dim Repl1, Repl2 As String
         Dim str As Object
         Dim Matches() As String
@@ -133,8 +132,6 @@ Partial Public Class frmToolPath
         For sheet = If(_oneSheet < 0, 0, _oneSheet) To If(_oneSheet < 0, entNo, _oneSheet) 'Loops for all sheet in the cad file
 
             Me._LineCount = 0
-
-            frstPass = True
 
             frmMain.Cad2(0).OpenEwd(SettingsFolder & "\Sheets\" & sheet)
 
@@ -366,7 +363,6 @@ GOD078:
                         ' the same file append.
                         If Not WrittenFiles.Contains(toolFilePath) Then
                             My.Computer.FileSystem.WriteAllText(toolFilePath, CNCFile, False)
-                            frstPass = False
                             WrittenFiles.Add(toolFilePath)
                         Else
                             My.Computer.FileSystem.WriteAllText(toolFilePath, CNCFile & vbNewLine, True)
