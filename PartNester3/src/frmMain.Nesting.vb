@@ -422,12 +422,8 @@ Partial Public Class frmMain
                         ' A cut with equal start and end Y runs along X and is stored as a rip;
                         ' every other cut is a crosscut.
                         If minmax.miny = minmax.maxy Then
-                            minmax.miny = minmax.miny
-                            minmax.maxy = minmax.maxy
                             DidFitsaw.Rips.Add(minmax)
                         Else
-                            minmax.minx = minmax.minx
-                            minmax.maxx = minmax.maxx
                             DidFitsaw.Cross.Add(minmax)
                         End If
                         cut = cut & minmax.minx & minmax.maxx & minmax.miny & minmax.maxy
