@@ -11,6 +11,14 @@ Partial Public Class frmToolPath
 #Region "Saving/Loading"
     ' The files SaveToolPaths wrote in this save run; cmdSaveToolPaths2 empties it at the start.
     Private WrittenFiles As New List(Of String)
+
+    ''' <summary>
+    ''' True for a file of the output folder that this save run wrote, with the post's extension
+    ''' (a leading dot or spaces in the post's extension are ignored).
+    ''' </summary>
+    Private Function WrittenThisRun(ByVal file As String, ByVal extension As String) As Boolean
+        Return Path.GetExtension(file) = "." & extension.Trim.TrimStart("."c) AndAlso WrittenFiles.Exists(Function(f) String.Equals(Path.GetFileName(f), Path.GetFileName(file), StringComparison.OrdinalIgnoreCase))
+    End Function
     Sub SaveToolPaths()
 
         Dim Part As List(Of clsParts)
@@ -472,7 +480,7 @@ GOD078:
             For i = 0 To rec.Count - 1 'Searching through all sheet files to order parts.
 
                 Console.WriteLine(Path.GetExtension(rec(i)))
-                If Path.GetExtension(rec(i)) = "." & Post.FileExtinsion.Trim.TrimStart("."c) AndAlso WrittenFiles.Exists(Function(f) String.Equals(Path.GetFileName(f), Path.GetFileName(rec(i)), StringComparison.OrdinalIgnoreCase)) Then
+                If WrittenThisRun(rec(i), Post.FileExtinsion) Then
                     Dim OutPut As Object
                     OutPut = rgx.Match(rec(i)).Value
                     OutPut = Replace(OutPut, "[Sheet]", "")

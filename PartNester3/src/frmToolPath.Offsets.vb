@@ -611,8 +611,8 @@ Partial Public Class frmToolPath
 
 
                     ' Only the files written in this run with the post's extension are
-                    ' considered. The comparison is case-sensitive.
-                    If Path.GetExtension(folderEntries(Index)) = "." & cnc_drill.FileExtinsion.Trim.TrimStart("."c) AndAlso WrittenFiles.Exists(Function(f) String.Equals(Path.GetFileName(f), Path.GetFileName(folderEntries(Index)), StringComparison.OrdinalIgnoreCase)) Then
+                    ' considered. The extension comparison is case-sensitive.
+                    If WrittenThisRun(folderEntries(Index), cnc_drill.FileExtinsion) Then
 
 
                         ' The sheet number is the text between "[Sheet]" and "[Tool]" in the file
