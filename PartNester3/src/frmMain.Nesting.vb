@@ -459,7 +459,7 @@ Partial Public Class frmMain
 
             'Loop that sets all of the parts with their nesting position
             'This table converts the returned location of parts into x and y coordinates of a normal nested layout.
-            For i = 0 To used
+            For i = 0 To used - 1
                 Optimization2DX1.GetUtilizedDemandPiece(m, i, StartPoint(0), StartPoint(1), EndPoint(0), EndPoint(1), rotated, matsheet, Canrotate, Priority, whatPart)
 
                 ' 1 keeps the optimizer's corner, 2 mirrors X, 3 mirrors X and Y, 4 mirrors Y. The
