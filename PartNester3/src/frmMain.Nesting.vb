@@ -260,6 +260,7 @@ Partial Public Class frmMain
             mline = Material.Keys(m)
             Console.WriteLine(Material(mline)._Name)
             Optimization2DX1.NumberOfRepositoryPieces = 502
+            SheetNumber = 1
 
             ' This compares the setting text with "True", so a stored "1" means no rotation and
             ' replaces the value read before the loop.
@@ -291,9 +292,9 @@ Partial Public Class frmMain
                 Next
             Next
 
-            For h = 1 To Optimization2DX1.NumberOfRepositoryPieces
+            For h = 1 To Optimization2DX1.NumberOfRepositoryPieces - (SheetNumber - 1)
                 ' Stock sheets are numbered after the leftovers, e.g. with 3 leftovers SheetNumber
-                ' is 4 and the stock sheets get numbers 4 to 505.
+                ' is 4 and the stock sheets get numbers 4 to 502.
                 Optimization2DX1.SetRepositoryPiece(h + (SheetNumber - 1), Initial_X * 1000, Initial_Y * 1000, EdgeSpace, EdgeSpace, EdgeSpace, EdgeSpace, m, stockPriority, 0)
             Next
 
