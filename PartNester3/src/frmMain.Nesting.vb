@@ -303,6 +303,7 @@ Partial Public Class frmMain
             'updated for nested parts
             '******************************************
             Optimization2DX1.NumberOfDemandPieces = Material(mline).Parts.Count
+            Dim materialRotation As Integer = allowRotation
             ' OnFinish records a placed part's rotation in Is_rotated; swapping Width and Length
             ' back here restores the file orientation before the part is nested again.
             For h = 0 To Me.Material(mline).Parts.Count - 1
@@ -312,8 +313,9 @@ Partial Public Class frmMain
                     Me.Material(mline).Parts(h).Width = Me.Material(mline).Parts(h).Length
                     Me.Material(mline).Parts(h).Length = tmp
                 End If
-                ' allowRotation is only raised to 1 inside this loop, so once one part allows
-                ' rotation, every later part of this material is sent as rotatable.
+                ' A part is sent as rotatable when the value set above for this material allows
+                ' rotation or the part does.
+                allowRotation = materialRotation
                 If Me.Material(mline).Parts(h).CanRotate = 1 Then
                     allowRotation = 1
                 End If

@@ -192,6 +192,10 @@ Public Class NestTests
         Assert.True(Parts(frm).Where(Function(p) p.Part_Name = "Shelf").All(Function(p) Not p.DidFit))
         Assert.True(Parts(frm).Where(Function(p) p.Part_Name = "Side").All(Function(p) p.DidFit))
         CheckNest(frm, False)
+        ' Listed after the rotatable Side, the Shelf still may not turn.
+        File.WriteAllLines(SettingsFolder & "\job\sidefirst.csv", {"Side.dxf,Side,30,20,0.75,Ply,1,1,1", "Shelf.dxf,Shelf,10,24,0.75,Ply,1,1,0"})
+        frm.CommandLine({Nothing, SettingsFolder & "\job\sidefirst.csv"})
+        Assert.False(Parts(frm).Single(Function(p) p.Part_Name = "Shelf").DidFit)
     End Sub
 
     <Fact>
