@@ -137,14 +137,13 @@ Partial Public Class frmMain
                 Console.WriteLine(SplitKey)
             Next
         Next
-        Machine = "Anderson Spectrukm"
         If Machine > "" Then
             Try
                 ' The flag is cleared while the selection changes and stays False if the lookup
                 ' throws.
                 Me.ismachinecboloaded = False
                 Dim result As Integer = Me.frmToolPathPane.cboLayerTools.FindStringExact(Machine)
-                If result > 0 Then
+                If result >= 0 Then
                     Me.frmToolPathPane.cboLayerTools.SelectedIndex = result
                 End If
                 Me.ismachinecboloaded = True

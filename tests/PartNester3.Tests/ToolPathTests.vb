@@ -120,6 +120,13 @@ Public Class ToolPathTests
         pane.cboLayerTools.SelectedItem = "Default"
         pane.cboLayerTools.SelectedItem = "Router2"
         Assert.Equal(0.125, pane.LayerTemps("Cut").ToolDiameter)
+        ' A parts list naming a machine in its 13th column chooses it, the list's first too.
+        Dim part As New CalneLix.clsDXF
+        part.WriteCircle(New CalneLix.XYZ With {.X = 1, .Y = 1, .Z = -0.75, .Radius = 1}, "Cut")
+        part.WriteDXF(SettingsFolder & "\disc.dxf")
+        File.WriteAllText(SettingsFolder & "\machine.csv", "disc.dxf,Disc,2,2,0.75,MDF,1,1,0,0,F,0," & pane.cboLayerTools.Items(0))
+        frm.CommandLine({Nothing, SettingsFolder & "\machine.csv"})
+        Assert.Equal(0, pane.cboLayerTools.SelectedIndex)
     End Sub
 
     ''' <summary>
