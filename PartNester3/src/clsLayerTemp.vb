@@ -52,9 +52,12 @@ Public Class clsLayerTemp
         Try
 
 
-            ' A "|" inside a layer, post processor, tool or cut order name shifts every later
-            ' field by one.
+            ' A "|" inside the layer name (as in a referenced drawing's layers) stays in it: the
+            ' name takes every field before the last 20. One inside a post processor, tool or cut
+            ' order name still shifts every later field by one.
             Dim tmparray() As String = csvLine.Split("|")
+            Dim nameFields As Integer = tmparray.Length - 20
+            If nameFields > 1 Then tmparray = {String.Join("|", tmparray, 0, nameFields)}.Concat(tmparray.Skip(nameFields)).ToArray
             _LayerName = tmparray(0)
             ' CDbl and the number-to-text joins in CSV both use the current culture, so a line
             ' written under one decimal separator may not read back under another.

@@ -116,10 +116,12 @@ Public Class ToolPathTests
         Assert.True(asked())
         Assert.Equal(File.ReadAllText(dat), File.ReadAllText(PostFolder & "\MachineSettings\Router2.dat"))
         Assert.Equal("Router2", XMLReadSetting("Machine", "LayerTools", "", SettingsFolder & "\MachineSettings.xml"))
-        File.WriteAllText(PostFolder & "\MachineSettings\Router2.dat", CutTemplate.Replace("Cut|0.25", "Cut|0.125"))
+        ' A referenced drawing's layer name holds "|".
+        File.WriteAllLines(PostFolder & "\MachineSettings\Router2.dat", {CutTemplate.Replace("Cut|0.25", "Cut|0.125"), "Base|" & CutTemplate})
         pane.cboLayerTools.SelectedItem = "Default"
         pane.cboLayerTools.SelectedItem = "Router2"
         Assert.Equal(0.125, pane.LayerTemps("Cut").ToolDiameter)
+        Assert.Equal("1/4 End Mill", pane.LayerTemps("Base|Cut").ToolName)
         ' A parts list naming a machine in its 13th column chooses it, the list's first too.
         Dim part As New CalneLix.clsDXF
         part.WriteCircle(New CalneLix.XYZ With {.X = 1, .Y = 1, .Z = -0.75, .Radius = 1}, "Cut")
