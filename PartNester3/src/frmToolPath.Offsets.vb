@@ -404,10 +404,9 @@ Partial Public Class frmToolPath
                                                 frmMain.Cad2(0).AddOne3DVertex(minmaxF.minx + okayIn1, minmaxF.miny + okayIn2, minmaxF.maxz)
                                                 frmMain.Cad2(0).AddOne3DVertex(minmaxF.maxx + okayIn1, minmaxF.maxy + okayIn2, minmaxF.maxz)
 
-                                                EntID = frmMain.Cad2(0).PolyLine3D(0)
-                                                frmMain.Cad2(0).Clear3DPtBuf()
-
                                             Next
+                                            EntID = frmMain.Cad2(0).PolyLine3D(0)
+                                            frmMain.Cad2(0).Clear3DPtBuf()
 
                                         End If
                                     End If

@@ -237,7 +237,8 @@ Public Class ToolPathTests
                                  "Hole|0.25|0.5|0.2|1|1|Generic|1|1|18000|200|50|0|1/4 End Mill|0|0|0|-1|0|0|0",
                                  "Groove|0.25|0.5|0.2|2|1|Generic|0|1|18000|200|50|0|1/4 End Mill|0|0|0|-1|0|0|0",
                                  "Drill|0.25|0.5|0.2|3|1|Generic|0|1|18000|200|50|0|1/4 End Mill|0|0|0|-1|0|0|0",
-                                 "V|0.5|0.5|0.2|1|1|Generic|0|2|18000|200|50|0|V 90|0|0|90|-1|0|0|0")
+                                 "V|0.5|0.5|0.2|1|1|Generic|0|2|18000|200|50|0|V 90|0|0|90|-1|0|0|0",
+                                 "Slot|0.25|0.5|0.2|1|1|Generic|0|1|18000|200|50|0|1/4 End Mill|0|0|0|-1|0|0|0")
         Dim cad = frm.Cad2(0)
         Dim draw = Sub(layer As String, closed As Boolean, z As Double, pts As Double())
                        cad.SetCurLayer(layer)
@@ -250,12 +251,13 @@ Public Class ToolPathTests
         draw("Hole", True, -0.25, {3, 3, 7, 3, 7, 7, 3, 7})
         draw("V", True, -0.25, {3, 10, 7, 10, 7, 14, 3, 14})
         draw("Groove", False, -0.1, {2, 18, 9, 18})
+        draw("Slot", False, -0.25, {12, 3, 20, 3, 20, 8})
         cad.SetCurLayer("Drill")
         cad.ToDrawCircle()
         cad.SendCommandStr("5,16,-0.5")
         cad.SendCommandStr("0.125")
         cad.SetEntityUserData(cad.GetEntID(cad.GetEntSize), "1")
-        For Each layer In {"Hole", "Groove", "Drill", "V"}
+        For Each layer In {"Hole", "Groove", "Drill", "V", "Slot"}
             frm.frmToolPathPane.cboLayers.Items.Add(layer, True)
         Next
         frm.frmToolPathPane.btnCalulateTP.PerformClick()
@@ -278,6 +280,8 @@ Public Class ToolPathTests
         Assert.Equal({"5 16 5 16 -0.5"}, made("ToolPath_Drill"))
         ' V-bit 90: inside by tan(45) x the 0.25 depth.
         Assert.Equal({"3.25 10.25 6.75 13.75 -0.25"}, made("ToolPath_V"))
+        ' An open outline inside: one path along both of its segments.
+        Assert.Equal({"12 3 20 8 -0.25"}, made("ToolPath_Slot"))
     End Sub
 
     <Fact>
