@@ -256,20 +256,20 @@ Partial Public Class frmToolPath
                                 frmMain.Cad2(0).SetEntityUserData(EntID, userdatainfo)
                                 setTooLpath(EntID, Layer, frmMain.Cad2(0))
                                 If LayerTemps(Layer).OinonSkin = -1 Then
+                                    ' An outside entity with an Allowance takes the 3,000,000 limit;
+                                    ' every other entity keeps the setting's.
+                                    Dim entityOnionArea As Double = Onion_Area
                                     If LayerTemps(Layer).Allowance > 0 Then
-                                        ' Onion_Area is not set back afterwards. Once an outside
-                                        ' entity with an Allowance is met, the 3,000,000 limit
-                                        ' holds for every later entity in the run.
-                                        Onion_Area = 3000000
+                                        entityOnionArea = 3000000
                                     End If
                                     itamp = 0
                                     Dim MinMaxOnion As New minMax
                                     frmMain.Cad2(0).GetEntBoundingBox(EntID, MinMaxOnion.minx, MinMaxOnion.miny, MinMaxOnion.minz, MinMaxOnion.maxx, MinMaxOnion.maxy, MinMaxOnion.maxz)
                                     itamp = MinMaxOnion.GetArea
                                     ' The onion pass is made only when GetArea of the offset
-                                    ' outline's bounding box is under Onion_Area, which is 400
-                                    ' unless the setting says otherwise.
-                                    If itamp < Onion_Area Then
+                                    ' outline's bounding box is under the limit, Onion_Area (400
+                                    ' unless the setting says otherwise) or the one above.
+                                    If itamp < entityOnionArea Then
                                         frmMain.Cad2(0).SetCurLayer("ToolPath_" & Layer & "_Onion")
                                         setTooLpath(FromID, Layer, frmMain.Cad2(0))
 

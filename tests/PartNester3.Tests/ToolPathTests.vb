@@ -238,7 +238,9 @@ Public Class ToolPathTests
                                  "Groove|0.25|0.5|0.2|2|1|Generic|0|1|18000|200|50|0|1/4 End Mill|0|0|0|-1|0|0|0",
                                  "Drill|0.25|0.5|0.2|3|1|Generic|0|1|18000|200|50|0|1/4 End Mill|0|0|0|-1|0|0|0",
                                  "V|0.5|0.5|0.2|1|1|Generic|0|2|18000|200|50|0|V 90|0|0|90|-1|0|0|0",
-                                 "Slot|0.25|0.5|0.2|1|1|Generic|0|1|18000|200|50|0|1/4 End Mill|0|0|0|-1|0|0|0")
+                                 "Slot|0.25|0.5|0.2|1|1|Generic|0|1|18000|200|50|0|1/4 End Mill|0|0|0|-1|0|0|0",
+                                 "Trim|0.25|0.5|0.2|0|1|Generic|0|1|18000|200|50|0|1/4 End Mill|-1|0|0|-1|0|0|0.02",
+                                 "Big|0.25|0.5|0.2|0|1|Generic|0|1|18000|200|50|0|1/4 End Mill|-1|0|0|-1|0|0|0")
         Dim cad = frm.Cad2(0)
         Dim draw = Sub(layer As String, closed As Boolean, z As Double, pts As Double())
                        cad.SetCurLayer(layer)
@@ -252,12 +254,14 @@ Public Class ToolPathTests
         draw("V", True, -0.25, {3, 10, 7, 10, 7, 14, 3, 14})
         draw("Groove", False, -0.1, {2, 18, 9, 18})
         draw("Slot", False, -0.25, {12, 3, 20, 3, 20, 8})
+        draw("Trim", True, -0.25, {12, 10, 16, 10, 16, 14, 12, 14})
+        draw("Big", True, -0.25, {30, 2, 60, 2, 60, 22, 30, 22})
         cad.SetCurLayer("Drill")
         cad.ToDrawCircle()
         cad.SendCommandStr("5,16,-0.5")
         cad.SendCommandStr("0.125")
         cad.SetEntityUserData(cad.GetEntID(cad.GetEntSize), "1")
-        For Each layer In {"Hole", "Groove", "Drill", "V", "Slot"}
+        For Each layer In {"Hole", "Groove", "Drill", "V", "Slot", "Trim", "Big"}
             frm.frmToolPathPane.cboLayers.Items.Add(layer, True)
         Next
         frm.frmToolPathPane.btnCalulateTP.PerformClick()
@@ -282,6 +286,8 @@ Public Class ToolPathTests
         Assert.Equal({"3.25 10.25 6.75 13.75 -0.25"}, made("ToolPath_V"))
         ' An open outline inside: one path along both of its segments.
         Assert.Equal({"12 3 20 8 -0.25"}, made("ToolPath_Slot"))
+        ' Trim's allowance does not lift the onion limit (400) for Big, 30 x 20.
+        Assert.False(made.ContainsKey("ToolPath_Big_Onion"))
     End Sub
 
     <Fact>
