@@ -305,6 +305,10 @@ Public Class clsLabels
             End With
             PrintDoc.DefaultPageSettings = pageSettings
             PrintDoc.DocumentName = "Nester Labels"
+        Else
+            ' Cancel ends the job unprinted, and its queued labels are dropped as after a print.
+            lblInfo = Nothing
+            Exit Sub
         End If
         If ispreview Then
             PrintPreviewDialog.Document = PrintDoc

@@ -32,6 +32,7 @@ Public Class LabelTests
             frm.Material.Add("Birch", birch)
 
             Dim read As New List(Of Result)
+            Dim previewedAfterCancel As Func(Of Boolean) = Nothing
             Answer(Function(f) f.GetType.Name = "DialogForm" And f.Text = "Print", Sub(f) AllControls(f).OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick())
             Answer(Function(f) TypeOf f Is PrintPreviewDialog,
                    Sub(f)
@@ -52,6 +53,10 @@ Public Class LabelTests
                        dlg.Button1.PerformClick()
                        dlg.cbolblName.Text = "4 x 2 copy"
                        dlg.btnSavelbl.PerformClick()
+                       ' Cancel in the Print dialog: no preview.
+                       Answer(Function(p) p.GetType.Name = "DialogForm" And p.Text = "Print", Sub(p) AllControls(p).OfType(Of Button).First(Function(b) b.Text = "Cancel").PerformClick())
+                       previewedAfterCancel = Answer(Function(p) TypeOf p Is PrintPreviewDialog, Sub(p) p.Close())
+                       dlg.Button1.PerformClick()
                        dlg.Close()
                    End Sub)
             MenuItem(frm, "&File", "Print Labels").PerformClick()
@@ -59,6 +64,7 @@ Public Class LabelTests
             ' One label per part, its barcode the CAD number and file name (upper case), as QR.
             Assert.Equal({"7|SIDE_1", "8|TOP_1", "9|DOOR_2"}, read.Select(Function(r) r.Text).OrderBy(Function(t) t).ToArray)
             Assert.All(read, Sub(r) Assert.Equal(BarcodeFormat.QR_CODE, r.BarcodeFormat))
+            Assert.False(previewedAfterCancel())
             Dim stocks = File.ReadAllLines(stockFile)
             Assert.Equal(2, stocks.Length)
             Assert.StartsWith("4 x 2 copy|0.5|0.18|4.14|2|4|2|2|5|", stocks(1))
