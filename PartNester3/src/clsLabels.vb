@@ -66,6 +66,7 @@ Public Class clsLabels
     End Sub
 
     Private Sub setHandlers()
+        RemoveHandler PrintDoc.PrintPage, AddressOf PrintPage
         AddHandler PrintDoc.PrintPage, AddressOf PrintPage
     End Sub
 
