@@ -368,10 +368,9 @@ Public Class clsLabels
             Console.WriteLine(lblInfo(i)(0)._Title)
         Next
         Dim rowLoop1 As Integer = 0
-        ' Count includes the trailing empty slot, and assigning to Integer rounds to nearest with
-        ' ties to even. Seven slots across 3 gives 2.33, so 2 rows; seven across 2 gives 3.5, so 4
-        ' rows.
-        Dim numbere As Integer = lblInfo.Count / _NumberAcross
+        ' Count includes the trailing empty slot, so the labels are Count - 1, and a part-filled
+        ' row counts: six labels across 4 give 2 rows, one label across 4 gives 1.
+        Dim numbere As Integer = Math.Ceiling((lblInfo.Count - 1) / _NumberAcross)
         Dim rnum = 0
 
         For rowLoop1 = currentRow To numbere - 1

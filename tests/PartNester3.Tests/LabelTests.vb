@@ -31,21 +31,10 @@ Public Class LabelTests
             frm.Material.Add("Maple", maple)
             frm.Material.Add("Birch", birch)
 
-            Dim read As New List(Of Result)
+            Dim read As New List(Of Result), oneAcrossFour As New List(Of Result)
             Dim previewedAfterCancel As Func(Of Boolean) = Nothing
             Answer(Function(f) f.GetType.Name = "DialogForm" And f.Text = "Print", Sub(f) AllControls(f).OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick())
-            Answer(Function(f) TypeOf f Is PrintPreviewDialog,
-                   Sub(f)
-                       ' The previewed document drawn again into page pictures, and read.
-                       Dim doc = CType(f, PrintPreviewDialog).Document
-                       Dim pages As New Printing.PreviewPrintController
-                       doc.PrintController = pages
-                       doc.Print()
-                       For Each page In pages.GetPreviewPageInfo()
-                           read.AddRange(New BarcodeReader With {.Options = New Common.DecodingOptions With {.TryHarder = True}}.DecodeMultiple(CType(page.Image, Bitmap)))
-                       Next
-                       f.Close()
-                   End Sub)
+            Answer(Function(f) TypeOf f Is PrintPreviewDialog, Sub(f) ReadPreview(f, read))
             Answer(Function(f) TypeOf f Is frmPrintLabels,
                    Sub(f)
                        Dim dlg = CType(f, frmPrintLabels)
@@ -53,6 +42,13 @@ Public Class LabelTests
                        dlg.Button1.PerformClick()
                        dlg.cbolblName.Text = "4 x 2 copy"
                        dlg.btnSavelbl.PerformClick()
+                       ' One part, four across: its row is still printed.
+                       frm.Material.Remove("Birch")
+                       maple.Parts.RemoveAt(1)
+                       dlg.txtNoAcross.Text = "4"
+                       Answer(Function(p) p.GetType.Name = "DialogForm" And p.Text = "Print", Sub(p) AllControls(p).OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick())
+                       Answer(Function(p) TypeOf p Is PrintPreviewDialog, Sub(p) ReadPreview(p, oneAcrossFour))
+                       dlg.Button1.PerformClick()
                        ' Cancel in the Print dialog: no preview.
                        Answer(Function(p) p.GetType.Name = "DialogForm" And p.Text = "Print", Sub(p) AllControls(p).OfType(Of Button).First(Function(b) b.Text = "Cancel").PerformClick())
                        previewedAfterCancel = Answer(Function(p) TypeOf p Is PrintPreviewDialog, Sub(p) p.Close())
@@ -64,6 +60,7 @@ Public Class LabelTests
             ' One label per part, its barcode the CAD number and file name (upper case), as QR.
             Assert.Equal({"7|SIDE_1", "8|TOP_1", "9|DOOR_2"}, read.Select(Function(r) r.Text).OrderBy(Function(t) t).ToArray)
             Assert.All(read, Sub(r) Assert.Equal(BarcodeFormat.QR_CODE, r.BarcodeFormat))
+            Assert.Equal({"7|SIDE_1"}, oneAcrossFour.Select(Function(r) r.Text).ToArray)
             Assert.False(previewedAfterCancel())
             Dim stocks = File.ReadAllLines(stockFile)
             Assert.Equal(2, stocks.Length)
@@ -185,6 +182,22 @@ Public Class LabelTests
                 File.Delete(f)
             Next
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' The preview's document drawn again into page pictures, their barcodes read into read, and
+    ''' the preview closed.
+    ''' </summary>
+    Private Shared Sub ReadPreview(ByVal preview As Form, ByVal read As List(Of Result))
+        Dim doc = CType(preview, PrintPreviewDialog).Document
+        Dim pages As New Printing.PreviewPrintController
+        doc.PrintController = pages
+        doc.Print()
+        For Each page In pages.GetPreviewPageInfo()
+            ' A page with no barcode reads as Nothing.
+            read.AddRange(If(New BarcodeReader With {.Options = New Common.DecodingOptions With {.TryHarder = True}}.DecodeMultiple(CType(page.Image, Bitmap)), {}))
+        Next
+        preview.Close()
     End Sub
 
     ''' <summary>
