@@ -381,7 +381,7 @@ Public Class clsLabels
                 If _currentItemIndex > lblInfo.Count - 2 Then Exit For
                 tHeight = 0.0
                 yPos = 0
-                For j = 0 To lblInfo(rowLoop1).Count - 1
+                For j = 0 To lblInfo(_currentItemIndex).Count - 1
                     myPrintFont = lblInfo(_currentItemIndex)(j)._TitleFont
                     ' Lines after the first start 3 units below the previous line, measured by the
                     ' previous line's info font height.
