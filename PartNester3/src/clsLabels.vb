@@ -957,8 +957,11 @@ Public Class clsLabels
                                     Dim startAng As Double = Math.Atan2(Y1s - yCenter, X1s - xCenter)
                                     Dim endAng As Double = Math.Atan2(Y2s - yCenter, X2s - xCenter)
 
-                                    ' Calculate the sweep angle
+                                    ' Calculate the sweep angle, taken between -pi and pi so the
+                                    ' shorter way round is drawn even across the negative x axis
                                     Dim sweepAngle As Double = endAng - startAng
+                                    If sweepAngle > Math.PI Then sweepAngle -= 2 * Math.PI
+                                    If sweepAngle <= -Math.PI Then sweepAngle += 2 * Math.PI
 
                                     Dim arcLength As Double = Radius * sweepAngle
 

@@ -83,6 +83,8 @@ Public Class LabelTests
             template.lstLabelPos.Add(New clsLabelPos With {._info = "Part_Name", ._fontName = "Arial", ._fontSize = 14, ._X_pos = 10, ._Y_pos = 10})
             template.lstLabelPos.Add(New clsLabelPos With {._info = "AddBarCode", ._Discription = "Part_Name/SheetNumber", ._X_pos = 220, ._Y_pos = 20, ._XL = 160, ._YL = 160})
             template.lstLabelPos.Add(New clsLabelPos With {._info = "WasteLength", ._fontName = "Arial", ._fontSize = 14, ._X_pos = 10, ._Y_pos = 10})
+            ' The part's outline at 10,40, 5 px to the inch (its 30 inch length in 150 px).
+            template.lstLabelPos.Add(New clsLabelPos With {._info = "AddPart", ._X_pos = 10, ._Y_pos = 40, ._XL = 120, ._YL = 150})
             Using fs As New FileStream(made(2), FileMode.Create)
                 Call New Xml.Serialization.XmlSerializer(GetType(clsLabelSet)).Serialize(fs, template)
             End Using
@@ -96,6 +98,11 @@ Public Class LabelTests
                 Dim code = New BarcodeReader With {.Options = New Common.DecodingOptions With {.TryHarder = True}}.Decode(box)
                 Assert.Equal("Side/0", code.Text)
                 Assert.Equal(BarcodeFormat.DATA_MATRIX, code.BarcodeFormat)
+                ' The arc round 6,22 on the left (through 2,22: label 20,80), not the long way
+                ' round its right (label 60,80).
+                Dim dark = Function(x As Integer, y As Integer) Enumerable.Range(-1, 3).Any(Function(dx) Enumerable.Range(-1, 3).Any(Function(dy) label.GetPixel(x + dx, y + dy).R < 128))
+                Assert.True(dark(20, 80))
+                Assert.False(dark(60, 80))
             End Using
             Assert.True(File.Exists(folder & "/.bmp"))
             ' The label file: the parts list with each part's label picture.
@@ -202,16 +209,21 @@ Public Class LabelTests
 
     ''' <summary>
     ''' A post's label run (clsScriptCNC.PrintLabels, as a post script asks) with the post's label
-    ''' template named template, for one Maple sheet holding part 7 ("Side", label lbl_7) and one
-    ''' waste piece; what the posting leaves in temp (the sheet picture, the parts list) is put there
-    ''' first. Returns the labels' folder once the label file is written.
+    ''' template named template, for one Maple sheet holding part 7 ("Side", label lbl_7, 12 x 30
+    ''' with an arc in its geometry) and one waste piece; what the posting leaves in temp (the sheet
+    ''' picture, the parts list) is put there first. Returns the labels' folder once the label file
+    ''' is written.
     ''' </summary>
     Private Shared Function LabelRun(ByVal template As String) As String
         Dim data As String = Application.CommonAppDataPath
         Dim frm = StartMain()
         Dim maple As New clsMaterial With {._Name = "Maple", ._Thicknes = 0.75}
         maple.Sheets.Add(New clsSheets With {._SizeX = 96, ._SizeY = 48})
-        maple.Parts.Add(New clsParts With {.CadNumber = 7, .File_Name = "/parts/side_1.dxf", .Part_Name = "Side", .PartID = "12", .Width = 12, .Length = 30, .SheetNumber = 0, .DidFit = True, .LabelName = "lbl_7"})
+        maple.Parts.Add(New clsParts With {.CadNumber = 7, .File_Name = "/parts/side_1.dxf", .Part_Name = "Side", .PartID = "12", .Width = 12, .Length = 30, .SheetNumber = 0, .DidFit = True, .LabelName = "lbl_7", .DXFGoe = New clsDXF_Read})
+        ' An arc of radius 4 round 6,22 from 150 to 210 degrees.
+        Dim outline As New clsPolyLines
+        outline.lineXYZ.Add(New CalneLix.XYZ With {.X = 6 - 2 * Math.Sqrt(3), .Y = 24, .vX = 2, .vY = 22, .X2 = 6 - 2 * Math.Sqrt(3), .Y2 = 20, .radius = 4, .isArc = True})
+        maple.Parts(0).DXFGoe.lstPolyLines.Add(outline)
         maple.Waste.Add(New clsWaste With {.sheetNumber = 0, .WasteStart = New CalneLix.XYZ With {.X = 20, .Y = 0.25}, .WasteEnd = New CalneLix.XYZ With {.X = 95.75, .Y = 47.75}})
         frm.Material.Add("Maple", maple)
         Directory.CreateDirectory(data & "/temp")
