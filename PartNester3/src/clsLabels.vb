@@ -994,12 +994,12 @@ Public Class clsLabels
                             Dim prevx As Double, prevy As Double, prevangle As Double, prevVect As Integer
                             For c = 0 To Material(key).Parts(cnt).DXFGoe.lstCircles.Count - 1
                                 Dim radius As Integer = (Material(key).Parts(cnt).DXFGoe.lstCircles(c).CircleXYZ.Radius * xScale)
-                                ' A circle whose scaled radius rounds to 0 is drawn 3 px wide so
-                                ' small holes stay visible.
+                                ' A circle whose scaled radius rounds to 0 is drawn with radius 3 px
+                                ' so small holes stay visible.
                                 If radius = 0 Then radius = 3
                                 polylineY = (-1 * (Material(key).Parts(cnt).DXFGoe.lstCircles(c).CircleXYZ.Y - Material(key).Parts(cnt).Start_Y) + Material(key).Parts(cnt).Length) * xScale
                                 Dim DrawX As Double = (Material(key).Parts(cnt).DXFGoe.lstCircles(c).CircleXYZ.X - Material(key).Parts(cnt).Start_X) * xScale
-                                bannding = New Rectangle(DrawX, polylineY, radius, radius)
+                                bannding = New Rectangle(DrawX - radius, polylineY - radius, radius * 2, radius * 2)
                                 grp.DrawEllipse(blackpen, bannding)
                             Next
                         Next

@@ -103,6 +103,9 @@ Public Class LabelTests
                 Dim dark = Function(x As Integer, y As Integer) Enumerable.Range(-1, 3).Any(Function(dx) Enumerable.Range(-1, 3).Any(Function(dy) label.GetPixel(x + dx, y + dy).R < 128))
                 Assert.True(dark(20, 80))
                 Assert.False(dark(60, 80))
+                ' The hole of radius 2 at 6,8: a ring of radius 10 round label 40,150.
+                Assert.True({dark(30, 150), dark(50, 150), dark(40, 140), dark(40, 160)}.All(Function(d) d))
+                Assert.False(dark(40, 150))
             End Using
             Assert.True(File.Exists(folder & "/.bmp"))
             ' The label file: the parts list with each part's label picture.
@@ -210,9 +213,9 @@ Public Class LabelTests
     ''' <summary>
     ''' A post's label run (clsScriptCNC.PrintLabels, as a post script asks) with the post's label
     ''' template named template, for one Maple sheet holding part 7 ("Side", label lbl_7, 12 x 30
-    ''' with an arc in its geometry) and one waste piece; what the posting leaves in temp (the sheet
-    ''' picture, the parts list) is put there first. Returns the labels' folder once the label file
-    ''' is written.
+    ''' with an arc and a hole in its geometry) and one waste piece; what the posting leaves in temp
+    ''' (the sheet picture, the parts list) is put there first. Returns the labels' folder once the
+    ''' label file is written.
     ''' </summary>
     Private Shared Function LabelRun(ByVal template As String) As String
         Dim data As String = Application.CommonAppDataPath
@@ -224,6 +227,7 @@ Public Class LabelTests
         Dim outline As New clsPolyLines
         outline.lineXYZ.Add(New CalneLix.XYZ With {.X = 6 - 2 * Math.Sqrt(3), .Y = 24, .vX = 2, .vY = 22, .X2 = 6 - 2 * Math.Sqrt(3), .Y2 = 20, .radius = 4, .isArc = True})
         maple.Parts(0).DXFGoe.lstPolyLines.Add(outline)
+        maple.Parts(0).DXFGoe.lstCircles.Add(New clsCircles With {.CircleXYZ = New CalneLix.XYZ With {.X = 6, .Y = 8, .radius = 2}})
         maple.Waste.Add(New clsWaste With {.sheetNumber = 0, .WasteStart = New CalneLix.XYZ With {.X = 20, .Y = 0.25}, .WasteEnd = New CalneLix.XYZ With {.X = 95.75, .Y = 47.75}})
         frm.Material.Add("Maple", maple)
         Directory.CreateDirectory(data & "/temp")
