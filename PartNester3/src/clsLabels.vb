@@ -504,7 +504,7 @@ Public Class clsLabels
                     Case Is = 0
                         graphic.DrawImage(getBarcode(UCase(lblInfo(rowLoop1)(0)._barCode), barcodeType), 120, 105, 105, 105)
                     Case Is = 1
-                        graphic.DrawImage(getBarcode(UCase(lblInfo(rowLoop1)(0)._barCode), barcodeType), 5, 105, 5, 105)
+                        graphic.DrawImage(getBarcode(UCase(lblInfo(rowLoop1)(0)._barCode), barcodeType), 5, 105, bitmap.Width - 5, 105)
                     Case Is = 2
                         textHeight = 150
                         graphic.DrawImage(getBarcode(UCase(lblInfo(rowLoop1)(0)._barCode), barcodeType), bcodeLocation.X, bcodeLocation.Y, 200, 200)
