@@ -423,10 +423,10 @@ Public Class clsLabels
             Next
             ' rnum counts rows on this page from 1, so every page restarts at the top margin.
             labelRect.Y = (_VerticalPitch * 100 * rnum) + topMargin
-            ' A full page ends this call. The row is kept in the Static, and HasMorePages makes
-            ' the print system call PrintPage again.
+            ' A full page ends this call. The next row is kept in the Static, and HasMorePages
+            ' makes the print system call PrintPage again.
             If rnum >= _NumberDown Then
-                currentRow = rowLoop1
+                currentRow = rowLoop1 + 1
                 e.HasMorePages = True
                 Exit For
             End If

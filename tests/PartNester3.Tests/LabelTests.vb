@@ -31,7 +31,7 @@ Public Class LabelTests
             frm.Material.Add("Maple", maple)
             frm.Material.Add("Birch", birch)
 
-            Dim read As New List(Of Result), oneAcrossFour As New List(Of Result)
+            Dim read As New List(Of Result), oneAcrossFour As New List(Of Result), oneDown As New List(Of Result)
             Dim previewedAfterCancel As Func(Of Boolean) = Nothing
             Answer(Function(f) f.GetType.Name = "DialogForm" And f.Text = "Print", Sub(f) AllControls(f).OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick())
             Answer(Function(f) TypeOf f Is PrintPreviewDialog, Sub(f) ReadPreview(f, read))
@@ -49,6 +49,12 @@ Public Class LabelTests
                        Answer(Function(p) p.GetType.Name = "DialogForm" And p.Text = "Print", Sub(p) AllControls(p).OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick())
                        Answer(Function(p) TypeOf p Is PrintPreviewDialog, Sub(p) ReadPreview(p, oneAcrossFour))
                        dlg.Button1.PerformClick()
+                       ' One across, one down: a page per label, and the run ends.
+                       dlg.txtNoAcross.Text = "1"
+                       dlg.txtNoDown.Text = "1"
+                       Answer(Function(p) p.GetType.Name = "DialogForm" And p.Text = "Print", Sub(p) AllControls(p).OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick())
+                       Answer(Function(p) TypeOf p Is PrintPreviewDialog, Sub(p) ReadPreview(p, oneDown))
+                       dlg.Button1.PerformClick()
                        ' Cancel in the Print dialog: no preview.
                        Answer(Function(p) p.GetType.Name = "DialogForm" And p.Text = "Print", Sub(p) AllControls(p).OfType(Of Button).First(Function(b) b.Text = "Cancel").PerformClick())
                        previewedAfterCancel = Answer(Function(p) TypeOf p Is PrintPreviewDialog, Sub(p) p.Close())
@@ -61,6 +67,7 @@ Public Class LabelTests
             Assert.Equal({"7|SIDE_1", "8|TOP_1", "9|DOOR_2"}, read.Select(Function(r) r.Text).OrderBy(Function(t) t).ToArray)
             Assert.All(read, Sub(r) Assert.Equal(BarcodeFormat.QR_CODE, r.BarcodeFormat))
             Assert.Equal({"7|SIDE_1"}, oneAcrossFour.Select(Function(r) r.Text).ToArray)
+            Assert.Equal({"7|SIDE_1"}, oneDown.Select(Function(r) r.Text).ToArray)
             Assert.False(previewedAfterCancel())
             Dim stocks = File.ReadAllLines(stockFile)
             Assert.Equal(2, stocks.Length)
