@@ -147,7 +147,7 @@ Partial Module ModCabinetSizing
             Call CamHolesSides(cb, "Right Side")
             Call ToeKickDadoSides(cb, "Right Side")
 
-            name = "Left Side"
+            name = "Right Side"
 
             Call DXF.WriteDXF(SettingsFolder & "\DXF\" & name & "_" & Number & ".dxf")
             csv = csv & name & "_" & Number & ".dxf" & "," & name & "," & cb.Parts(name).Y & "," & cb.Parts(name).X & "," & cb.Parts(name).MaterialThickness _
@@ -166,7 +166,7 @@ Partial Module ModCabinetSizing
             Call PilotHolesTopBottom(cb, "Left Side")
             Call CamHolesSides(cb, "Left Side")
             Call ToeKickDadoSides(cb, "Left Side")
-            name = "Right Side"
+            name = "Left Side"
 
             Call DXF.WriteDXF(SettingsFolder & "\DXF\" & name & "_" & Number & ".dxf")
             csv = csv & name & "_" & Number & ".dxf" & "," & name & "," & cb.Parts(name).Y & "," & cb.Parts(name).X & "," & cb.Parts(name).MaterialThickness _

@@ -87,6 +87,7 @@ Public Class CalneLixJobs
         Dim frm = StartMain()
         Entry(frm, "Base", 1, "30", "34.5", "24", "2")
         frm.Cabinet_Add()
+        frm.Cabinets(0).Parts("Right Side").MaterialThickness = 0.5
         Dim rows = MakeCutList(frm)
         Assert.Contains(rows, Function(c) c(0) = "Back_1.dxf" AndAlso c(1) = "Back")
         ' A side is the cabinet's depth (Y) by its height (X), one per cabinet times the 2 entered;
@@ -94,6 +95,10 @@ Public Class CalneLixJobs
         Dim side = rows.Single(Function(c) c(0) = "Left Side_1.dxf")
         Assert.Equal({24.0, 34.5, 1.0, 2.0}, {CDbl(side(2)), CDbl(side(3)), CDbl(side(6)), CDbl(side(7))})
         Assert.Equal(24.0, CDbl(rows.Single(Function(c) c(0) = "Bottom_1.dxf")(2)))
+        ' Each side's file and line are its own: the right side is the thinner one.
+        Assert.Equal(0.5, CDbl(rows.Single(Function(c) c(0) = "Right Side_1.dxf")(4)))
+        Assert.Contains("Cut0_5", File.ReadAllText(SettingsFolder & "\DXF\Right Side_1.dxf"))
+        Assert.DoesNotContain("Cut0_5", File.ReadAllText(SettingsFolder & "\DXF\Left Side_1.dxf"))
     End Sub
 
     <Fact>
