@@ -292,6 +292,12 @@ Public Class clsDXF_Read
             thisClsPL.CircleXYZ = thisXYZ
             lstCircles.Add(thisClsPL)
         Next
+        For i = 0 To lstPolyLines.Count - 1
+            clsD.WritePolyLine(lstPolyLines(i).lineXYZ, lstPolyLines(i)._LayerName, lstPolyLines(i).Code70)
+        Next
+        For i = 0 To lstCircles.Count - 1
+            clsD.WriteCircle(lstCircles(i).CircleXYZ, lstCircles(i)._LayerName)
+        Next
         clsD.WriteDXF(FileName)
     End Sub
     Public Sub DXF_Replace2(ByVal dxf_FileName As String)

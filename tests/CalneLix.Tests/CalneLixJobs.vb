@@ -99,6 +99,13 @@ Public Class CalneLixJobs
         Assert.Equal(0.5, CDbl(rows.Single(Function(c) c(0) = "Right Side_1.dxf")(4)))
         Assert.Contains("Cut0_5", File.ReadAllText(SettingsFolder & "\DXF\Right Side_1.dxf"))
         Assert.DoesNotContain("Cut0_5", File.ReadAllText(SettingsFolder & "\DXF\Left Side_1.dxf"))
+        ' Rewriting a part file in place keeps its polylines and circles.
+        Dim leftFile = SettingsFolder & "\DXF\Left Side_1.dxf"
+        Dim count = Function(entity As String) File.ReadAllLines(leftFile).Count(Function(l) l = entity)
+        Dim before = {count("POLYLINE"), count("CIRCLE")}
+        Assert.DoesNotContain(0, before)
+        Call New clsDXF_Read().DXF_Replace3(leftFile)
+        Assert.Equal(before, {count("POLYLINE"), count("CIRCLE")})
     End Sub
 
     <Fact>
