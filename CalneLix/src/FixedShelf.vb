@@ -24,6 +24,7 @@ Public Class FixedShelf
         XMLWriteSettings(Cabtype & SettingName, "DadoWidth", _DadoWidth.ToString, xmlCabSettingsFile)
         XMLWriteSettings(Cabtype & SettingName, "DadoDepth", _DadoDepth.ToString, xmlCabSettingsFile)
         XMLWriteSettings(Cabtype & SettingName, "BlindStop", _BlindStop.ToString, xmlCabSettingsFile)
+        XMLWriteSettings(Cabtype & SettingName, "Allowance", _Allowance.ToString, xmlCabSettingsFile)
         XMLWriteSettings(Cabtype & SettingName, "useScript", _useScript.ToString, xmlCabSettingsFile)
         ' Written as "useDefalut". getSettings reads the same spelling, so both must change
         ' together.
@@ -40,6 +41,7 @@ Public Class FixedShelf
         _DadoWidth = XMLReadSetting(CabType & SettingName, "DadoWidth", _DadoWidth.ToString, xmlCabSettingsFile)
         _DadoDepth = XMLReadSetting(CabType & SettingName, "DadoDepth", _DadoDepth.ToString, xmlCabSettingsFile)
         _BlindStop = XMLReadSetting(CabType & SettingName, "BlindStop", _BlindStop.ToString, xmlCabSettingsFile)
+        _Allowance = XMLReadSetting(CabType & SettingName, "Allowance", _Allowance.ToString, xmlCabSettingsFile)
         _useScript = XMLReadSetting(CabType & SettingName, "useScript", _useScript.ToString, xmlCabSettingsFile)
         _useDefault = XMLReadSetting(CabType & SettingName, "useDefalut", _useDefault.ToString, xmlCabSettingsFile)
         _ScriptName = XMLReadSetting(CabType & SettingName, "ScriptName", _ScriptName, xmlCabSettingsFile)
@@ -67,8 +69,8 @@ Public Class FixedShelf
     Private _DadoDepth As Double = 0
     Private _BlindStop As Double = 0
     ''' <summary>
-    ''' Allowance is neither written by SavesUB nor read by getSettings, so it stays 0 after a load
-    ''' unless set through the property.
+    ''' Allowance is written by SavesUB and read by getSettings like the values above. It starts
+    ''' at 0.
     ''' </summary>
     Private _Allowance As Double = 0
     Private _useScript As Boolean = False

@@ -116,6 +116,7 @@ Public Class CalneLixJobs
         dlg.cboType.SelectedItem = "Wall"
         dlg.cboConstruction.SelectedIndex = 2
         dlg.cb.FetureList("ShelfHoles").Spacing = 2.5
+        dlg.cb.FetureList("FixedShelves").Allowance = 0.0625
         dlg.cb.Parts("Back").MaterialThickness = 0.25
         dlg.btnSave_Click(Nothing, Nothing)
         Entry(frm, "Wall", 1, "30", "30", "12", "1")
@@ -123,6 +124,7 @@ Public Class CalneLixJobs
         Dim cb = frm.Cabinets(0)
         Assert.Equal(2, cb.constructionType)
         Assert.Equal(2.5, cb.FetureList("ShelfHoles").Spacing)
+        Assert.Equal(0.0625, cb.FetureList("FixedShelves").Allowance)
         Assert.Equal(0.25, cb.Parts("Back").MaterialThickness)
     End Sub
 
