@@ -327,7 +327,7 @@ Partial Module ModCabinetSizing
         If tsStrecher.Cut And partname = "Top" Then Exit Sub
         ' The partition groove is centred on the part and is the partition's thickness plus the
         ' allowance wide. With X 30, thickness 0.75 and allowance 0.02, it spans 14.615 to 15.385.
-        p1.X = (cb.Parts(partname).X / 2) - (cb.Parts(partname).MaterialThickness / 2) - Allowance / 2
+        p1.X = (cb.Parts(partname).X / 2) - (cb.Parts("Partition").MaterialThickness / 2) - Allowance / 2
         ' A Blind of 0 runs the groove out past the front edge by the bit allowance.
         If part.Blind = 0 Then
             p1.Y = -1 * BitAllowance
@@ -336,7 +336,7 @@ Partial Module ModCabinetSizing
         End If
         ' Unlike the other grooves, the allowance is not added to the depth here.
         p1.Z = -1 * part.Depth
-        p2.X = (cb.Parts(partname).X / 2) + (cb.Parts(partname).MaterialThickness / 2) + Allowance / 2
+        p2.X = (cb.Parts(partname).X / 2) + (cb.Parts("Partition").MaterialThickness / 2) + Allowance / 2
         ' The groove stops where the back groove begins.
         p2.Y = cb.Parts(partname).Y + BitAllowance - bds.Width - bds.Inset
         p2.Z = -1 * part.Depth

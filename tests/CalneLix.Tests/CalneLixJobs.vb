@@ -88,6 +88,9 @@ Public Class CalneLixJobs
         Entry(frm, "Base", 1, "30", "34.5", "24", "2")
         frm.Cabinet_Add()
         frm.Cabinets(0).Parts("Right Side").MaterialThickness = 0.5
+        frm.Cabinets(0).Parts("Partition").MaterialThickness = 0.5
+        frm.Cabinets(0).FetureList("AddPartition").AddDados = True
+        frm.Cabinets(0).FetureList("AddPartition").LayerName = "PartitionDado"
         Dim rows = MakeCutList(frm)
         Assert.Contains(rows, Function(c) c(0) = "Back_1.dxf" AndAlso c(1) = "Back")
         ' A side is the cabinet's depth (Y) by its height (X), one per cabinet times the 2 entered;
@@ -99,6 +102,9 @@ Public Class CalneLixJobs
         Assert.Equal(0.5, CDbl(rows.Single(Function(c) c(0) = "Right Side_1.dxf")(4)))
         Assert.Contains("Cut0_5", File.ReadAllText(SettingsFolder & "\DXF\Right Side_1.dxf"))
         Assert.DoesNotContain("Cut0_5", File.ReadAllText(SettingsFolder & "\DXF\Left Side_1.dxf"))
+        ' The bottom's groove is the 0.5 partition's thickness plus the 0.03 allowance wide.
+        Dim groove = Codes("Bottom_1.dxf", "PartitionDado", "10")
+        Assert.Equal(0.53, groove.Max - groove.Min, 6)
         ' Rewriting a part file in place keeps its polylines and circles.
         Dim leftFile = SettingsFolder & "\DXF\Left Side_1.dxf"
         Dim count = Function(entity As String) File.ReadAllLines(leftFile).Count(Function(l) l = entity)

@@ -77,6 +77,21 @@ Module Helper
     End Function
 
     ''' <summary>
+    ''' The values of one group code (10 for X, 30 for Z and so on) of the entities on layer in
+    ''' a part file that Make DXF wrote, read as the code and value pairs it writes.
+    ''' </summary>
+    Function Codes(ByVal dxf As String, ByVal layer As String, ByVal code As String) As Double()
+        Dim lines = File.ReadAllLines(SettingsFolder & "\DXF\" & dxf)
+        Dim onLayer As Boolean = False
+        Dim found As New List(Of Double)
+        For i As Integer = 0 To lines.Length - 2 Step 2
+            If lines(i).Trim = "8" Then onLayer = (lines(i + 1) = layer)
+            If onLayer AndAlso lines(i).Trim = code Then found.Add(CDbl(lines(i + 1)))
+        Next
+        Return found.ToArray
+    End Function
+
+    ''' <summary>
     ''' Runs act on the first open form of type T once it shows (from a timer on this thread, so
     ''' it works inside ShowDialog) and returns whether it did.
     ''' </summary>
