@@ -429,18 +429,18 @@ Partial Module ModCabinetSizing
             DC = cb.DrawerStyle.DrawerCount
             DH1 = cb.DrawerStyle.lstDrawerTypes(DC - 1).lstDrawerType(0).FrontHeight
             If PT.Inset * 2 > TS.Width Then
-                PP.X = cb.Parts(partname).X - cb.Parts("Bottom").MaterialThickness / 2 + RTX
+                PP.X = cb.Parts(partname).X - cb.Parts("Bottom").MaterialThickness / 2 - RTX
                 PP.Y = cb.Parts(partname).Y - TS.Width / 2
                 PP.Z = depth
                 PP.radius = PT.Diameter / 2
                 DXF.WriteCircle(PP, PT.LayerName, "T")
-                PP.X = cb.Parts(partname).X - cb.Parts("Bottom").MaterialThickness / 2 + RTX
+                PP.X = cb.Parts(partname).X - cb.Parts("Bottom").MaterialThickness / 2 - RTX
                 PP.Y = TS.Width / 2
                 PP.Z = depth
                 PP.radius = PT.Diameter / 2
                 DXF.WriteCircle(PP, PT.LayerName, "T")
                 If DH.Cut And DH.Stretcher = 1 Then
-                    PP.X = cb.Parts(partname).X - DH1 - cb.Parts("Bottom").MaterialThickness / 2 + RTX
+                    PP.X = cb.Parts(partname).X - DH1 - cb.Parts("Bottom").MaterialThickness / 2 - RTX
                     If partname = "Right Side" Then
                         PP.Y = cb.Parts(partname).Y - TS.Width / 2
                     Else
@@ -451,28 +451,28 @@ Partial Module ModCabinetSizing
                     DXF.WriteCircle(PP, PT.LayerName, "T")
                 End If
             Else
-                PP.X = cb.Parts(partname).X - cb.Parts("Bottom").MaterialThickness / 2 + RTX
+                PP.X = cb.Parts(partname).X - cb.Parts("Bottom").MaterialThickness / 2 - RTX
                 PP.Y = PT.Inset
                 PP.Z = depth
                 PP.radius = PT.Diameter / 2
                 DXF.WriteCircle(PP, PT.LayerName, "T")
-                PP.X = cb.Parts(partname).X - cb.Parts("Bottom").MaterialThickness / 2 + RTX
+                PP.X = cb.Parts(partname).X - cb.Parts("Bottom").MaterialThickness / 2 - RTX
                 PP.Y = TS.Width - PT.Inset
                 PP.Z = depth
                 PP.radius = PT.Diameter / 2
                 DXF.WriteCircle(PP, PT.LayerName, "T")
-                PP.X = cb.Parts(partname).X - cb.Parts("Bottom").MaterialThickness / 2 + RTX
+                PP.X = cb.Parts(partname).X - cb.Parts("Bottom").MaterialThickness / 2 - RTX
                 PP.Y = cb.Parts(partname).Y - PT.Inset
                 PP.Z = depth
                 PP.radius = PT.Diameter / 2
                 DXF.WriteCircle(PP, PT.LayerName, "T")
-                PP.X = cb.Parts(partname).X - cb.Parts("Bottom").MaterialThickness / 2 + RTX
+                PP.X = cb.Parts(partname).X - cb.Parts("Bottom").MaterialThickness / 2 - RTX
                 PP.Y = cb.Parts(partname).Y - TS.Width + PT.Inset
                 PP.Z = depth
                 PP.radius = PT.Diameter / 2
                 DXF.WriteCircle(PP, PT.LayerName, "T")
                 If DH.Cut And DH.Stretcher = 1 Then
-                    PP.X = cb.Parts(partname).X - DH1 - cb.Parts("Bottom").MaterialThickness / 2 + RTX
+                    PP.X = cb.Parts(partname).X - DH1 - cb.Parts("Bottom").MaterialThickness / 2 - RTX
                     If partname = "Right Side" Then
                         PP.Y = cb.Parts(partname).Y - PT.Inset
                     Else
@@ -481,7 +481,7 @@ Partial Module ModCabinetSizing
                     PP.Z = depth
                     PP.radius = PT.Diameter / 2
                     DXF.WriteCircle(PP, PT.LayerName, "T")
-                    PP.X = cb.Parts(partname).X - DH1 - cb.Parts("Bottom").MaterialThickness / 2 + RTX
+                    PP.X = cb.Parts(partname).X - DH1 - cb.Parts("Bottom").MaterialThickness / 2 - RTX
                     If partname = "Right Side" Then
                         PP.Y = cb.Parts(partname).Y - TS.Width + PT.Inset
                     Else

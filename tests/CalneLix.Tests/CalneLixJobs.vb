@@ -91,6 +91,9 @@ Public Class CalneLixJobs
         frm.Cabinets(0).Parts("Partition").MaterialThickness = 0.5
         frm.Cabinets(0).FetureList("AddPartition").AddDados = True
         frm.Cabinets(0).FetureList("AddPartition").LayerName = "PartitionDado"
+        frm.Cabinets(0).FetureList("PilotTopsBottom").Cut = True
+        frm.Cabinets(0).FetureList("PilotTopsBottom").LayerName = "Pilot"
+        frm.Cabinets(0).FetureList("RecessTopBottom").TopDis = 1
         Dim rows = MakeCutList(frm)
         Assert.Contains(rows, Function(c) c(0) = "Back_1.dxf" AndAlso c(1) = "Back")
         ' A side is the cabinet's depth (Y) by its height (X), one per cabinet times the 2 entered;
@@ -105,6 +108,8 @@ Public Class CalneLixJobs
         ' The bottom's groove is the 0.5 partition's thickness plus the 0.03 allowance wide.
         Dim groove = Codes("Bottom_1.dxf", "PartitionDado", "10")
         Assert.Equal(0.53, groove.Max - groove.Min, 6)
+        ' The top stretchers' pilot holes sit half a 0.75 panel below the top, recessed by 1.
+        Assert.Equal(34.5 - 1 - 0.375, Codes("Left Side_1.dxf", "Pilot", "10").Max, 6)
         ' Rewriting a part file in place keeps its polylines and circles.
         Dim leftFile = SettingsFolder & "\DXF\Left Side_1.dxf"
         Dim count = Function(entity As String) File.ReadAllLines(leftFile).Count(Function(l) l = entity)
