@@ -503,8 +503,7 @@ Partial Module ModCabinetSizing
     End Function
 
     Private Function SideSize(ByVal cb As clsCabinet)
-        ' Type 4 is not handled here, so its sides keep their earlier sizes.
-        If cb.constructionType = 0 Or cb.constructionType = 1 Or cb.constructionType = 2 Or cb.constructionType = 3 Then
+        If cb.constructionType = 0 Or cb.constructionType = 1 Or cb.constructionType = 2 Or cb.constructionType = 3 Or cb.constructionType = 4 Then
             cb.Parts("Right Side").Qty = 1
             cb.Parts("Right Side").X = cb.Height
             cb.Parts("Right Side").Y = cb.Depth

@@ -87,6 +87,11 @@ Public Class CalneLixJobs
         Dim frm = StartMain()
         Entry(frm, "Base", 1, "30", "34.5", "24", "2")
         frm.Cabinet_Add()
+        frm.Cabinet_Add()
+        ' The second cabinet is of construction type 4, without blind dados (with them Make DXF
+        ' warns of a flip operation in a message box).
+        frm.Cabinets(1).constructionType = 4
+        frm.Cabinets(1).FetureList("BlindDado").Cut = False
         frm.Cabinets(0).Parts("Right Side").MaterialThickness = 0.5
         frm.Cabinets(0).Parts("Partition").MaterialThickness = 0.5
         frm.Cabinets(0).FetureList("AddPartition").AddDados = True
@@ -101,6 +106,8 @@ Public Class CalneLixJobs
         Dim side = rows.Single(Function(c) c(0) = "Left Side_1.dxf")
         Assert.Equal({24.0, 34.5, 1.0, 2.0}, {CDbl(side(2)), CDbl(side(3)), CDbl(side(6)), CDbl(side(7))})
         Assert.Equal(24.0, CDbl(rows.Single(Function(c) c(0) = "Bottom_1.dxf")(2)))
+        ' Construction type 4 (backs inset in sides and tops) has full-depth sides as well.
+        Assert.Equal(24.0, CDbl(rows.Single(Function(c) c(0) = "Left Side_2.dxf")(2)))
         ' Each side's file and line are its own: the right side is the thinner one.
         Assert.Equal(0.5, CDbl(rows.Single(Function(c) c(0) = "Right Side_1.dxf")(4)))
         Assert.Contains("Cut0_5", File.ReadAllText(SettingsFolder & "\DXF\Right Side_1.dxf"))
