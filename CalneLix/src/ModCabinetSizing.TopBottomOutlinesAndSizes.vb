@@ -743,57 +743,57 @@ Partial Module ModCabinetSizing
             p3 = New XYZ
             p3.X = 0
             p3.Y = _addpartation.Blind
-            p3.Z = -cb.Parts("Bottom").MaterialThickness
+            p3.Z = -cb.Parts("Partition").MaterialThickness
             l1.Add(p3)
             p3 = New XYZ
             p3.X = _addpartation.Depth
             p3.Y = _addpartation.Blind
-            p3.Z = -cb.Parts("Bottom").MaterialThickness
+            p3.Z = -cb.Parts("Partition").MaterialThickness
             l1.Add(p3)
             p3 = New XYZ
             p3.X = _addpartation.Depth
             p3.Y = 0
-            p3.Z = -cb.Parts("Bottom").MaterialThickness
+            p3.Z = -cb.Parts("Partition").MaterialThickness
             l1.Add(p3)
             If _strecher.Cut Then
                 p3 = New XYZ
                 p3.X = cb.Parts("Partition").X
                 p3.Y = 0
-                p3.Z = -cb.Parts("Bottom").MaterialThickness
+                p3.Z = -cb.Parts("Partition").MaterialThickness
                 l1.Add(p3)
             Else
                 p3 = New XYZ
                 p3.X = cb.Parts("Partition").X - _addpartation.Depth
                 p3.Y = 0
-                p3.Z = -cb.Parts("Bottom").MaterialThickness
+                p3.Z = -cb.Parts("Partition").MaterialThickness
                 l1.Add(p3)
                 p3 = New XYZ
                 p3.X = cb.Parts("Partition").X - _addpartation.Depth
                 p3.Y = _addpartation.Blind
-                p3.Z = -cb.Parts("Bottom").MaterialThickness
+                p3.Z = -cb.Parts("Partition").MaterialThickness
                 l1.Add(p3)
                 p3 = New XYZ
                 p3.X = cb.Parts("Partition").X
                 p3.Y = _addpartation.Blind
-                p3.Z = -cb.Parts("Bottom").MaterialThickness
+                p3.Z = -cb.Parts("Partition").MaterialThickness
                 l1.Add(p3)
             End If
             p3 = New XYZ
             p3.X = cb.Parts("Partition").X
             p3.Y = cb.Parts("Partition").Y
-            p3.Z = -cb.Parts("Bottom").MaterialThickness
+            p3.Z = -cb.Parts("Partition").MaterialThickness
             l1.Add(p3)
             p3 = New XYZ
             p3.X = 0
             p3.Y = cb.Parts("Partition").Y
-            p3.Z = -cb.Parts("Bottom").MaterialThickness
+            p3.Z = -cb.Parts("Partition").MaterialThickness
             l1.Add(p3)
             p3 = New XYZ
             p3.X = 0
             p3.Y = _addpartation.Blind
-            p3.Z = -cb.Parts("Bottom").MaterialThickness
+            p3.Z = -cb.Parts("Partition").MaterialThickness
             l1.Add(p3)
-            Dim Thickness As String = cb.Parts("Bottom").MaterialThickness.ToString.Replace(".", "_")
+            Dim Thickness As String = cb.Parts("Partition").MaterialThickness.ToString.Replace(".", "_")
             DXF.WritePolyLine(l1, CutLayer & Thickness)
         Else
             p.X = 0
@@ -802,7 +802,7 @@ Partial Module ModCabinetSizing
             p2.X = cb.Parts("Partition").X
             p2.Y = cb.Parts("Partition").Y
             p2.Z = -cb.Parts("Partition").MaterialThickness
-            Dim Thickness As String = cb.Parts("Bottom").MaterialThickness.ToString.Replace(".", "_")
+            Dim Thickness As String = cb.Parts("Partition").MaterialThickness.ToString.Replace(".", "_")
             DXF.WriteRectangle(p, p2, CutLayer & Thickness)
         End If
     End Sub

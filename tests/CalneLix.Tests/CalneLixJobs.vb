@@ -94,6 +94,7 @@ Public Class CalneLixJobs
         frm.Cabinets(1).FetureList("BlindDado").Cut = False
         frm.Cabinets(0).Parts("Right Side").MaterialThickness = 0.5
         frm.Cabinets(0).Parts("Partition").MaterialThickness = 0.5
+        frm.Cabinets(1).Parts("Partition").MaterialThickness = 0.5
         frm.Cabinets(0).FetureList("AddPartition").AddDados = True
         frm.Cabinets(0).FetureList("AddPartition").LayerName = "PartitionDado"
         frm.Cabinets(0).FetureList("PilotTopsBottom").Cut = True
@@ -117,6 +118,10 @@ Public Class CalneLixJobs
         Assert.Equal(0.53, groove.Max - groove.Min, 6)
         ' The top stretchers' pilot holes sit half a 0.75 panel below the top, recessed by 1.
         Assert.Equal(34.5 - 1 - 0.375, Codes("Left Side_1.dxf", "Pilot", "10").Max, 6)
+        ' The partition, with blind dados (1) and without (2), is cut through its own thickness.
+        For Each f In {"Partition_1.dxf", "Partition_2.dxf"}
+            Assert.Equal({-0.5}, Codes(f, "Cut0_5", "30").Distinct)
+        Next
         ' Rewriting a part file in place keeps its polylines and circles.
         Dim leftFile = SettingsFolder & "\DXF\Left Side_1.dxf"
         Dim count = Function(entity As String) File.ReadAllLines(leftFile).Count(Function(l) l = entity)
