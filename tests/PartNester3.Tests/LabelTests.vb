@@ -33,7 +33,7 @@ Public Class LabelTests
 
             Dim read As New List(Of Result), oneAcrossFour As New List(Of Result), oneDown As New List(Of Result)
             Dim previewedAfterCancel As Func(Of Boolean) = Nothing
-            Answer(Function(f) f.GetType.Name = "DialogForm" And f.Text = "Print", Sub(f) AllControls(f).OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick())
+            AnswerPrint("OK")
             Answer(Function(f) TypeOf f Is PrintPreviewDialog, Sub(f) ReadPreview(f, read))
             Answer(Function(f) TypeOf f Is frmPrintLabels,
                    Sub(f)
@@ -46,17 +46,17 @@ Public Class LabelTests
                        frm.Material.Remove("Birch")
                        maple.Parts.RemoveAt(1)
                        dlg.txtNoAcross.Text = "4"
-                       Answer(Function(p) p.GetType.Name = "DialogForm" And p.Text = "Print", Sub(p) AllControls(p).OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick())
+                       AnswerPrint("OK")
                        Answer(Function(p) TypeOf p Is PrintPreviewDialog, Sub(p) ReadPreview(p, oneAcrossFour))
                        dlg.Button1.PerformClick()
                        ' One across, one down: a page per label, and the run ends.
                        dlg.txtNoAcross.Text = "1"
                        dlg.txtNoDown.Text = "1"
-                       Answer(Function(p) p.GetType.Name = "DialogForm" And p.Text = "Print", Sub(p) AllControls(p).OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick())
+                       AnswerPrint("OK")
                        Answer(Function(p) TypeOf p Is PrintPreviewDialog, Sub(p) ReadPreview(p, oneDown))
                        dlg.Button1.PerformClick()
                        ' Cancel in the Print dialog: no preview.
-                       Answer(Function(p) p.GetType.Name = "DialogForm" And p.Text = "Print", Sub(p) AllControls(p).OfType(Of Button).First(Function(b) b.Text = "Cancel").PerformClick())
+                       AnswerPrint("Cancel")
                        previewedAfterCancel = Answer(Function(p) TypeOf p Is PrintPreviewDialog, Sub(p) p.Close())
                        dlg.Button1.PerformClick()
                        dlg.Close()
@@ -199,6 +199,11 @@ Public Class LabelTests
                 File.Delete(f)
             Next
         End Try
+    End Sub
+
+    ''' <summary>Answers the next Print dialog with its button of this text.</summary>
+    Private Shared Sub AnswerPrint(ByVal button As String)
+        Answer(Function(f) f.GetType.Name = "DialogForm" And f.Text = "Print", Sub(f) AllControls(f).OfType(Of Button).First(Function(b) b.Text = button).PerformClick())
     End Sub
 
     ''' <summary>
